@@ -1,0 +1,10 @@
+Namespace BLL
+
+    ''' <summary>
+    ''' Declares no members, so an instance offers only what Object provides.
+    ''' </summary>
+    Public Class TableTypeBLL
+
+    End Class
+
+End Namespace

@@ -1,0 +1,56 @@
+Partial Class FrmDataDesign
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tsmiBuildFromTemplet2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents plCmdSelectColumn As System.Windows.Forms.Panel
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents btnCmdSelectColumn As System.Windows.Forms.ToolStripButton
+    Friend WithEvents timeCmdSelectColumn As System.Windows.Forms.Timer
+    Friend WithEvents tsCmdTemplet As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripButton1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents plCmdTemplet As System.Windows.Forms.Panel
+    Friend WithEvents tvCmdTemplet As System.Windows.Forms.TreeView
+    Friend WithEvents ToolStrip3 As System.Windows.Forms.ToolStrip
+    Friend WithEvents btnBuildFromTemplet3 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnBuildFromTemplet4 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnBuildFromTemplet5 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents timeCmdTemplet As System.Windows.Forms.Timer
+    Friend WithEvents cmsCmdTemplet As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents 生成ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 追加生成ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 插入生成ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnHideCmdTemplet As System.Windows.Forms.ToolStripButton
+    Friend WithEvents chkAutoHideCmdTemplet As System.Windows.Forms.CheckBox
+    Friend WithEvents chkAutoHideSelectColumn As System.Windows.Forms.CheckBox
+    Friend WithEvents ToolStrip7 As System.Windows.Forms.ToolStrip
+    Friend WithEvents btnHideSelectColumn As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnBuildFromTemplet6 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnBuildFromTemplet7 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnBuildFromTemplet8 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents LinkLabel1 As System.Windows.Forms.LinkLabel
+    Friend WithEvents tpAbout As System.Windows.Forms.TabPage
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents lblVerId As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents LinkLabel2 As System.Windows.Forms.LinkLabel
+    Friend WithEvents LinkLabel3 As System.Windows.Forms.LinkLabel
+    Friend WithEvents cmsTempletType As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents tsmiNewTempletType As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiEditTempletType As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiDeleteTempletType As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiRefreshTempletType As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmbTempletType As System.Windows.Forms.ComboBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents cmsTempletTree As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+End Class

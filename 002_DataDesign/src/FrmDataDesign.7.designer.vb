@@ -1,0 +1,55 @@
+Partial Class FrmDataDesign
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents lblBBS As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents btnNewTable As System.Windows.Forms.ToolStripButton
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents tsTableType As System.Windows.Forms.ToolStrip
+    Friend WithEvents btnNewTableType As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnEditTableType As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnDeleteTableType As System.Windows.Forms.ToolStripButton
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+    Friend WithEvents PictureBox3 As System.Windows.Forms.PictureBox
+    Friend WithEvents dgvOperator As System.Windows.Forms.DataGridView
+    Friend WithEvents go_OperatorId As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents go_OperatorName As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents ToolStrip12 As System.Windows.Forms.ToolStrip
+    Friend WithEvents btnNewOperator As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnEditOperator As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnDeleteOperator As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnRefreshOperator As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnC_OperatorPWD As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnTempletImports As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnTempletSaveTo As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ofdFile As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents ToolStripSeparator14 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator15 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnCodeSaveTo As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStrip2 As System.Windows.Forms.ToolStrip
+    Friend WithEvents btnSettingSave As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnSettingRefresh As System.Windows.Forms.ToolStripButton
+    Friend WithEvents GroupBox6 As System.Windows.Forms.GroupBox
+    Friend WithEvents ToolStripSeparator16 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnBackupDatabase As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnUpdate As System.Windows.Forms.ToolStripButton
+    Friend WithEvents sfFile As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator17 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents EachIndex循环索引ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 逻辑相关ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExistsKey主键判断ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExistsKey开始ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExistsKey结束ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExistsKeyExistsKeyToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExistsKey主键判断开始ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExistsIndex开始ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExistsIndex结束ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExistsIndexExistsIndexToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 标识列判断ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExistsEachIdentityToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class
