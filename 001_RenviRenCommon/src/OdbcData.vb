@@ -113,17 +113,14 @@ Public Class OdbcData
                 cmd.Transaction = tx
 
                 ' The list must not be changed while this runs. Changing it makes MoveNext throw.
-                Using em As List(Of String).Enumerator = SQLStringList.GetEnumerator
-                    Do While em.MoveNext
-                        strSQL = em.Current
-                        ' Blank or one-character entries, such as a lone ";", are skipped rather
-                        ' than sent to the driver.
-                        If strSQL.Trim.Length > 1 Then
-                            cmd.CommandText = strSQL
-                            cmd.ExecuteNonQuery()
-                        End If
-                    Loop
-                End Using
+                For Each strSQL In SQLStringList
+                    ' Blank or one-character entries, such as a lone ";", are skipped rather
+                    ' than sent to the driver.
+                    If strSQL.Trim.Length > 1 Then
+                        cmd.CommandText = strSQL
+                        cmd.ExecuteNonQuery()
+                    End If
+                Next
                 ' Commit happens only after every statement succeeds. Any exception before this
                 ' point rolls back all of them.
                 tx.Commit()
@@ -222,36 +219,33 @@ Public Class OdbcData
 
                 tx = Connection.BeginTransaction
                 cmd.Transaction = tx
-                Using em As List(Of SqlCommandInfo).Enumerator = SQLStringList.GetEnumerator
-                    Do While em.MoveNext
-                        Dim sci As SqlCommandInfo = em.Current
-                        strSQL = sci.CommandText
-                        If strSQL.Trim.Length > 1 Then
-                            cmd.CommandText = strSQL
-                            ' CommandTimeout is in seconds, and 0 waits without limit.
-                            cmd.CommandTimeout = sci.TimeOute
-                            cmd.CommandType = sci.CommnadType
+                For Each sci As SqlCommandInfo In SQLStringList
+                    strSQL = sci.CommandText
+                    If strSQL.Trim.Length > 1 Then
+                        cmd.CommandText = strSQL
+                        ' CommandTimeout is in seconds, and 0 waits without limit.
+                        cmd.CommandTimeout = sci.TimeOute
+                        cmd.CommandType = sci.CommnadType
 
-                            cmd.Parameters.Clear()
-                            ' sci.Parameters must not be Nothing, because reading Length on it
-                            ' throws. An empty array means no parameters.
-                            If sci.Parameters.Length > 0 Then
-                                parameters = CType(sci.Parameters, Odbc.OdbcParameter())
-                                AssignParameters(cmd, parameters)
-                            End If
-                            rowCount = cmd.ExecuteNonQuery()
-                            ' A statement that changes fewer rows than ChangeRowCount undoes every
-                            ' earlier statement and returns False without raising. For example, an
-                            ' UPDATE that hits 0 rows when 1 is expected.
-                            If rowCount < sci.ChangeRowCount Then
-                                tx.Rollback()
-                                ' Returning here still disposes cmd through the Using block. The
-                                ' connection stays open.
-                                Return False
-                            End If
+                        cmd.Parameters.Clear()
+                        ' sci.Parameters must not be Nothing, because reading Length on it
+                        ' throws. An empty array means no parameters.
+                        If sci.Parameters.Length > 0 Then
+                            parameters = CType(sci.Parameters, Odbc.OdbcParameter())
+                            AssignParameters(cmd, parameters)
                         End If
-                    Loop
-                End Using
+                        rowCount = cmd.ExecuteNonQuery()
+                        ' A statement that changes fewer rows than ChangeRowCount undoes every
+                        ' earlier statement and returns False without raising. For example, an
+                        ' UPDATE that hits 0 rows when 1 is expected.
+                        If rowCount < sci.ChangeRowCount Then
+                            tx.Rollback()
+                            ' Returning here still disposes cmd through the Using block. The
+                            ' connection stays open.
+                            Return False
+                        End If
+                    End If
+                Next
                 tx.Commit()
                 res = True
             End Using

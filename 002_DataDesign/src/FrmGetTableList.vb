@@ -6,7 +6,7 @@ Public Class FrmGetTableList
     Private DataDal As DAL.DatabaseDAL
     Private TableDal As DAL.TableDAL
     Private ColumnDal As DAL.ColumnInfoDAL
-    Private DataType As RenviRen.Common.DataTypeEnum = RenviRen.Common.DataTypeEnum.SQLServer
+    Private DataType As RenviRen.Common.DataTypeEnum = RenviRen.Common.DataTypeEnum.SQLServer2000
     Private FormDs As New DataSet
 
     Private DatabaseList As List(Of String)
@@ -20,6 +20,12 @@ Public Class FrmGetTableList
     ''' columns into the table TableId.
     ''' </summary>
     Friend SelectMode As Byte = 0
+
+    ''' <summary>SelectMode 的取值</summary>
+    Friend Enum SelectModeEunm As Byte
+        Tables = 0
+        FromDB = 1
+    End Enum
 
     Private Function LinkDatabase() As Boolean
         Dim ReturnValue As Boolean = False
@@ -35,7 +41,7 @@ Public Class FrmGetTableList
                 ' earlier value.
                 If .SelectedDataProvider Is DataProvider.SqlDataProvider Then
                     objDataProvider = RenviRen.Common.DataProvider.SqlClient
-                    DataType = RenviRen.Common.DataTypeEnum.SQLServer
+                    DataType = RenviRen.Common.DataTypeEnum.SQLServer2000
                 ElseIf .SelectedDataProvider Is DataProvider.OleDBDataProvider Then
                     objDataProvider = RenviRen.Common.DataProvider.OleDB
                 ElseIf .SelectedDataProvider Is DataProvider.OdbcDataProvider Then

@@ -15,7 +15,7 @@ Public Class frmDatabaseType
     ''' </summary>
     Private Sub LoadForm(ByVal intDataType As RenviRen.Common.DataTypeEnum)
         Select Case intDataType
-            Case RenviRen.Common.DataTypeEnum.SQLAccess
+            Case RenviRen.Common.DataTypeEnum.Access
                 TabControl1.TabPages.Clear()
                 TabControl1.TabPages.Add(TabPage2)
                 txtServerName_2.Text = My.Settings.ServerName
@@ -92,7 +92,7 @@ Public Class frmDatabaseType
                         My.Settings.ServerName = txtServerName_2.Text
                         My.Settings.UserId = txtUserId_2.Text
                         My.Settings.UserPWD = txtUserPWD_2.Text
-                        My.Settings.DataType = RenviRen.Common.DataTypeEnum.SQLAccess
+                        My.Settings.DataType = RenviRen.Common.DataTypeEnum.Access
                         My.Settings.ProvidType = RenviRen.Common.DataProvider.OLEDB
                         My.Settings.Save()
                         blnResult = True
@@ -162,7 +162,7 @@ Public Class frmDatabaseType
                     ' would leave the previous DataType in place.
                     Select Case cmbSqlDataType.SelectedIndex
                         Case 0
-                            My.Settings.DataType = RenviRen.Common.DataTypeEnum.SQLServer
+                            My.Settings.DataType = RenviRen.Common.DataTypeEnum.SQLServer2000
                         Case 1
                             My.Settings.DataType = RenviRen.Common.DataTypeEnum.SQLServer2005
                         Case 2
@@ -170,7 +170,7 @@ Public Class frmDatabaseType
                     End Select
 
                     ' All three SQL Server versions use the same provider.
-                    My.Settings.ProvidType = RenviRen.Common.DataProvider.MSSQL
+                    My.Settings.ProvidType = RenviRen.Common.DataProvider.SqlClient
                     My.Settings.Save()
 
                     blnResult = True
@@ -197,7 +197,7 @@ Public Class frmDatabaseType
                             txtServerName_2.Focus()
                             Exit Sub
                         Else
-                            .DataType = RenviRen.Common.DataTypeEnum.SQLAccess
+                            .DataType = RenviRen.Common.DataTypeEnum.Access
                             ' Here the file path goes into DatabaseName, while SaveSetting stores
                             ' it in ServerName.
                             .DatabaseName = txtServerName_2.Text
@@ -246,7 +246,7 @@ Public Class frmDatabaseType
                             txtUserId_1.Focus()
                             Exit Sub
                         End If
-                        .DataType = RenviRen.Common.DataTypeEnum.SQLServer
+                        .DataType = RenviRen.Common.DataTypeEnum.SQLServer2000
                         .ServerName = txtServerName_1.Text
                         .DatabaseName = "master"
                         .UserID = txtUserId_1.Text
@@ -306,11 +306,11 @@ Public Class frmDatabaseType
     ''' reloads the form.
     ''' </summary>
     Private Sub rbSqlServer_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbSqlServer.CheckedChanged
-        If rbSqlServer.Checked Then Call LoadForm(RenviRen.Common.DataTypeEnum.SQLServer)
+        If rbSqlServer.Checked Then Call LoadForm(RenviRen.Common.DataTypeEnum.SQLServer2000)
     End Sub
 
     Private Sub rbAccess_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbAccess.CheckedChanged
-        If rbAccess.Checked Then Call LoadForm(RenviRen.Common.DataTypeEnum.SQLAccess)
+        If rbAccess.Checked Then Call LoadForm(RenviRen.Common.DataTypeEnum.Access)
     End Sub
 
     Private Sub rbSqlite_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbSqlite.CheckedChanged

@@ -112,9 +112,10 @@ Public Class FrmUpdate
                 File.Delete(My.Application.Info.DirectoryPath & "\" & strXmlFileName)
             End If
             MyClient = New WebClient
-            MyClient.DownloadFile(strUpdateHttp, My.Application.Info.DirectoryPath & "\" & strXmlFileName)
+            MyClient.DownloadFile(strXmlFileHttp, My.Application.Info.DirectoryPath & "\" & strXmlFileName)
             If File.Exists(My.Application.Info.DirectoryPath & "\" & strXmlFileName) = False Then
                 MsgBox("获取软件更新列表失败！", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "出错了")
+                Exit Sub
             End If
             objWebXML = New XmlDocument
             objWebXML.XmlResolver = Nothing
@@ -140,6 +141,7 @@ Public Class FrmUpdate
             Else
                 MsgBox("软件已经是最新版本不需要更新。", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "信息提示")
                 Windows.Forms.Application.Exit()
+                Exit Sub
             End If
 
             '获取软件更新的文件数

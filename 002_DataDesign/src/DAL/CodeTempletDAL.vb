@@ -10,7 +10,7 @@ Namespace DAL
     ''' </summary>
     Public Class CodeTempletDAL
         Private _ProviderType As DataProvider = DataProvider.SqlClient
-        Private _DataType As DataTypeEnum = DataTypeEnum.SqlServer
+        Private _DataType As DataTypeEnum = DataTypeEnum.SQLServer2000
         ''' <summary>
         ''' Both constructors set this. Assigning a new value redirects every later call to that
         ''' database.
@@ -100,7 +100,7 @@ Namespace DAL
                 ' 关闭文件
                 fileStream.Close()
                 ' True only if the INSERT reports at least one affected row.
-                blnRet = IIf(Me.YtData.ExecuteNonQuery(strSql, CommandType.Text, Nothing, spParam0, spParam1, spParam2) > 0, True, False)
+                blnRet = IIf(Me.YtData.ExecuteNonQuery(strSql, CommandType.Text, Nothing, New SqlParameter() {spParam0, spParam1, spParam2}) > 0, True, False)
             Catch ex As System.Exception
                 blnRet = False
                 Throw New Exception(ex.Message, ex)
@@ -188,7 +188,7 @@ Namespace DAL
                 spParam = New SqlParameter("@RecordId", SqlDbType.Int)
                 spParam.Value = intRecordId
                 ' Deleting an id that does not exist returns False instead of throwing.
-                blnRet = IIf(Me.YtData.ExecuteNonQuery(strSql, CommandType.Text, Nothing, spParam) > 0, True, False)
+                blnRet = IIf(Me.YtData.ExecuteNonQuery(strSql, CommandType.Text, Nothing, New SqlParameter() {spParam}) > 0, True, False)
             Catch ex As System.Exception
                 blnRet = False
                 Throw New System.Exception(ex.Message, ex)

@@ -14,8 +14,8 @@ Public Class ColumnInfoDAL
     ''' Both constructors overwrite these defaults. ProviderType then decides the placeholder style
     ''' and parameter classes used by every method.
     ''' </summary>
-    Private _ProviderType As RenviRen.Common.DataProvider = RenviRen.Common.DataProvider.Sql
-    Private _DataType As RenviRen.Common.DataTypeEnum = RenviRen.Common.DataTypeEnum.UFDB
+    Private _ProviderType As RenviRen.Common.DataProvider = RenviRen.Common.DataProvider.SqlClient
+    Private _DataType As RenviRen.Common.DataTypeEnum = RenviRen.Common.DataTypeEnum.SQLServer2000
     Private _YtData As PellaDor
 
     Public ReadOnly Property ProviderType() As RenviRen.Common.DataProvider
@@ -98,7 +98,7 @@ Public Class ColumnInfoDAL
                 .Append("DefaultValue, AllowNull, Note) ")
                 ' Access gets positional "?" markers and the other providers get named parameters.
                 ' The parameter arrays below must follow whichever style is chosen here.
-                If Me.ProviderType = DataProvider.Access Then
+                If Me.ProviderType = DataProvider.OleDB Then
                     .Append("VALUES (?, ?, ?, ?, ?,?, ?, ?, ?, ?,?, ?, ?, ?, ?,?, ?, ?, ?, ?)")
                 Else
                     .Append("VALUES (@ColumnId, @ColumnName, @ColumnDesc, @DataType, @DataLen, @DataPLen, @DataDecLen, ")
@@ -107,7 +107,7 @@ Public Class ColumnInfoDAL
                 End If
 
                 Select Case Me.ProviderType
-                    Case DataProvider.Sql
+                    Case DataProvider.SqlClient
                         Dim parameters(19) As SqlClient.SqlParameter
                         parameters(0) = New SqlClient.SqlParameter("@ColumnId", SqlDbType.Int, 4)
                         parameters(1) = New SqlClient.SqlParameter("@ColumnName", SqlDbType.VarChar, 100)
@@ -152,7 +152,7 @@ Public Class ColumnInfoDAL
                         parameters(19).Value = model.Note
 
                         intResult = YtData.ExecuteNonQuery(StrSql.ToString(), CommandType.Text, Nothing, parameters)
-                    Case DataProvider.Access
+                    Case DataProvider.OleDB
                         ' Access receives these values by position only. The order here has to
                         ' follow the INSERT column list exactly, because the "@" names are not
                         ' matched against the "?" markers.
@@ -265,7 +265,7 @@ Public Class ColumnInfoDAL
 
         Try
             With StrSql
-                If Me.ProviderType = DataProvider.Access Then
+                If Me.ProviderType = DataProvider.OleDB Then
                     ' The "?" markers are filled in order. ColumnId appears last here, in the
                     ' WHERE clause, so it must stay the last parameter in the Access branch below.
                     .Append("UPDATE ColumnInfo SET ColumnName=?, ColumnDesc=?, DataType=?, DataLen=?, DataPLen=?, DataDecLen=?, ")
@@ -280,7 +280,7 @@ Public Class ColumnInfoDAL
                 Select Case Me.ProviderType
                     ' The named branches bind by name, so ColumnId can come first here even though
                     ' it appears last in the statement.
-                    Case DataProvider.Sql
+                    Case DataProvider.SqlClient
                         Dim parameters(19) As SqlClient.SqlParameter
                         parameters(0) = New SqlClient.SqlParameter("@ColumnId", SqlDbType.Int, 4)
                         parameters(1) = New SqlClient.SqlParameter("@ColumnName", SqlDbType.VarChar, 100)
@@ -325,7 +325,7 @@ Public Class ColumnInfoDAL
                         parameters(19).Value = model.Note
 
                         intResult = YtData.ExecuteNonQuery(StrSql.ToString(), CommandType.Text, Nothing, parameters)
-                    Case DataProvider.Access
+                    Case DataProvider.OleDB
                         ' OleDb fills the Access "?" markers by position and ignores the "@"
                         ' names. This array therefore follows the SET list and puts ColumnId last,
                         ' to match the trailing WHERE ColumnId=?. Reordering either the statement
@@ -440,20 +440,20 @@ Public Class ColumnInfoDAL
         Dim intAffectedRows As Integer = 0
         Try
             With StrSql
-                If Me.ProviderType = DataProvider.Access Then
+                If Me.ProviderType = DataProvider.OleDB Then
                     .Append("DELETE FROM ColumnInfo WHERE ColumnId=? ")
                 Else
                     .Append("DELETE FROM ColumnInfo WHERE ColumnId=@ColumnId ")
                 End If
 
                 Select Case Me.ProviderType
-                    Case DataProvider.Sql
+                    Case DataProvider.SqlClient
                         Dim parameters(0) As SqlClient.SqlParameter
                         parameters(0) = New SqlClient.SqlParameter("@ColumnId", SqlDbType.Int, 4)
                         parameters(0).Value = intColumnId
 
                         intAffectedRows = YtData.ExecuteNonQuery(StrSql.ToString(), CommandType.Text, Nothing, parameters)
-                    Case DataProvider.Access
+                    Case DataProvider.OleDB
                         Dim parameters(0) As OleDb.OleDbParameter
                         parameters(0) = New OleDb.OleDbParameter("@ColumnId", OleDb.OleDbType.Integer, 4)
                         parameters(0).Value = intColumnId
@@ -497,7 +497,7 @@ Public Class ColumnInfoDAL
 
         Try
             With StrSql
-                If Me.ProviderType = DataProvider.Access Then
+                If Me.ProviderType = DataProvider.OleDB Then
                     ' d.TypeName is renamed DataTypeName and b.Note is renamed TableNote because
                     ' c.TypeName and a.Note are also selected. The lookups by name below rely on
                     ' each name appearing only once in the result.
@@ -518,13 +518,13 @@ Public Class ColumnInfoDAL
                     .Append("WHERE a.ColumnId=@ColumnId ")
                 End If
                 Select Case Me.ProviderType
-                    Case DataProvider.Sql
+                    Case DataProvider.SqlClient
                         Dim parameters(0) As SqlClient.SqlParameter
                         parameters(0) = New SqlClient.SqlParameter("@ColumnId", SqlDbType.Int, 4)
                         parameters(0).Value = intColumnId
 
                         Reader = YtData.ExecuteIDateReader(StrSql.ToString(), CommandType.Text, parameters)
-                    Case DataProvider.Access
+                    Case DataProvider.OleDB
                         Dim parameters(0) As OleDb.OleDbParameter
                         parameters(0) = New OleDb.OleDbParameter("@ColumnId", OleDb.OleDbType.Integer, 4)
                         parameters(0).Value = intColumnId
@@ -622,7 +622,7 @@ Public Class ColumnInfoDAL
 
         Try
             With StrSql
-                If Me.ProviderType = DataProvider.Access Then
+                If Me.ProviderType = DataProvider.OleDB Then
                     .Append("SELECT a.ColumnId, a.ColumnName, a.ColumnDesc, a.DataType, d.TypeName AS DataTypeName, a.DataLen, a.DataPLen, a.DataDecLen, ")
                     .Append("a.IsIdentity, a.IdStart, a.StepLen, a.IsKey, a.IsFKey, a.ForeignColumn, a.ForeignTable, a.TableId, a.IsIndex, a.IsUnIQue,")
                     .Append("a.DefaultValue, a.AllowNull, a.Note, b.TableName, b.TableDesc, b.TypeID, b.Note As TableNote, c.TypeName FROM ColumnInfo a ")
@@ -640,13 +640,13 @@ Public Class ColumnInfoDAL
                     .Append("WHERE a.ColumnId=@ColumnId ")
                 End If
                 Select Case Me.ProviderType
-                    Case DataProvider.Sql
+                    Case DataProvider.SqlClient
                         Dim parameters(0) As SqlClient.SqlParameter
                         parameters(0) = New SqlClient.SqlParameter("@ColumnId", SqlDbType.Int, 4)
                         parameters(0).Value = intColumnId
 
                         Reader = YtData.ExecuteIDateReader(StrSql.ToString(), CommandType.Text, parameters)
-                    Case DataProvider.Access
+                    Case DataProvider.OleDB
                         Dim parameters(0) As OleDb.OleDbParameter
                         parameters(0) = New OleDb.OleDbParameter("@ColumnId", OleDb.OleDbType.Integer, 4)
                         parameters(0).Value = intColumnId
@@ -733,19 +733,19 @@ Public Class ColumnInfoDAL
 
         Try
             With StrSql
-                If Me.ProviderType = DataProvider.Access Then
+                If Me.ProviderType = DataProvider.OleDB Then
                     .Append("SELECT TOP 1 ColumnId FROM ColumnInfo WHERE ColumnId=? ")
                 Else
                     .Append("SELECT TOP 1 ColumnId FROM ColumnInfo WHERE ColumnId=@ColumnId ")
                 End If
                 Select Case Me.ProviderType
-                    Case DataProvider.Sql
+                    Case DataProvider.SqlClient
                         Dim parameters(0) As SqlClient.SqlParameter
                         parameters(0) = New SqlClient.SqlParameter("@ColumnId", SqlDbType.Int, 4)
                         parameters(0).Value = intColumnId
 
                         blnResult = YtData.Exists(StrSql.ToString(), parameters)
-                    Case DataProvider.Access
+                    Case DataProvider.OleDB
                         Dim parameters(0) As OleDb.OleDbParameter
                         parameters(0) = New OleDb.OleDbParameter("@ColumnId", OleDb.OleDbType.Integer, 4)
                         parameters(0).Value = intColumnId
@@ -787,7 +787,7 @@ Public Class ColumnInfoDAL
 
         Try
             With StrSql
-                If Me.ProviderType = DataProvider.Access Then
+                If Me.ProviderType = DataProvider.OleDB Then
                     ' ColumnName comes before TableId both in the statement and in each parameter
                     ' array below; the Access branch depends on that order.
                     .Append("SELECT TOP 1 ColumnId FROM ColumnInfo WHERE ColumnName=? AND TableId=? ")
@@ -795,7 +795,7 @@ Public Class ColumnInfoDAL
                     .Append("SELECT TOP 1 ColumnId FROM ColumnInfo WHERE ColumnName=@ColumnName AND TableId=@TableId ")
                 End If
                 Select Case Me.ProviderType
-                    Case DataProvider.Sql
+                    Case DataProvider.SqlClient
                         Dim parameters(1) As SqlClient.SqlParameter
                         parameters(0) = New SqlClient.SqlParameter("@ColumnName", SqlDbType.VarChar, 60)
                         parameters(1) = New SqlClient.SqlParameter("@TableId", SqlDbType.Int, 4)
@@ -803,7 +803,7 @@ Public Class ColumnInfoDAL
                         parameters(1).Value = intTableId
 
                         blnResult = YtData.Exists(StrSql.ToString(), parameters)
-                    Case DataProvider.Access
+                    Case DataProvider.OleDB
                         Dim parameters(1) As OleDb.OleDbParameter
                         parameters(0) = New OleDb.OleDbParameter("@ColumnName", OleDb.OleDbType.VarChar, 60)
                         parameters(1) = New OleDb.OleDbParameter("@TableId", OleDb.OleDbType.Integer, 4)
@@ -853,7 +853,7 @@ Public Class ColumnInfoDAL
 
         Try
             With StrSql
-                If Me.ProviderType = DataProvider.Access Then
+                If Me.ProviderType = DataProvider.OleDB Then
                     ' For Access the three parameters below must stay in the order ColumnName,
                     ' TableId, ColumnId to match these markers.
                     .Append("SELECT TOP 1 ColumnId FROM ColumnInfo WHERE ColumnName=? AND TableId=?  AND ColumnId<>? ")
@@ -861,7 +861,7 @@ Public Class ColumnInfoDAL
                     .Append("SELECT TOP 1 ColumnId FROM ColumnInfo WHERE ColumnName=@ColumnName AND TableId=@TableId AND ColumnId<>@ColumnId ")
                 End If
                 Select Case Me.ProviderType
-                    Case DataProvider.Sql
+                    Case DataProvider.SqlClient
                         Dim parameters(2) As SqlClient.SqlParameter
                         parameters(0) = New SqlClient.SqlParameter("@ColumnName", SqlDbType.VarChar, 60)
                         parameters(1) = New SqlClient.SqlParameter("@TableId", SqlDbType.Int, 4)
@@ -871,7 +871,7 @@ Public Class ColumnInfoDAL
                         parameters(2).Value = intColumnId
 
                         blnResult = YtData.Exists(StrSql.ToString(), parameters)
-                    Case DataProvider.Access
+                    Case DataProvider.OleDB
                         Dim parameters(2) As OleDb.OleDbParameter
                         parameters(0) = New OleDb.OleDbParameter("@ColumnName", OleDb.OleDbType.VarChar, 60)
                         parameters(1) = New OleDb.OleDbParameter("@TableId", OleDb.OleDbType.Integer, 4)
@@ -985,7 +985,7 @@ Public Class ColumnInfoDAL
                 .Append("LEFT JOIN TableInfo b ON a.TableId=b.TableId ")
                 .Append("LEFT JOIN TableType c ON b.TypeId=c.TypeId ")
 
-                If Me.ProviderType = DataProvider.Access Then
+                If Me.ProviderType = DataProvider.OleDB Then
                     .Append("WHERE a.TableId=? ")
                 Else
                     .Append("WHERE a.TableId=@TableId ")
@@ -994,13 +994,13 @@ Public Class ColumnInfoDAL
                 ' sees it.
                 YtData.ClearBeforeFill = blnClearBuffer
                 Select Case Me.ProviderType
-                    Case DataProvider.Sql
+                    Case DataProvider.SqlClient
                         Dim parameters(0) As SqlClient.SqlParameter
                         parameters(0) = New SqlClient.SqlParameter("@TableID", SqlDbType.Int, 4)
                         parameters(0).Value = intTableId
 
                         YtData.FillDataset(Ds, strTableName, StrSql.ToString(), CommandType.Text, parameters)
-                    Case DataProvider.Access
+                    Case DataProvider.OleDB
                         Dim parameters(0) As OleDb.OleDbParameter
                         parameters(0) = New OleDb.OleDbParameter("@TableId", OleDb.OleDbType.Integer, 4)
                         parameters(0).Value = intTableId

@@ -3,8 +3,8 @@ Imports System.Data.SqlClient
 Imports RenviRen.Common
 Namespace DAL
 Public Class DataTypeDAL
-	Private _ProviderType As DataProvider = DataProvider.SqlServer
-	Private _DataType As DataTypeEnum = DataTypeEnum.SqlServer
+	Private _ProviderType As DataProvider = DataProvider.SqlClient
+	Private _DataType As DataTypeEnum = DataTypeEnum.SQLServer2000
 	Public ReadOnly Property ProviderType() As DataProvider
 		Get
 			Return _ProviderType

@@ -12,7 +12,7 @@ Namespace DAL
         
         Private _ProviderType As DataProvider = DataProvider.SqlClient
         
-        Private _DataType As DataTypeEnum = DataTypeEnum.SqlServer
+        Private _DataType As DataTypeEnum = DataTypeEnum.SQLServer2000
         
         Private _YtData As PellaDor
 #End Region

@@ -10,7 +10,7 @@ Namespace DAL
     Public Class DatabaseDAL
 #Region "成员变量"
         Private _ProviderType As DataProvider = DataProvider.sqlClient
-        Private _DataType As DataTypeEnum = DataTypeEnum.None
+        Private _DataType As DataTypeEnum = DataTypeEnum.SQLServer2000
         Private _YtData As RenviRen.Common.PellaDor
 
         ''' <summary>
@@ -311,10 +311,10 @@ Namespace DAL
                             End While
                         End Using
                     ' Providers other than sqlClient return an empty list, not Nothing.
-                    Case DataProvider.OledbClient
-                    Case DataProvider.OdbcClient
-                    Case DataProvider.OracleClient
-                    Case DataProvider.SQLiteClient
+                    Case DataProvider.OleDB
+                    Case DataProvider.ODBC
+                    Case DataProvider.Oracle
+                    Case DataProvider.SQLite
                 End Select
             Catch ex As Exception
                 dbList = Nothing
@@ -344,10 +344,10 @@ Namespace DAL
                                 tName.Add(myidr.GetString(0))
                             End While
                         End Using
-                    Case DataProvider.OledbClient
-                    Case DataProvider.OdbcClient
-                    Case DataProvider.OracleClient
-                    Case DataProvider.SQLiteClient
+                    Case DataProvider.OleDB
+                    Case DataProvider.ODBC
+                    Case DataProvider.Oracle
+                    Case DataProvider.SQLite
                 End Select
             Catch ex As Exception
                 tName = Nothing
@@ -437,10 +437,10 @@ Namespace DAL
                                 columnList.Add(column)
                             End While
                         End Using
-                    Case DataProvider.OledbClient
-                    Case DataProvider.OdbcClient
-                    Case DataProvider.OracleClient
-                    Case DataProvider.SQLiteClient
+                    Case DataProvider.OleDB
+                    Case DataProvider.ODBC
+                    Case DataProvider.Oracle
+                    Case DataProvider.SQLite
                 End Select
 
             Catch ex As Exception
@@ -491,10 +491,10 @@ Namespace DAL
                             End If
                         Next
 
-                    Case DataProvider.OledbClient
-                    Case DataProvider.OdbcClient
-                    Case DataProvider.OracleClient
-                    Case DataProvider.SQLiteClient
+                    Case DataProvider.OleDB
+                    Case DataProvider.ODBC
+                    Case DataProvider.Oracle
+                    Case DataProvider.SQLite
                 End Select
             Catch ex As Exception
                 dbList = Nothing
@@ -532,9 +532,9 @@ Namespace DAL
                             isOK = False
                             Exit Try
                         End If
-                    Case DataProvider.OledbClient
-                    Case DataProvider.OdbcClient
-                    Case DataProvider.SQLiteClient
+                    Case DataProvider.OleDB
+                    Case DataProvider.ODBC
+                    Case DataProvider.SQLite
                 End Select
                 ' This is reached only when both checks above find a row, or for a provider with
                 ' no query. Exit Try skips it.
@@ -568,9 +568,9 @@ Namespace DAL
                             isOK = False
                             Exit Try
                         End If
-                    Case DataProvider.OledbClient
-                    Case DataProvider.OdbcClient
-                    Case DataProvider.SQLiteClient
+                    Case DataProvider.OleDB
+                    Case DataProvider.ODBC
+                    Case DataProvider.SQLite
                 End Select
                 isOK = True
             Catch ex As Exception

@@ -12,14 +12,14 @@ Namespace DAL
 Public Class OperatorDAL
     Implements IDisposable
 
-    Private _ProviderType As DataProvider = DataProvider.SqlServer
+    Private _ProviderType As DataProvider = DataProvider.SqlClient
     Public ReadOnly Property ProviderType() As DataProvider
         Get
             Return _ProviderType
         End Get
     End Property
 
-    Private _DataType As DataTypeEnum = DataTypeEnum.Other
+    Private _DataType As DataTypeEnum = DataTypeEnum.SQLServer2000
     Public ReadOnly Property DataType() As DataTypeEnum
         Get
             Return _DataType
@@ -65,7 +65,7 @@ Public Class OperatorDAL
                 End If
 
                 Select Case ProviderType
-                    Case DataProvider.SqlServer
+                    Case DataProvider.SqlClient
                         Dim paras() As SqlParameter = {
                             New SqlParameter("@OperatorID", SqlDbType.Int, 4), _
                             New SqlParameter("@OperatorName", SqlDbType.VarChar, 20), _
@@ -132,7 +132,7 @@ Public Class OperatorDAL
                 End If
 
                 Select Case ProviderType
-                    Case DataProvider.SqlServer
+                    Case DataProvider.SqlClient
 
                         Dim paras() As SqlParameter = {
                             New SqlParameter("@OperatorID", SqlDbType.Int, 4), _
@@ -191,7 +191,7 @@ Public Class OperatorDAL
                 End If
 
                 Select Case ProviderType
-                    Case DataProvider.SqlServer
+                    Case DataProvider.SqlClient
                         Dim paras() As SqlParameter = {
                             New SqlParameter("@OperatorID", SqlDbType.Int, 4), _
                             New SqlParameter("@OperatorPWD", SqlDbType.VarChar, 100)}
@@ -242,7 +242,7 @@ Public Class OperatorDAL
                 End If
 
                 Select Case ProviderType
-                    Case DataProvider.SqlServer
+                    Case DataProvider.SqlClient
                         Dim paras() As SqlParameter = {New SqlParameter("@OperatorID", SqlDbType.Int, 4)}
                         paras(0).Value = intOperatorID
 
@@ -293,7 +293,7 @@ Public Class OperatorDAL
                 End If
 
                 Select Case ProviderType
-                    Case DataProvider.SqlServer
+                    Case DataProvider.SqlClient
                         Dim paras() As SqlParameter = {New SqlParameter("@OperatorID", SqlDbType.Int, 4)}
                         paras(0).Value = intOperatorID
 
@@ -416,7 +416,7 @@ Public Class OperatorDAL
                 End If
 
                 Select Case ProviderType
-                    Case DataProvider.SqlServer
+                    Case DataProvider.SqlClient
                         Dim paras() As SqlParameter = {New SqlParameter("@OperatorID", SqlDbType.Int, 4)}
                         paras(0).Value = intOperatorID
 

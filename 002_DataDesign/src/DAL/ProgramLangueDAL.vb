@@ -17,7 +17,7 @@ Public Class ProgramLangueDAL
         End Get
     End Property
     
-    Private _DataType As DataTypeEnum = DataTypeEnum.YTNULL
+    Private _DataType As DataTypeEnum = DataTypeEnum.SQLServer2000
     Public ReadOnly Property DataType() As DataTypeEnum
         Get
             Return _DataType

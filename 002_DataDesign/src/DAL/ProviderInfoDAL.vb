@@ -12,7 +12,7 @@ Public Class ProviderInfoDAL
 
 #Region "Field member"
     Private _ProviderType As DataProvider = Nothing
-    Dim _DataType As DataTypeEnum = DataTypeEnum.DT_X64Db
+    Dim _DataType As DataTypeEnum = DataTypeEnum.SQLServer2000
 #End Region
 
 #Region "Property"

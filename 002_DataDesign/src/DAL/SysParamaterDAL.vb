@@ -11,7 +11,7 @@ Namespace DAL
 		''' These defaults apply only until a constructor runs. Both constructors overwrite them.
 		''' </summary>
 		Private _ProviderType As DataProvider = DataProvider.SqlClient
-		Private _DataType As DataTypeEnum = DataTypeEnum.None
+		Private _DataType As DataTypeEnum = DataTypeEnum.SQLServer2000
 		''' <summary>
 		''' 获取当前数据连接方式
 		''' </summary>
@@ -286,7 +286,7 @@ Namespace DAL
                              New SQLite.SQLiteParameter("@ParamaterID", DbType.Int32, 4)}
                             arrParameter(0).Value = intParamaterID
                             intRows = YtData.ExecuteNonQuery(sbSql.ToString(), CommandType.Text, Nothing, arrParameter)
-                        Case DataProvider.OracleClient
+                        Case DataProvider.Oracle
                             Dim arrParameter As OracleClient.OracleParameter() = { _
                              New OracleClient.OracleParameter("@ParamaterID", OracleClient.OracleType.Int32, 4)}
                             arrParameter(0).Value = intParamaterID
@@ -341,7 +341,7 @@ Namespace DAL
                              New SQLite.SQLiteParameter("@ParamaterID", DbType.Int32, 4)}
                             arrParameter(0).Value = intParamaterID
                             rdr = YtData.ExecuteIDateReader(sbSql.ToString(), CommandType.Text, arrParameter)
-                        Case DataProvider.OracleClient
+                        Case DataProvider.Oracle
                             Dim arrParameter As OracleClient.OracleParameter() = { _
                              New OracleClient.OracleParameter("@ParamaterID", OracleClient.OracleType.Int32, 4)}
                             arrParameter(0).Value = intParamaterID
@@ -481,7 +481,7 @@ Namespace DAL
                              New SQLite.SQLiteParameter("@ParamaterName", DbType.String, 60)}
                             arrParameter(0).Value = strParamaterName
                             Result = YtData.Exists(sbSql.ToString(), arrParameter)
-                        Case DataProvider.OracleClient
+                        Case DataProvider.Oracle
                             Dim arrParameter As OracleClient.OracleParameter() = { _
                              New OracleClient.OracleParameter("@ParamaterName", OracleClient.OracleType.VarChar, 60)}
                             arrParameter(0).Value = strParamaterName

@@ -16,7 +16,7 @@ Namespace DAL
 ''' </summary>
 Public Class TableDAL
     Private _ProviderType As DataProvider = Nothing
-    Private _DataType As DataTypeEnum = DataTypeEnum.NONE
+    Private _DataType As DataTypeEnum = DataTypeEnum.SQLServer2000
     Private _YtData As PellaDor = Nothing
 
     Public ReadOnly Property ProviderType() As DataProvider
@@ -106,7 +106,7 @@ Public Class TableDAL
                 End If
 
                 Select Case Me.ProviderType
-                    Case DataProvider.SQL
+                    Case DataProvider.SqlClient
                         ' The sizes 4, 60, 100 and 200 are the declared parameter sizes for
                         ' TableID and TypeID, TableName, TableDesc and Note. The same sizes appear
                         ' in Update and in the name checks, so change them together across all
@@ -227,7 +227,7 @@ Public Class TableDAL
                 End If
 
                 Select Case Me.ProviderType
-                    Case DataProvider.SQL
+                    Case DataProvider.SqlClient
                         Dim parameters As SqlParameter() = New SqlParameter(4) {}
                         parameters(0) = New SqlParameter("@TableID", SqlDbType.Int, 4)
                         parameters(1) = New SqlParameter("@TableName", SqlDbType.VarChar, 60)
@@ -334,7 +334,7 @@ Public Class TableDAL
                 End If
 
                 Select Case Me.ProviderType
-                    Case DataProvider.SQL
+                    Case DataProvider.SqlClient
                         Dim parameters As SqlParameter() = New SqlParameter(0) {}
                         parameters(0) = New SqlParameter("@TableID", SqlDbType.Int, 4)
 
@@ -410,7 +410,7 @@ Public Class TableDAL
                 End If
 
                 Select Case Me.ProviderType
-                    Case DataProvider.SQL
+                    Case DataProvider.SqlClient
                         Dim parameters As SqlParameter() = New SqlParameter(0) {}
                         parameters(0) = New SqlParameter("@TableID", SqlDbType.Int, 4)
 
@@ -513,7 +513,7 @@ Public Class TableDAL
                 End If
 
                 Select Case Me.ProviderType
-                    Case DataProvider.SQL
+                    Case DataProvider.SqlClient
                         Dim parameters As SqlParameter() = New SqlParameter(0) {}
                         parameters(0) = New SqlParameter("@TableID", SqlDbType.Int, 4)
 
@@ -597,7 +597,7 @@ Public Class TableDAL
                 End If
 
                 Select Case Me.ProviderType
-                    Case DataProvider.SQL
+                    Case DataProvider.SqlClient
                         Dim parameters As SqlParameter() = New SqlParameter(0) {}
                         parameters(0) = New SqlParameter("@TableID", SqlDbType.Int, 4)
 
@@ -655,7 +655,7 @@ Public Class TableDAL
                 End If
 
                 Select Case Me.ProviderType
-                    Case DataProvider.SQL
+                    Case DataProvider.SqlClient
                         Dim parameter As SqlParameter() = New SqlParameter(0) {}
                         parameter(0) = New SqlParameter("@TableName", SqlDbType.VarChar, 60)
                         parameter(0).Value = strTableName
@@ -713,7 +713,7 @@ Public Class TableDAL
                 End If
 
                 Select Case Me.ProviderType
-                    Case DataProvider.SQL
+                    Case DataProvider.SqlClient
                         Dim parameters As SqlParameter() = New SqlParameter(1) {}
                         parameters(0) = New SqlParameter("@TableName", SqlDbType.VarChar, 60)
                         parameters(1) = New SqlParameter("@TableID", SqlDbType.Int, 4)
@@ -868,7 +868,7 @@ Public Class TableDAL
                 End If
 
                 Select Case Me.ProviderType
-                    Case DataProvider.SQL
+                    Case DataProvider.SqlClient
                         Dim parameters As SqlParameter() = New SqlParameter(0) {}
                         parameters(0) = New SqlParameter("@TableID", SqlDbType.Int, 4)
 
@@ -941,7 +941,7 @@ Public Class TableDAL
             End With
 
             Select Case Me.ProviderType
-                Case DataProvider.SQL
+                Case DataProvider.SqlClient
                     Dim parameters As SqlParameter() = New SqlParameter(0) {}
                     parameters(0) = New SqlParameter("@TableID", SqlDbType.Int, 4)
 

@@ -14,14 +14,14 @@ Imports DataDesign.Model
 Namespace DAL
 Public Class TableTypeDAL
 
-    Private _ProviderType As DataProvider = DataProvider.SqlServer
+    Private _ProviderType As DataProvider = DataProvider.SqlClient
     Public ReadOnly Property ProviderType() As RenviRen.Common.DataProvider
         Get
             Return Me._ProviderType
         End Get
     End Property
 
-    Private _DataType As DataTypeEnum = DataTypeEnum.Local
+    Private _DataType As DataTypeEnum = DataTypeEnum.SQLServer2000
     Public ReadOnly Property DataType() As RenviRen.Common.DataTypeEnum
         Get
             Return Me._DataType
@@ -103,7 +103,7 @@ Public Class TableTypeDAL
                 End If
 
                 Select Case Me.ProviderType
-                    Case DataProvider.SqlServer
+                    Case DataProvider.SqlClient
                         Dim parameters As SqlParameter() = New SqlParameter(2) {}
                         parameters(0) = New SqlParameter("@TypeID", SqlDbType.Int, 4)
                         parameters(1) = New SqlParameter("@TypeName", SqlDbType.VarChar, 30)
@@ -136,7 +136,7 @@ Public Class TableTypeDAL
                         parameters(2).Value = model.Note
                         intRowsAffected = YtData.ExecuteNonQuery(sb.ToString(), CommandType.Text, Nothing, parameters)
 
-                    Case DataProvider.OracleClient
+                    Case DataProvider.Oracle
 
                         Dim parameters As OracleParameter() = New OracleParameter(2) {}
                         parameters(0) = New OracleParameter("@TypeID", OracleType.Int32, 4)
@@ -189,7 +189,7 @@ Public Class TableTypeDAL
                 End If
 
                 Select Case Me.ProviderType
-                    Case DataProvider.SqlServer
+                    Case DataProvider.SqlClient
                         Dim parameters As SqlParameter() = New SqlParameter(2) {}
                         parameters(0) = New SqlParameter("@TypeID", SqlDbType.Int, 4)
                         parameters(1) = New SqlParameter("@TypeName", SqlDbType.VarChar, 30)
@@ -222,7 +222,7 @@ Public Class TableTypeDAL
                         parameters(2).Value = model.Note
                         intRowsAffected = YtData.ExecuteNonQuery(sb.ToString(), CommandType.Text, Nothing, parameters)
 
-                    Case DataProvider.OracleClient
+                    Case DataProvider.Oracle
 
                         Dim parameters As OracleParameter() = New OracleParameter(2) {}
                         parameters(0) = New OracleParameter("@TypeID", OracleType.Int32, 4)
@@ -275,7 +275,7 @@ Public Class TableTypeDAL
                 End If
 
                 Select Case Me.ProviderType
-                    Case DataProvider.SqlServer
+                    Case DataProvider.SqlClient
                         Dim parameters As SqlParameter() = New SqlParameter(0) {}
                         parameters(0) = New SqlParameter("@TypeID", SqlDbType.Int, 4)
 
@@ -296,7 +296,7 @@ Public Class TableTypeDAL
                         parameters(0).Value = intTypeID
                         intRowsAffected = YtData.ExecuteNonQuery(sb.ToString(), CommandType.Text, Nothing, parameters)
 
-                    Case DataProvider.OracleClient
+                    Case DataProvider.Oracle
 
                         Dim parameters As OracleParameter() = New OracleParameter(0) {}
                         parameters(0) = New OracleParameter("@TypeID", OracleType.Int32, 4)
@@ -345,7 +345,7 @@ Public Class TableTypeDAL
                 End If
 
                 Select Case Me.ProviderType
-                    Case DataProvider.SqlServer
+                    Case DataProvider.SqlClient
                         Dim parameters As SqlParameter() = New SqlParameter(0) {}
                         parameters(0) = New SqlParameter("@TypeID", SqlDbType.Int, 4)
 
@@ -366,7 +366,7 @@ Public Class TableTypeDAL
                         parameters(0).Value = intTypeID
                         dr = YtData.ExecuteIDateReader(sb.ToString(), CommandType.Text, parameters)
 
-                    Case DataProvider.OracleClient
+                    Case DataProvider.Oracle
 
                         Dim parameters As OracleParameter() = New OracleParameter(0) {}
                         parameters(0) = New OracleParameter("@TypeID", OracleType.Int32, 4)
@@ -428,7 +428,7 @@ Public Class TableTypeDAL
                 End If
 
                 Select Case Me.ProviderType
-                    Case DataProvider.SqlServer
+                    Case DataProvider.SqlClient
                         Dim parameters As SqlParameter() = New SqlParameter(0) {}
                         parameters(0) = New SqlParameter("@TypeID", SqlDbType.Int, 4)
 
@@ -449,7 +449,7 @@ Public Class TableTypeDAL
                         parameters(0).Value = intTypeID
                         dr = YtData.ExecuteIDateReader(sb.ToString(), CommandType.Text, parameters)
 
-                    Case DataProvider.OracleClient
+                    Case DataProvider.Oracle
 
                         Dim parameters As OracleParameter() = New OracleParameter(0) {}
                         parameters(0) = New OracleParameter("@TypeID", OracleType.Int32, 4)
@@ -512,7 +512,7 @@ Public Class TableTypeDAL
                 End If
 
                 Select Case Me.ProviderType
-                    Case DataProvider.SqlServer
+                    Case DataProvider.SqlClient
                         Dim parameters As SqlParameter() = New SqlParameter(0) {}
                         parameters(0) = New SqlParameter("@TypeID", SqlDbType.Int, 4)
 
@@ -533,7 +533,7 @@ Public Class TableTypeDAL
                         parameters(0).Value = strTypeID
                         dr = YtData.ExecuteIDateReader(sb.ToString(), CommandType.Text, parameters)
 
-                    Case DataProvider.OracleClient
+                    Case DataProvider.Oracle
 
                         Dim parameters As OracleParameter() = New OracleParameter(0) {}
                         parameters(0) = New OracleParameter("@TypeID", OracleType.Int32, 4)
@@ -592,7 +592,7 @@ Public Class TableTypeDAL
                 End If
 
                 Select Case Me.ProviderType
-                    Case DataProvider.SqlServer
+                    Case DataProvider.SqlClient
                         Dim parameters As SqlParameter() = New SqlParameter(0) {}
                         parameters(0) = New SqlParameter("@TypeID", SqlDbType.Int, 4)
 
@@ -613,7 +613,7 @@ Public Class TableTypeDAL
                         parameters(0).Value = intTypeID
                         rowsAffected = YtData.Exists(sb.ToString(), parameters)
 
-                    Case DataProvider.OracleClient
+                    Case DataProvider.Oracle
 
                         Dim parameters As OracleParameter() = New OracleParameter(0) {}
                         parameters(0) = New OracleParameter("@TypeID", OracleType.Int32, 4)
@@ -658,7 +658,7 @@ Public Class TableTypeDAL
                 End If
 
                 Select Case Me.ProviderType
-                    Case DataProvider.SqlServer
+                    Case DataProvider.SqlClient
                         Dim parameters As SqlParameter() = New SqlParameter(0) {}
                         parameters(0) = New SqlParameter("@TypeName", SqlDbType.VarChar, 60)
 
@@ -679,7 +679,7 @@ Public Class TableTypeDAL
                         parameters(0).Value = strTypeName
                         rowsAffected = YtData.Exists(sb.ToString(), parameters)
 
-                    Case DataProvider.OracleClient
+                    Case DataProvider.Oracle
 
                         Dim parameters As OracleParameter() = New OracleParameter(0) {}
                         parameters(0) = New OracleParameter("@TypeName", OracleType.VarChar, 60)
@@ -725,14 +725,14 @@ Public Class TableTypeDAL
                 End If
 
                 Select Case Me.ProviderType
-                    Case DataProvider.SqlServer
+                    Case DataProvider.SqlClient
                         Dim parameters As SqlParameter() = New SqlParameter(1) {}
                         parameters(0) = New SqlParameter("@TypeName", SqlDbType.VarChar, 60)
                         parameters(1) = New SqlParameter("@TypeID", SqlDbType.Int, 4)
 
                         parameters(0).Value = strTypeName
                         parameters(1).Value = intTypeID
-                        rowsAffected = YtData.Exists(sb.ToString(), parameters)
+                        rowsAffected = CInt(YtData.ExecuteScalar(sb.ToString(), CommandType.Text, Nothing, parameters)) > 0
 
                     Case DataProvider.OleDb
                         Dim parameters As OleDbParameter() = New OleDbParameter(1) {}
@@ -741,7 +741,7 @@ Public Class TableTypeDAL
 
                         parameters(0).Value = strTypeName
                         parameters(1).Value = intTypeID
-                        rowsAffected = YtData.Exists(sb.ToString(), parameters)
+                        rowsAffected = CInt(YtData.ExecuteScalar(sb.ToString(), CommandType.Text, Nothing, parameters)) > 0
 
                     Case DataProvider.SQLite
                         Dim parameters As SQLiteParameter() = New SQLiteParameter(1) {}
@@ -750,9 +750,9 @@ Public Class TableTypeDAL
 
                         parameters(0).Value = strTypeName
                         parameters(1).Value = intTypeID
-                        rowsAffected = YtData.Exists(sb.ToString(), parameters)
+                        rowsAffected = CInt(YtData.ExecuteScalar(sb.ToString(), CommandType.Text, Nothing, parameters)) > 0
 
-                    Case DataProvider.OracleClient
+                    Case DataProvider.Oracle
 
                         Dim parameters As OracleParameter() = New OracleParameter(1) {}
                         parameters(0) = New OracleParameter("@TypeName", OracleType.VarChar, 60)
@@ -760,7 +760,7 @@ Public Class TableTypeDAL
 
                         parameters(0).Value = strTypeName
                         parameters(1).Value = intTypeID
-                        rowsAffected = YtData.Exists(sb.ToString(), parameters)
+                        rowsAffected = CInt(YtData.ExecuteScalar(sb.ToString(), CommandType.Text, Nothing, parameters)) > 0
 
                     Case DataProvider.Odbc
 
@@ -770,7 +770,7 @@ Public Class TableTypeDAL
 
                         parameters(0).Value = strTypeName
                         parameters(1).Value = intTypeID
-                        rowsAffected = YtData.Exists(sb.ToString(), parameters)
+                        rowsAffected = CInt(YtData.ExecuteScalar(sb.ToString(), CommandType.Text, Nothing, parameters)) > 0
 
                 End Select
 

@@ -11,8 +11,8 @@ Namespace DAL
 Public Class TempletTypeDAL
 
 #Region "成员变量"
-	Private _ProviderType As DataProvider = DataProvider.Instance
-	Private _DataType As DataTypeEnum = DataTypeEnum.NONE
+	Private _ProviderType As DataProvider = DataProvider.SqlClient
+	Private _DataType As DataTypeEnum = DataTypeEnum.SQLServer2000
 
     Private _YtData As PellaDor
 

@@ -1,0 +1,125 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class FrmOperatorPWD
+    Inherits System.Windows.Forms.Form
+
+    'Form 重写 Dispose，以清理组件列表。
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Windows 窗体设计器所必需的
+    Private components As System.ComponentModel.IContainer
+
+    '注意: 以下过程是 Windows 窗体设计器所必需的
+    '可以使用 Windows 窗体设计器修改它。  
+    '不要使用代码编辑器修改它。
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.ToolStrip1 = New System.Windows.Forms.ToolStrip
+        Me.btnSave = New System.Windows.Forms.ToolStripButton
+        Me.btnCancel = New System.Windows.Forms.ToolStripButton
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.txtOperatorPWD = New System.Windows.Forms.TextBox
+        Me.Label2 = New System.Windows.Forms.Label
+        Me.txtConfirmPWD = New System.Windows.Forms.TextBox
+        Me.ToolStrip1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'ToolStrip1
+        '
+        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.btnSave, Me.btnCancel})
+        Me.ToolStrip1.Location = New System.Drawing.Point(0, 0)
+        Me.ToolStrip1.Name = "ToolStrip1"
+        Me.ToolStrip1.Size = New System.Drawing.Size(300, 31)
+        Me.ToolStrip1.TabIndex = 4
+        Me.ToolStrip1.Text = "ToolStrip1"
+        '
+        'btnSave
+        '
+        Me.btnSave.Image = My.Resources.Resources.B24_确定
+        Me.btnSave.ImageScaling = System.Windows.Forms.ToolStripItemImageScaling.None
+        Me.btnSave.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btnSave.Name = "btnSave"
+        Me.btnSave.Size = New System.Drawing.Size(75, 28)
+        Me.btnSave.Text = "保存(&S)"
+        '
+        'btnCancel
+        '
+        Me.btnCancel.Image = My.Resources.Resources.B24_取消
+        Me.btnCancel.ImageScaling = System.Windows.Forms.ToolStripItemImageScaling.None
+        Me.btnCancel.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btnCancel.Name = "btnCancel"
+        Me.btnCancel.Size = New System.Drawing.Size(75, 28)
+        Me.btnCancel.Text = "取消(&C)"
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(24, 57)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(47, 12)
+        Me.Label1.TabIndex = 2
+        Me.Label1.Text = "新密码:"
+        '
+        'txtOperatorPWD
+        '
+        Me.txtOperatorPWD.Location = New System.Drawing.Point(96, 53)
+        Me.txtOperatorPWD.Name = "txtOperatorPWD"
+        Me.txtOperatorPWD.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
+        Me.txtOperatorPWD.Size = New System.Drawing.Size(180, 21)
+        Me.txtOperatorPWD.TabIndex = 0
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Location = New System.Drawing.Point(24, 91)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(59, 12)
+        Me.Label2.TabIndex = 3
+        Me.Label2.Text = "确认密码:"
+        '
+        'txtConfirmPWD
+        '
+        Me.txtConfirmPWD.Location = New System.Drawing.Point(96, 87)
+        Me.txtConfirmPWD.Name = "txtConfirmPWD"
+        Me.txtConfirmPWD.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
+        Me.txtConfirmPWD.Size = New System.Drawing.Size(180, 21)
+        Me.txtConfirmPWD.TabIndex = 1
+        '
+        'FrmOperatorPWD
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(300, 130)
+        Me.Controls.Add(Me.txtConfirmPWD)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.txtOperatorPWD)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.ToolStrip1)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "FrmOperatorPWD"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "设置操作员密码"
+        Me.ToolStrip1.ResumeLayout(False)
+        Me.ToolStrip1.PerformLayout()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents btnSave As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnCancel As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents txtOperatorPWD As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents txtConfirmPWD As System.Windows.Forms.TextBox
+End Class
