@@ -39,24 +39,24 @@ Public Class BuildCommand
                         End If
 
                         '数据类型
-                        If String.Compare(.DataType.Trim(), "varchar") = 0 _
-                            OrElse String.Compare(.DataType.Trim(), "char") = 0 _
-                            OrElse String.Compare(.DataType.Trim(), "numeric") = 0 _
-                            OrElse String.Compare(.DataType.Trim(), "decimal") = 0 _
-                            OrElse String.Compare(.DataType.Trim(), "nchar") = 0 _
-                            OrElse String.Compare(.DataType.Trim(), "nvarchar") = 0 _
-                            OrElse String.Compare(.DataType.Trim(), "ntext") = 0 Then '' 需要加长度
+                        If String.Compare(.DataTypeName.Trim(), "varchar") = 0 _
+                            OrElse String.Compare(.DataTypeName.Trim(), "char") = 0 _
+                            OrElse String.Compare(.DataTypeName.Trim(), "numeric") = 0 _
+                            OrElse String.Compare(.DataTypeName.Trim(), "decimal") = 0 _
+                            OrElse String.Compare(.DataTypeName.Trim(), "nchar") = 0 _
+                            OrElse String.Compare(.DataTypeName.Trim(), "nvarchar") = 0 _
+                            OrElse String.Compare(.DataTypeName.Trim(), "ntext") = 0 Then '' 需要加长度
                             ' Only the listed types get a size. The match is exact and
                             ' case-sensitive after trimming, so "VARCHAR" gets none. With
                             ' DataDecLen above 0 the scale follows: decimal with length 18 and 2
                             ' decimals gives " decimal(18,2) ".
                             If .DataDecLen > 0 Then '有小数的，则加小数位长度
-                                sbSQL.Append(" " & .DataType & "(" & CStr(.DataLen) & "," & .DataDecLen.ToString & ") ")
+                                sbSQL.Append(" " & .DataTypeName & "(" & CStr(.DataLen) & "," & .DataDecLen.ToString & ") ")
                             Else
-                                sbSQL.Append(" " & .DataType & "(" & CStr(.DataLen) & ") ")
+                                sbSQL.Append(" " & .DataTypeName & "(" & CStr(.DataLen) & ") ")
                             End If
                         Else
-                            sbSQL.Append(" " & .DataType)
+                            sbSQL.Append(" " & .DataTypeName)
                         End If
 
                         '缺省值

@@ -51,7 +51,7 @@ Partial Public Class FrmDataDesign
                     If .IsChange Then
                         ' The list is reloaded from the database first, and DataTypeListInit runs
                         ' after it. This same pair runs after each change to the type list.
-                        My.Application.DataTypeListRefresh("DataTypeList", MainDs, True)
+                        My.Application.DataTypeListRefresh("DataTypeList", FormDs, True)
                         My.Application.DataTypeListInit()
                     End If
                 End With
@@ -73,7 +73,7 @@ Partial Public Class FrmDataDesign
                     .RecordId = intRecordId
                     .ShowDialog()
                     If .IsChange Then
-                        My.Application.DataTypeListRefresh("DataTypeList", MainDs, True)
+                        My.Application.DataTypeListRefresh("DataTypeList", FormDs, True)
                         My.Application.DataTypeListInit()
                     End If
                 End With
@@ -93,9 +93,9 @@ Partial Public Class FrmDataDesign
                 ' Only the DataTypeList row is deleted here. No usage check is made, unlike
                 ' DeleteDataType.
                 If DataTypeListDAL.Delete(intRecordId) Then
-                    Dim row As DataRow = MainDs.Tables("DataTypeList").Rows.Find(intRecordId)
+                    Dim row As DataRow = FormDs.Tables("DataTypeList").Rows.Find(intRecordId)
                     If Not (row Is Nothing) Then
-                        MainDs.Tables("DataTypeList").Rows.Remove(row)
+                        FormDs.Tables("DataTypeList").Rows.Remove(row)
                         row = Nothing
                         ' DataTypeListInit runs only when the row was also found in the local
                         ' table.

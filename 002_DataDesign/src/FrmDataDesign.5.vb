@@ -361,6 +361,10 @@ Partial Public Class FrmDataDesign
     DeleteTempletType()
   End Sub
 
+  Private Sub tsmiRefreshTempletType_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiRefreshTempletType.Click
+    LoadTemplet(True)
+  End Sub
+
   Private Sub ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem1.Click
     NewTemplet()
   End Sub

@@ -1804,14 +1804,14 @@ Partial Class FrmDataDesign
         '
         Me.ExistsEachIdentityToolStripMenuItem1.Name = "ExistsEachIdentityToolStripMenuItem1"
         Me.ExistsEachIdentityToolStripMenuItem1.Size = New System.Drawing.Size(268, 22)
-        Me.ExistsEachIdentityToolStripMenuItem1.Tag = "[/ExistsEachIdentity]"
+        Me.ExistsEachIdentityToolStripMenuItem1.Tag = "[/ExistsIdentity]"
         Me.ExistsEachIdentityToolStripMenuItem1.Text = "[/ExistsIdentity]结束"
         '
         'ExistsEachIdentityExistsEachIdentityToolStripMenuItem
         '
         Me.ExistsEachIdentityExistsEachIdentityToolStripMenuItem.Name = "ExistsEachIdentityExistsEachIdentityToolStripMenuItem"
         Me.ExistsEachIdentityExistsEachIdentityToolStripMenuItem.Size = New System.Drawing.Size(268, 22)
-        Me.ExistsEachIdentityExistsEachIdentityToolStripMenuItem.Tag = "[ExistsEachIdentity][/ExistsEachIdentity]"
+        Me.ExistsEachIdentityExistsEachIdentityToolStripMenuItem.Tag = "[ExistsIdentity][/ExistsIdentity]"
         Me.ExistsEachIdentityExistsEachIdentityToolStripMenuItem.Text = "[ExistsIdentity][/ExistsIdentity]"
         '
         'ToolStripSeparator8

@@ -25,7 +25,7 @@ Partial Public Class FrmDataDesign
     ''' MainDs to FormDs, or the other way round, throws an ArgumentException. Copy the table
     ''' instead of moving it.
     ''' </summary>
-    Private MainDs As DataSet
+    Private MainDs As DataSet = My.Application.MainDS
     ''' <summary>
     ''' A DataView's Filter and Sort change only what the view shows. Its rows are the rows of the
     ''' underlying table, so editing through the view changes the table.
@@ -46,7 +46,7 @@ Partial Public Class FrmDataDesign
     ''' they don't bind to the field.
     ''' </summary>
     Private DataDal As DatabaseDAL
-    Private FormDs As DataSet
+    Private FormDs As New DataSet
 
     ''' <summary>
     ''' This is Nothing until a template is loaded, so handlers that save or delete the current

@@ -213,6 +213,7 @@ Public Class FrmGetTableList
                                 MsgBox("创建表:" & strTableName & "，获取新表Id失败.", MsgBoxStyle.Exclamation, "出错了")
                                 Exit Function
                             Else
+                                SetDataTypeId(col)
                                 .ColumnId = columnid
                                 .TableId = intTableId
                                 If Not ColumnDal.Insert(col) Then
@@ -258,6 +259,7 @@ Public Class FrmGetTableList
                                     MsgBox("获取新表Id失败.", MsgBoxStyle.Exclamation, "出错了")
                                     Exit Function
                                 Else
+                                    SetDataTypeId(col)
                                     .ColumnId = columnid
                                     .TableId = intTableId
 
@@ -278,6 +280,15 @@ Public Class FrmGetTableList
         Return blnResult
     End Function
 
+    ''' <summary>
+    ''' GetColumnList gives the external column's type name; the design tables keep the RecordId of
+    ''' the project's DataType of that name.
+    ''' </summary>
+    Private Sub SetDataTypeId(ByVal col As ColumnInfo)
+        Dim rows() As DataRow = My.Application.MainDS.Tables("DataType").Select("TypeName='" & col.DataType.Replace("'", "''") & "'")
+        If rows.Length > 0 Then col.DataType = rows(0)("RecordId").ToString
+    End Sub
+
     Private Sub SelectOrClear(ByVal blnSelect As Boolean)
         If SelectMode = 0 Then
             ' In mode 1 the grid rows are bound to ColumnList, so these writes reach each item's
@@ -296,6 +307,10 @@ Public Class FrmGetTableList
 
     Private Sub btnLink_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLink.Click
         LinkDatabase()
+    End Sub
+
+    Private Sub btnRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRefresh.Click
+        If DataDal IsNot Nothing Then LoadDatabase()
     End Sub
 
     Private Sub FrmGetTableList_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

@@ -137,6 +137,7 @@ Public Class FrmOperatorEdit
                 '设置主键和标记
                 If IsNew Then
                     .IsNew = True
+                    .OperatorId = New RenviRen.Common.IDClass("OperatorId", 5, My.Settings.SqlConnectString, My.Settings.DataType, My.Settings.ProvidType).GetMaxID()
                     ' The password is written only when inserting. Updates leave it unset here
                     ' because existing operators change it through FrmOperatorPWD.
                     .OperatorPWD = txtOperatorPWD.Text

@@ -412,6 +412,7 @@ Namespace DAL
 					.Append("FROM SysParamaters ")
                     ' This loads the whole table with no filter or ordering into the named table
                     ' of Ds.
+                    YtData.ClearBeforeFill = blnClearBuffer
                     YtData.FillDataset(Ds, strTableName, sbSql.ToString())
 
 				End With
@@ -440,6 +441,7 @@ Namespace DAL
 						.Append("WHERE ")
 						.Append(strWhere)
 					End If
+                    YtData.ClearBeforeFill = blnClearBuffer
                     YtData.FillDataset(Ds, strTableName, sbSql.ToString())
 
 				End With

@@ -121,6 +121,7 @@ Partial Class MyApplication
                 Me.DataTypeListRefresh("DataTypeList", Me.MainDS, 0)
             End If
             If Me.DataTypeList IsNot Nothing Then Me.DataTypeList.Clear()
+            If Me.ProviderTypeList IsNot Nothing Then Me.ProviderTypeList.Clear()
             For Each row As DataRow In MainDS.Tables("DataTypeList").Rows
                 With row
                     intId = .Item("DataTypeId")
