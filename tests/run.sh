@@ -12,8 +12,10 @@ Xvfb :97 -screen 0 1280x1024x24 > /dev/null 2>&1 &
 XVFB=$!
 export DISPLAY=:97
 for i in $(seq 50); do (echo > /dev/tcp/127.0.0.1/$SQL_PORT) 2> /dev/null && break; sleep 0.2; done
-mono "${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" \
-  tests/DataDesign.Tests/bin/Debug/net48/DataDesign.Tests.dll -noshadow -xml "$WORK/result.xml"
+# The runner goes beside the programs, so that My.Application.Info.DirectoryPath is their folder.
+BIN=tests/DataDesign.Tests/bin/Debug/net48
+cp "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net48/* "$BIN"/
+(cd "$BIN" && mono xunit.console.exe DataDesign.Tests.dll -noshadow -xml "$WORK/result.xml")
 kill $SERVER $XVFB 2> /dev/null
 total=$(grep -o 'total="[0-9]*"' "$WORK/result.xml" | head -1 | tr -dc 0-9)
 failed=$(grep -o 'failed="[0-9]*"' "$WORK/result.xml" | head -1 | tr -dc 0-9)

@@ -69,7 +69,7 @@ Namespace Kevin.SyntaxTextBox
 
         ''' <summary>按配置文件中的关键字为全文着色</summary>
         Private Sub Colorize()
-            If _Painting OrElse Not IsHandleCreated AndAlso TextLength = 0 Then Exit Sub
+            If _Painting OrElse TextLength = 0 Then Exit Sub
             _Painting = True
             Dim intStart As Integer = SelectionStart, intLength As Integer = SelectionLength
             Try
