@@ -1,6 +1,7 @@
 #!/usr/bin/env bash
 # Builds every part and runs every test under Mono; the last line reads "N passed, N failed".
-# The tests reach the SQL Server stand-in through SQL_PORT and SQL_PWD, and open forms on Xvfb.
+# The tests reach the SQL Server stand-in through SQL_PORT and SQL_PWD, and open forms on Xvfb
+# (display XVFB_DISPLAY).
 set -u
 cd "$(dirname "$0")/.."
 export MONO_IOMAP=all SQL_PORT=${SQL_PORT:-14333} SQL_PWD=${SQL_PWD:-Test_Pwd1}
@@ -8,9 +9,9 @@ dotnet build DataDesign.slnx -nologo -v q -clp:ErrorsOnly || { echo "0 passed, 1
 WORK=$(mktemp -d)
 mono stubs/SqlServer/bin/Debug/net48/SqlServer.exe "$SQL_PORT" "$WORK/data" sa "$SQL_PWD" 002_DataDesign/src/DataDesign.sql > "$WORK/server.log" 2>&1 &
 SERVER=$!
-Xvfb :97 -screen 0 1280x1024x24 > /dev/null 2>&1 &
+Xvfb :${XVFB_DISPLAY:-97} -screen 0 1280x1024x24 > /dev/null 2>&1 &
 XVFB=$!
-export DISPLAY=:97
+export DISPLAY=:${XVFB_DISPLAY:-97}
 for i in $(seq 50); do (echo > /dev/tcp/127.0.0.1/$SQL_PORT) 2> /dev/null && break; sleep 0.2; done
 # The runner goes beside the programs, so that My.Application.Info.DirectoryPath is their folder.
 BIN=tests/DataDesign.Tests/bin/Debug/net48
