@@ -21,6 +21,9 @@ Public Class SqlData
     Public ReadOnly Property ConnectionString() As String
         Get
             ' The ExecuteSqlTran overloads that build their own connection depend on this string.
+            ' Once opened, a connection without Persist Security Info forgets its password, so the
+            ' string given to the constructor is kept.
+            If _ConnectionString IsNot Nothing Then Return _ConnectionString
             If Not Connection Is Nothing Then
                 Return Me.Connection.ConnectionString
             End If
@@ -54,7 +57,10 @@ Public Class SqlData
 
 #Region " Constructors "
 
+    Private _ConnectionString As String
+
     Sub New(ByVal strConnectionString As String)
+        _ConnectionString = strConnectionString
         Me.Connection = New SqlConnection(strConnectionString)
     End Sub
 
