@@ -311,7 +311,7 @@ Public Class FrmUpdate
             Else
                 If strRunFile.Length < 1 Then
                 Else
-                    System.Diagnostics.Process.Start(strMainPath & "\" & strRunFile)
+                    System.Diagnostics.Process.Start(Path.Combine(strMainPath, strRunFile))
                     Windows.Forms.Application.Exit()
                 End If
             End If
