@@ -40,16 +40,22 @@ Friend Module StandIn
         End With
     End Sub
 
+    ''' <summary>A backup of the schema's database, made once by the program's backup code</summary>
+    Friend Function BackupFile() As String
+        If Backup Is Nothing Then
+            UseDatabase("master")
+            Backup = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".bak")
+            Call New DatabaseDAL(DataDesign.My.MyProject.Application.ServerDataInfo).BackupDatabase("DataDesign", Backup)
+        End If
+        Return Backup
+    End Function
+
     ''' <summary>A new project database restored from a backup of the schema's database; the program then uses it</summary>
     Friend Function NewProject() As String
+        Dim strBackup As String = BackupFile()
         UseDatabase("master")
-        Dim dal As New DatabaseDAL(DataDesign.My.MyProject.Application.ServerDataInfo)
-        If Backup Is Nothing Then
-            Backup = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".bak")
-            dal.BackupDatabase("DataDesign", Backup)
-        End If
         Dim strName As String = "T" & Guid.NewGuid().ToString("N").Substring(0, 10)
-        dal.BuildDatabase(Backup, strName, Path.GetTempPath(), "Project " & strName, "admin")
+        Call New DatabaseDAL(DataDesign.My.MyProject.Application.ServerDataInfo).BuildDatabase(strBackup, strName, Path.GetTempPath(), "Project " & strName, "admin")
         UseDatabase(strName)
         Return strName
     End Function
