@@ -100,8 +100,9 @@ Public Class FrmColumnEdit
                 Me.txtColumnDesc.Text = .ColumnDesc
                 ' Set the data type before the three lengths. SetDataType replaces their ranges
                 ' and values with the type's defaults, and the stored lengths must then fall
-                ' inside those ranges, or the Value assignment throws.
-                Me.cmbDataType.SelectedValue = .DataType
+                ' inside those ranges, or the Value assignment throws. The list's values are
+                ' Integers and DataType holds the id as text, which Mono's combo box does not match.
+                Me.cmbDataType.SelectedValue = CInt(.DataType)
                 Me.numDataLen.Value = .DataLen
                 Me.numDataPLen.Value = .DataPLen
                 Me.numDataDecLen.Value = .DataDecLen
