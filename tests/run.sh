@@ -1,13 +1,13 @@
 #!/usr/bin/env bash
 # Builds every part and runs every test under Mono; the last line reads "N passed, N failed".
 # The tests reach the SQL Server stand-in through SQL_PORT and SQL_PWD, and open forms on Xvfb
-# (display XVFB_DISPLAY).
+# (display XVFB_DISPLAY). The stand-in runs the schema script, then the test databases tests/*.sql.
 set -u
 cd "$(dirname "$0")/.."
 export MONO_IOMAP=all SQL_PORT=${SQL_PORT:-14333} SQL_PWD=${SQL_PWD:-Test_Pwd1}
 dotnet build DataDesign.slnx -nologo -v q -clp:ErrorsOnly || { echo "0 passed, 1 failed"; exit 1; }
 WORK=$(mktemp -d)
-mono stubs/SqlServer/bin/Debug/net48/SqlServer.exe "$SQL_PORT" "$WORK/data" sa "$SQL_PWD" 002_DataDesign/src/DataDesign.sql > "$WORK/server.log" 2>&1 &
+mono stubs/SqlServer/bin/Debug/net48/SqlServer.exe "$SQL_PORT" "$WORK/data" sa "$SQL_PWD" 002_DataDesign/src/DataDesign.sql tests/*.sql > "$WORK/server.log" 2>&1 &
 SERVER=$!
 Xvfb :${XVFB_DISPLAY:-97} -screen 0 1280x1024x24 > /dev/null 2>&1 &
 XVFB=$!

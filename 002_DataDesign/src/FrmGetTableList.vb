@@ -320,6 +320,8 @@ Public Class FrmGetTableList
         Else
             TabControl1.TabPages.Remove(TabPage1)
         End If
+        ' Mono leaves the remaining page hidden when the selected page before it is removed.
+        TabControl1.SelectedTab.Show()
         ' Must be set before DataSource is assigned, or columns for every ColumnInfo property
         ' would be added.
         dgvColumnInfo.AutoGenerateColumns = False

@@ -229,7 +229,7 @@ Public Class Session
                 If c(4) IsNot DBNull.Value Then
                     dflt = tid + colid
                     ins("sysobjects", {dflt, "DF_" & tn & "_" & cname, "D", "D", 1, tid, Now})
-                    ins("syscomments", {dflt, 1, "(" & CStr(c(4)).Replace(NowSql, "getdate()") & ")"})
+                    ins("syscomments", {dflt, 1, "(" & CStr(c(4)).Replace(NowSql.Substring(1, NowSql.Length - 2), "getdate()") & ")"})
                 End If
                 If CInt(c(5)) > 0 Then pk.Add(CInt(c(5)), colid)
                 ins("syscolumns", {tid, colid, colid, cname, N(ty(1)), N(ty(2)), len, prec, scale,
