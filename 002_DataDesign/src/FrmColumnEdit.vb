@@ -101,7 +101,8 @@ Public Class FrmColumnEdit
                 ' Set the data type before the three lengths. SetDataType replaces their ranges
                 ' and values with the type's defaults, and the stored lengths must then fall
                 ' inside those ranges, or the Value assignment throws.
-                Me.cmbDataType.SelectedValue = .DataType
+                ' The list's RecordId is an Integer; Mono matches SelectedValue by Equals, so a String finds no item.
+                Me.cmbDataType.SelectedValue = CInt(.DataType)
                 Me.numDataLen.Value = .DataLen
                 Me.numDataPLen.Value = .DataPLen
                 Me.numDataDecLen.Value = .DataDecLen

@@ -109,6 +109,17 @@ Public Class ImportTests
         Assert.Equal("char 10 10 0 True " & intTableId & " ", describe(goods.Columns("ProductCode")))
         Assert.Equal("varchar 100 100 0 False " & intTableId & " ('new')", describe(goods.Columns("Title")))
         Assert.Equal("numeric 5 8 2 False " & intTableId & " ", describe(goods.Columns("Price")))
+
+        ' The column editor shows an imported column with its type and default
+        DataDesign.My.MyProject.Application.CurrentOperator.OperatorRight = "|R0"
+        DataDesign.My.MyProject.Application.TableRefresh("TableInfo", DataDesign.My.MyProject.Application.MainDS, True)
+        Dim frmColumn As New DataDesign.FrmColumnEdit With {.IsNew = False, .TableId = intTableId, .RecordId = goods.Columns("Title").ColumnId}
+        Using boxes As New MessageBoxes
+            frmColumn.Show()
+            Assert.Equal("", boxes.All)
+        End Using
+        Assert.Equal("varchar ('new')", frmColumn.cmbDataType.Text & " " & frmColumn.txtDefaultValue.Text)
+        frmColumn.Close()
     End Sub
 
 End Class
