@@ -945,7 +945,7 @@ Public Class BuildCommand
                         End If
                     End If
                 Next
-            Case "IdentityColumns"
+            Case "IdentityColumn"
                 For Each modelColumn As ColumnInfo In lsColumns
                     If modelColumn.IsIdentity Then
                         If sbCode.Length > 0 Then
