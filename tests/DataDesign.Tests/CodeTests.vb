@@ -162,4 +162,191 @@ Public Class CodeTests
         frm.Close()
     End Sub
 
+    <Fact>
+    Public Sub OutputBoxEditsAndSavesToAFile()
+        Dim frm As DataDesign.FrmDataDesign = Open()
+        Dim strFile As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Using boxes As New MessageBoxes, answer As Ticker = AnswerFile(frm.ofdFile, strFile)
+            frm.tsmiDelete.PerformClick()
+            Dim strSql As String = frm.txtCommandText.Text
+            frm.btnCmdSelectAll.PerformClick()
+            Assert.Equal(strSql, frm.txtCommandText.SelectedText)
+            frm.btnCmdCopy.PerformClick()
+            Assert.Equal(strSql, Clipboard.GetText())
+            frm.tsmiCmdCut.PerformClick()
+            Assert.Equal("", frm.txtCommandText.Text)
+            frm.btnCmdUndo.PerformClick()
+            Assert.Equal(strSql, frm.txtCommandText.Text)
+            frm.btnCmdClear.PerformClick()
+            Assert.Equal("", frm.txtCommandText.Text)
+            frm.tsmiCmdPaste.PerformClick()
+            Assert.Equal(strSql, frm.txtCommandText.Text.TrimEnd())
+            frm.btnCodeSaveTo.PerformClick()
+            Assert.Equal(frm.txtCommandText.Text, File.ReadAllText(strFile))
+            Assert.Equal("已经成功保存到文件:" & Path.GetFileName(strFile), boxes.All)
+        End Using
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub TempletCategoriesAreMadeEditedRefreshedAndDeleted()
+        Dim frm As DataDesign.FrmDataDesign = Open()
+        Dim strName As String = "VB"
+        Using boxes As New MessageBoxes, edit As New Ticker(
+                Sub()
+                    For Each dlg As DataDesign.FrmTempletTypeEdit In Application.OpenForms.OfType(Of DataDesign.FrmTempletTypeEdit)().Where(Function(f) f.Visible).ToList()
+                        dlg.txtTypeName.Text = strName
+                        dlg.btnSave.PerformClick()
+                    Next
+                End Sub)
+            frm.tsmiNewTempletType.PerformClick()
+            Assert.Equal("VB", frm.tvTemplet.Nodes("Type_1").Text)
+            frm.tvTemplet.SelectedNode = frm.tvTemplet.Nodes("Type_1")
+            strName = "C#"
+            frm.tsmiEditTempletType.PerformClick()
+            Assert.Equal("C#", frm.tvTemplet.Nodes("Type_1").Text)
+            Assert.Equal("C#", frm.tvCmdTemplet.Nodes("Type_1").Text)
+            Call New TempletTypeDAL(DataDesign.My.MyProject.Application.ServerDataInfo).Insert(New DataDesign.TempletType With {.TypeName = "SQL", .Note = ""})
+            frm.tsmiRefreshTempletType.PerformClick()
+            Assert.Equal("SQL", frm.tvTemplet.Nodes("Type_2").Text)
+            frm.tvTemplet.SelectedNode = frm.tvTemplet.Nodes("Type_2")
+            frm.tsmiDeleteTempletType.PerformClick()
+            Assert.False(frm.tvTemplet.Nodes.ContainsKey("Type_2"))
+            Assert.Equal("数据保存成功. | 数据保存成功. | 您真的要删除这个资料吗？" & vbCrLf & "编号:2" & vbCrLf & "名称:SQL", boxes.All)
+        End Using
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub TempletCategoryWithTempletsOrWithoutNameIsRefused()
+        Dim frm As DataDesign.FrmDataDesign = Open()
+        Using boxes As New MessageBoxes, edit As New Ticker(
+                Sub()
+                    For Each dlg As DataDesign.FrmTempletTypeEdit In Application.OpenForms.OfType(Of DataDesign.FrmTempletTypeEdit)().Where(Function(f) f.Visible).ToList()
+                        dlg.btnSave.PerformClick()
+                        dlg.btnCancel.PerformClick()
+                    Next
+                End Sub)
+            frm.tsmiNewTempletType.PerformClick()
+            AddTemplet(frm, "Entity", EntityTemplet)
+            frm.tvTemplet.SelectedNode = frm.tvTemplet.Nodes("Type_1")
+            frm.tsmiDeleteTempletType.PerformClick()
+            Assert.True(frm.tvTemplet.Nodes.ContainsKey("Type_1"))
+            Assert.Equal("请输入分类名称. | 您真的要删除这个资料吗？" & vbCrLf & "编号:1" & vbCrLf & "名称:VB | 模板分类:VB 存在模板记录。", boxes.All)
+        End Using
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub TempletIsWrittenWithKeywordsSavedOpenedExportedImportedAndDeleted()
+        Dim frm As DataDesign.FrmDataDesign = Open()
+        Dim strFile As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".rtf")
+        Using boxes As New MessageBoxes, answer As Ticker = AnswerFile(frm.ofdFile, strFile)
+            AddTemplet(frm, "Entity", "")
+            frm.tvTemplet.SelectedNode = frm.tvTemplet.Nodes("Type_1")
+            frm.ToolStripMenuItem1.PerformClick()
+            frm.txtTempletName.Text = "Names"
+            frm.txtTemplet.Text = ""
+            frm.EachColumnToolStripMenuItem.PerformClick()
+            frm.txtTemplet.Select("[EachColumn]".Length, 0)
+            frm.ColumnName列名ToolStripMenuItem.PerformClick()
+            frm.txtTemplet.Select(frm.txtTemplet.TextLength, 0)
+            frm.ExistsEachIdentityExistsEachIdentityToolStripMenuItem.PerformClick()
+            frm.txtTemplet.Select(frm.txtTemplet.TextLength - "[/ExistsIdentity]".Length, 0)
+            frm.IdentityColumn标识列ToolStripMenuItem.PerformClick()
+            Dim strTemplet As String = frm.txtTemplet.Text.TrimEnd()
+            Assert.Equal("[EachColumn][ColumnName][/EachColumn][ExistsIdentity][IdentityColumn][/ExistsIdentity]", strTemplet)
+            frm.btnSaveTemplet.PerformClick()
+            Dim node As TreeNode = frm.tvTemplet.Nodes("Type_1").Nodes("2")
+            Assert.Equal("Names", node.Text)
+            frm.btnTempletSaveTo.PerformClick()
+            frm.btnNewTemplet.PerformClick()
+            frm.btnTempletImports.PerformClick()
+            Assert.Equal(strTemplet, frm.txtTemplet.Text.TrimEnd())
+            frm.btnNewTemplet.PerformClick()
+            frm.tvTemplet.SelectedNode = node
+            frm.ToolStripMenuItem2.PerformClick()
+            Assert.Equal(strTemplet, frm.txtTemplet.Text.TrimEnd())
+            Assert.Equal("Names", frm.txtTempletName.Text)
+            frm.cmbTemplet.ComboBox.SelectedValue = 2
+            frm.btnBuildFromTemplet0.PerformClick()
+            Assert.Equal("ProductIdNamePriceCreatedProductId", frm.txtCommandText.Text.TrimEnd())
+            frm.tvTemplet.SelectedNode = frm.tvTemplet.Nodes("Type_1").Nodes("2")
+            frm.ToolStripMenuItem3.PerformClick()
+            Assert.False(frm.tvTemplet.Nodes("Type_1").Nodes.ContainsKey("2"))
+            Assert.Equal("", New CodeTempletDAL(DataDesign.My.MyProject.Application.ServerDataInfo).GetById(2).TempletName & "")
+            Assert.Equal("数据保存成功. | 已经成功导出到文件:" & Path.GetFileName(strFile) & " | 您真的要删除这个模板吗？" & vbCrLf & "模板Id:2" & vbCrLf & "模板名称:Names", boxes.All)
+        End Using
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub TempletWithoutNameOrTextIsNotSaved()
+        Dim frm As DataDesign.FrmDataDesign = Open()
+        Using boxes As New MessageBoxes
+            AddTemplet(frm, "Entity", "")
+            frm.btnNewTemplet.PerformClick()
+            frm.txtTempletName.Text = ""
+            frm.txtTemplet.Text = "[TableName]"
+            frm.btnSaveTemplet.PerformClick()
+            frm.txtTempletName.Text = "Name"
+            frm.txtTemplet.Text = ""
+            frm.btnSaveTemplet.PerformClick()
+            Assert.Equal(1, frm.tvTemplet.Nodes("Type_1").Nodes.Count)
+            Assert.Equal("请输入模板的名称。 | 请输入模板代码内容。", boxes.All)
+        End Using
+        frm.Close()
+    End Sub
+
+    ''' <summary>Colour of a word's first letter in a syntax box</summary>
+    Private Shared Function ColourOf(box As RichTextBox, strWord As String) As Drawing.Color
+        box.Select(box.Text.IndexOf(strWord), 1)
+        Return box.SelectionColor
+    End Function
+
+    <Fact>
+    Public Sub SyntaxColoursComeFromTheColourFileChosenInSettings()
+        Dim frm As DataDesign.FrmDataDesign = Open()
+        Dim strFile As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".xml")
+        File.WriteAllText(strFile, "<Syntax><Words Color=""Red"">Product</Words></Syntax>")
+        Using boxes As New MessageBoxes, answer As Ticker = AnswerFile(frm.ofdFile, strFile)
+            frm.tsmiCreateTable.PerformClick()
+            Assert.Equal("vb.xml", frm.txtColorXmlFile.Text)
+            Assert.Equal(Drawing.Color.Purple, ColourOf(frm.txtCommandText, "CREATE"))
+            Assert.Equal(frm.txtCommandText.ForeColor, ColourOf(frm.txtCommandText, "Product"))
+            frm.tcMain.SelectedTab = frm.tpSetting
+            frm.tcSetting.SelectedTab = frm.tpSystemParamater
+            frm.btnColorXmlFile.PerformClick()
+            Assert.Equal(strFile, frm.txtColorXmlFile.Text)
+            frm.btnSettingSave.PerformClick()
+            Assert.Equal(strFile, DataDesign.My.MySettings.Default.ColorXmlFile)
+            Assert.Equal(Drawing.Color.Red, ColourOf(frm.txtCommandText, "Product"))
+            Assert.Equal(frm.txtCommandText.ForeColor, ColourOf(frm.txtCommandText, "CREATE"))
+            frm.txtTemplet.Text = "Product Dim"
+            Assert.Equal(Drawing.Color.Red, ColourOf(frm.txtTemplet, "Product"))
+            Assert.Equal("参数保存成功！", boxes.All)
+        End Using
+        DataDesign.My.MySettings.Default.ColorXmlFile = "vb.xml"
+        DataDesign.My.MySettings.Default.Save()
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub GenerationIsRefusedWithoutColumns()
+        Dim frm As DataDesign.FrmDataDesign = Open()
+        Using boxes As New MessageBoxes
+            AddTemplet(frm, "Entity", EntityTemplet)
+            CType(frm.dgvSelectColumns.DataSource, List(Of ColumnInfo)).ForEach(Sub(c) c.IsSelect = False)
+            frm.btnBuildFromTemplet0.PerformClick()
+            Dim tables As New TableDAL(DataDesign.My.MyProject.Application.ServerDataInfo)
+            tables.Insert(New TableInfo With {.TableID = tables.NewId(), .TableName = "Empty", .TableDesc = "", .TypeID = 0, .Note = ""})
+            frm.btnRefreshTable.PerformClick()
+            frm.cmbCurrentTable.Text = "Empty"
+            frm.tsmiCreateTable.PerformClick()
+            Assert.Equal("", frm.txtCommandText.Text)
+            Assert.Equal("至少选择一个参与生成代码的列． | 获取表:Empty　至少创建一个列．", boxes.All)
+        End Using
+        frm.Close()
+    End Sub
+
 End Class
