@@ -62,6 +62,22 @@ Namespace Kevin.SyntaxTextBox
             End Try
         End Sub
 
+        ''' <summary>Mono raises no TextChanged when RTF is set or loaded, so these colour afterwards</summary>
+        Public Shadows Property Rtf As String
+            Get
+                Return MyBase.Rtf
+            End Get
+            Set(value As String)
+                MyBase.Rtf = value
+                Colorize()
+            End Set
+        End Property
+
+        Public Shadows Sub LoadFile(path As String)
+            MyBase.LoadFile(path)
+            Colorize()
+        End Sub
+
         Protected Overrides Sub OnTextChanged(e As EventArgs)
             Colorize()
             MyBase.OnTextChanged(e)

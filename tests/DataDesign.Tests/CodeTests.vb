@@ -322,7 +322,9 @@ Public Class CodeTests
             Assert.Equal(strFile, DataDesign.My.MySettings.Default.ColorXmlFile)
             Assert.Equal(Drawing.Color.Red, ColourOf(frm.txtCommandText, "Product"))
             Assert.Equal(frm.txtCommandText.ForeColor, ColourOf(frm.txtCommandText, "CREATE"))
-            frm.txtTemplet.Text = "Product Dim"
+            AddTemplet(frm, "Entity", "Dim Product")
+            frm.tvTemplet.SelectedNode = frm.tvTemplet.Nodes("Type_1").Nodes("1")
+            frm.ToolStripMenuItem2.PerformClick()
             Assert.Equal(Drawing.Color.Red, ColourOf(frm.txtTemplet, "Product"))
             Assert.Equal("参数保存成功！", boxes.All)
         End Using
