@@ -234,8 +234,9 @@ Partial Public Class FrmDataDesign
         If My.Application.SysParamaterList.ContainsKey("CurrentProvider") Then
             cmbCurrentProvider.SelectedValue = My.Application.SysParamaterList.Item("CurrentProvider")
         End If
-        ' Only Nothing falls back to "vb.xml". Any other stored value is used as given.
-        If My.Settings.ColorXmlFile Is Nothing Then
+        ' Nothing or an empty value falls back to "vb.xml" (Mono saves a setting never read as
+        ' empty). Any other stored value is used as given.
+        If String.IsNullOrEmpty(My.Settings.ColorXmlFile) Then
             txtCommandText.ConfigFile = "vb.xml"
             txtTemplet.ConfigFile = "vb.xml"
             txtColorXmlFile.Text = "vb.xml"
