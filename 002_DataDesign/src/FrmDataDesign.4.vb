@@ -1,4 +1,4 @@
-Imports DataDesign.Business
+﻿Imports DataDesign.Business
 Imports DataDesign.Common
 Imports DataDesign.MyFactory
 Imports System.Xml
@@ -227,12 +227,14 @@ Partial Public Class FrmDataDesign
         ' SysParamaterList is used as it stands.
         If blnClear Then My.Application.ParametersRefresh("SysParamaters", My.Application.MainDS, True)
         If My.Application.SysParamaterList.ContainsKey("CurrentLangue") Then
-            cmbCurrentLangue.SelectedValue = My.Application.SysParamaterList.Item("CurrentLangue")
+            ' The stored value is text; the pickers hold Integer RecordIds, and Mono matches
+            ' SelectedValue with Equals, so it is turned into an Integer first ("" gives 0).
+            cmbCurrentLangue.SelectedValue = CInt(Val(My.Application.SysParamaterList.Item("CurrentLangue")))
             ' Both language pickers show the same stored value, so they agree after loading.
-            cmbDL_Langue.ComboBox.SelectedValue = My.Application.SysParamaterList.Item("CurrentLangue")
+            cmbDL_Langue.ComboBox.SelectedValue = CInt(Val(My.Application.SysParamaterList.Item("CurrentLangue")))
         End If
         If My.Application.SysParamaterList.ContainsKey("CurrentProvider") Then
-            cmbCurrentProvider.SelectedValue = My.Application.SysParamaterList.Item("CurrentProvider")
+            cmbCurrentProvider.SelectedValue = CInt(Val(My.Application.SysParamaterList.Item("CurrentProvider")))
         End If
         ' Only Nothing falls back to "vb.xml". Any other stored value is used as given.
         If My.Settings.ColorXmlFile Is Nothing Then
