@@ -45,17 +45,8 @@ Public Class CodeTests
     ''' <summary>The main window after login on a seeded project, Product as the current table</summary>
     Private Shared Function Open() As DataDesign.FrmDataDesign
         Seed()
-        With DataDesign.My.MyProject.Application
-            .CurrentOperator = New OperatorInfo With {.OperatorId = 1, .OperatorName = "admin", .OperatorRight = "|R0"}
-            .CurrentProject = New ProjectInfo With {.ProjectName = "Product"}
-            .ParametersRefresh("SysParamaters", .MainDS)
-            .DataTypeListInit()
-        End With
         DataDesign.My.MySettings.Default.ColorXmlFile = Nothing
-        Dim frm As New DataDesign.FrmDataDesign
-        frm.Show()
-        Application.DoEvents()
-        Return frm
+        Return StandIn.OpenMainWindow()
     End Function
 
     ''' <summary>Text of the box with line ends as CRLF (Mono's RichTextBox keeps LF)</summary>

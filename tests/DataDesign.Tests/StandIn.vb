@@ -60,4 +60,18 @@ Friend Module StandIn
         Return strName
     End Function
 
+    ''' <summary>The main window on the current project, after what My.Application's startup loads for the operator admin</summary>
+    Friend Function OpenMainWindow() As DataDesign.FrmDataDesign
+        With DataDesign.My.MyProject.Application
+            .CurrentOperator = New DataDesign.Model.OperatorInfo With {.OperatorId = 1, .OperatorName = "admin", .OperatorRight = "|R0"}
+            .CurrentProject = New DataDesign.Model.ProjectInfo With {.ProjectId = 1, .ProjectName = "P"}
+            .ParametersRefresh("SysParamaters", .MainDS)
+            .DataTypeListInit()
+        End With
+        Dim frm As New DataDesign.FrmDataDesign
+        frm.Show()
+        Windows.Forms.Application.DoEvents()
+        Return frm
+    End Function
+
 End Module

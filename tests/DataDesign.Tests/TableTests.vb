@@ -27,13 +27,6 @@ Public Class TableTests
         Next
     End Sub
 
-    Private Shared Function OpenMain() As FrmDataDesign
-        Dim frm As New FrmDataDesign
-        frm.Show()
-        Application.DoEvents()
-        Return frm
-    End Function
-
     ''' <summary>
     ''' Calls open, which shows the modal dialog T, and fills that dialog with act. The dialog is
     ''' disposed afterwards: a few callers leave that to the finalizer, which fails under Mono once
@@ -160,7 +153,7 @@ Public Class TableTests
 
     <Fact>
     Public Sub NewCategoriesShowInTheTree()
-        Dim frm As FrmDataDesign = OpenMain()
+        Dim frm As FrmDataDesign = StandIn.OpenMainWindow()
         Using boxes As New MessageBoxes
             SaveCategory(frm.btnNewTableType, "Sales")
             SaveCategory(frm.btnNewTableType, "Stock")
@@ -173,7 +166,7 @@ Public Class TableTests
     Public Sub EditedCategoryShowsInTheTree()
         AddType("Sales")
         AddType("Stock")
-        Dim frm As FrmDataDesign = OpenMain()
+        Dim frm As FrmDataDesign = StandIn.OpenMainWindow()
         Using boxes As New MessageBoxes
             SelectNode(frm, "Stock")
             SaveCategory(frm.btnEditTableType, "Inventory")
@@ -186,7 +179,7 @@ Public Class TableTests
     Public Sub DeletedCategoryLeavesTheTree()
         AddType("Sales")
         AddType("Temp")
-        Dim frm As FrmDataDesign = OpenMain()
+        Dim frm As FrmDataDesign = StandIn.OpenMainWindow()
         Using boxes As New MessageBoxes
             SelectNode(frm, "Temp")
             frm.btnDeleteTableType.PerformClick()
@@ -198,7 +191,7 @@ Public Class TableTests
     <Fact>
     Public Sub RefreshShowsCategoriesAddedElsewhere()
         AddType("Sales")
-        Dim frm As FrmDataDesign = OpenMain()
+        Dim frm As FrmDataDesign = StandIn.OpenMainWindow()
         AddType("Shared")
         frm.tsmiTableTypeRefresh.PerformClick()
         Assert.Equal({"Sales", "Shared"}, TreeNames(frm))
@@ -210,7 +203,7 @@ Public Class TableTests
         AddTable("Orders", intSales)
         AddTable("Goods", AddType("Stock"))
         AddTable("Customers", intSales)
-        Dim frm As FrmDataDesign = OpenMain()
+        Dim frm As FrmDataDesign = StandIn.OpenMainWindow()
         SelectNode(frm, "Sales")
         Assert.Equal({"Orders", "Customers"}, GridNames(frm.dgvTableInfo, "gcTableName"))
         frm.tvTableType.SelectedNode = frm.tvTableType.Nodes("A_TableType")
@@ -221,7 +214,7 @@ Public Class TableTests
     Public Sub CategoryNamesEmptyOrTakenAreRefused()
         AddType("Sales")
         AddType("Stock")
-        Dim frm As FrmDataDesign = OpenMain()
+        Dim frm As FrmDataDesign = StandIn.OpenMainWindow()
         Using boxes As New MessageBoxes
             SaveCategory(frm.btnNewTableType, "")
             SaveCategory(frm.btnNewTableType, "Sales")
@@ -235,7 +228,7 @@ Public Class TableTests
     <Fact>
     Public Sub NewTablesShowInTheGridUnderTheirCategory()
         Dim intSales As Integer = AddType("Sales")
-        Dim frm As FrmDataDesign = OpenMain()
+        Dim frm As FrmDataDesign = StandIn.OpenMainWindow()
         Using boxes As New MessageBoxes
             SelectNode(frm, "Sales")
             SaveTable(frm.btnNewTable, "Orders")
@@ -252,7 +245,7 @@ Public Class TableTests
         Dim intSales As Integer = AddType("Sales")
         AddTable("Orders", intSales)
         AddTable("Customers", intSales)
-        Dim frm As FrmDataDesign = OpenMain()
+        Dim frm As FrmDataDesign = StandIn.OpenMainWindow()
         Using boxes As New MessageBoxes
             SelectRow(frm.dgvTableInfo, "gcTableName", "Orders")
             SaveTable(frm.btnEditTable, "SalesOrders")
@@ -266,7 +259,7 @@ Public Class TableTests
         Dim intSales As Integer = AddType("Sales")
         AddTable("Orders", intSales)
         AddTable("Temp", intSales)
-        Dim frm As FrmDataDesign = OpenMain()
+        Dim frm As FrmDataDesign = StandIn.OpenMainWindow()
         Using boxes As New MessageBoxes
             SelectRow(frm.dgvTableInfo, "gcTableName", "Temp")
             frm.btnDeleteTable.PerformClick()
@@ -279,7 +272,7 @@ Public Class TableTests
     Public Sub RefreshShowsTablesAddedElsewhere()
         Dim intSales As Integer = AddType("Sales")
         AddTable("Orders", intSales)
-        Dim frm As FrmDataDesign = OpenMain()
+        Dim frm As FrmDataDesign = StandIn.OpenMainWindow()
         AddTable("AuditLog", intSales)
         frm.btnRefreshTable.PerformClick()
         Assert.Equal({"Orders", "AuditLog"}, GridNames(frm.dgvTableInfo, "gcTableName"))
@@ -290,7 +283,7 @@ Public Class TableTests
         Dim intSales As Integer = AddType("Sales")
         AddTable("Orders", intSales)
         AddTable("Customers", intSales)
-        Dim frm As FrmDataDesign = OpenMain()
+        Dim frm As FrmDataDesign = StandIn.OpenMainWindow()
         Using boxes As New MessageBoxes
             SaveTable(frm.btnNewTable, "")
             SaveTable(frm.btnNewTable, "订单")
