@@ -16,7 +16,8 @@ for i in $(seq 50); do (echo > /dev/tcp/127.0.0.1/$SQL_PORT) 2> /dev/null && bre
 # The runner goes beside the programs, so that My.Application.Info.DirectoryPath is their folder.
 BIN=tests/DataDesign.Tests/bin/Debug/net48
 cp "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net48/* "$BIN"/
-(cd "$BIN" && mono xunit.console.exe DataDesign.Tests.dll -noshadow -xml "$WORK/result.xml")
+# A test left waiting on a window must not hold the run for ever.
+(cd "$BIN" && timeout 900 mono xunit.console.exe DataDesign.Tests.dll -noshadow -xml "$WORK/result.xml")
 kill $SERVER $XVFB 2> /dev/null
 total=$(grep -o 'total="[0-9]*"' "$WORK/result.xml" | head -1 | tr -dc 0-9)
 failed=$(grep -o 'failed="[0-9]*"' "$WORK/result.xml" | head -1 | tr -dc 0-9)

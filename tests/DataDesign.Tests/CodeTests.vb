@@ -66,8 +66,11 @@ Public Class CodeTests
         Private Sub Pump_Tick(sender As Object, e As EventArgs) Handles Pump.Tick
             If Busy Then Exit Sub
             Busy = True
-            Act()
-            Busy = False
+            Try
+                Act()
+            Finally
+                Busy = False
+            End Try
         End Sub
         Public Sub Dispose() Implements IDisposable.Dispose
             Pump.Dispose()
@@ -77,6 +80,8 @@ Public Class CodeTests
     ''' <summary>Answers a file dialog with a path once it is open (Mono's dialog keeps its window in private fields)</summary>
     Private Shared Function AnswerFile(dlg As FileDialog, strFile As String) As Ticker
         Dim flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        ' Mono's dialog otherwise opens on ~/Desktop and reports it missing on a machine without one.
+        dlg.InitialDirectory = Path.GetDirectoryName(strFile)
         Return New Ticker(Sub()
                               Dim frm As Form = CType(GetType(FileDialog).GetField("form", flags).GetValue(dlg), Form)
                               If frm Is Nothing OrElse Not frm.Visible Then Exit Sub
