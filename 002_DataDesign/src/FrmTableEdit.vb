@@ -260,6 +260,9 @@ Public Class FrmTableEdit
                     ' The new Id is shown so that later saves run as updates and column actions
                     ' can parse it.
                     Me.lblId.Text = CurTable.TableID.ToString         '显示Id
+                    ' The column editor takes the column's table from MainDs, so the new table is
+                    ' loaded there before any column is added to it.
+                    My.Application.TableRefresh("TableInfo", MainDs, True)
                 Else    'Update
                     If m_Table.Update(CurTable) = False Then
                         MsgBox("更新数据记录失败！", MsgBoxStyle.Exclamation, "出错了")

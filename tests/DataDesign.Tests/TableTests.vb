@@ -298,14 +298,19 @@ Public Class TableTests
     <Fact>
     Public Sub NewColumnsShowInTheTableEditor()
         Dim types() As Integer = AddDataTypes()
-        Dim intTable As Integer = AddTable("Orders", AddType("Sales"))
-        Dim frm As FrmTableEdit = OpenTableEditor(intTable)
+        App.TableRefresh("TableInfo", App.MainDS, True)
+        App.DataTypeRefresh("DataType", App.MainDS, True)
+        Dim frm As New FrmTableEdit With {.IsNew = True}
         Using boxes As New MessageBoxes
+            frm.Show()
+            frm.txtTableName.Text = "Orders"
+            frm.btnSave.PerformClick()
             SaveColumn(frm.btnNewColumn, "OrderId", types(0))
             SaveColumn(frm.btnNewColumn, "BuyerName", types(1), 80)
             Assert.Equal({"OrderId", "BuyerName"}, GridNames(frm.dgvColumnInfo, "gcColumnName"))
             Assert.Equal({"int", "varchar"}, GridNames(frm.dgvColumnInfo, "gcDataTypeName"))
             Assert.Equal({"0", "80"}, GridNames(frm.dgvColumnInfo, "gcDataLen"))
+            Assert.Equal({"OrderId", "BuyerName"}, ColumnNames(CInt(frm.lblId.Text)))
         End Using
     End Sub
 
