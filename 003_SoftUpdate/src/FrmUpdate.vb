@@ -282,12 +282,6 @@ Public Class FrmUpdate
                         lblDownLoadMsg.Text = String.Format("正在下载:{0},已下载:{1}KB/{2}KB ", strDownFileName, intDownTmp / 1000, longFileSize / 1000)
                         lblDownLoadMsg.Refresh()
                         pbDownLoad.Value = CInt(intDownTmp)
-                        If intDownTmp = longFileSize Then
-                            MyClient.CancelAsync()
-                            MyClient.Dispose()
-                            MyClient = Nothing
-                            blnDownCompleted = True
-                        End If
                     End If
                     Application.DoEvents()
                 End While
@@ -324,6 +318,10 @@ Public Class FrmUpdate
 
     End Sub
 
+
+    Private Sub MyClient_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles MyClient.DownloadFileCompleted
+        blnDownCompleted = True
+    End Sub
 
     Private Sub btnUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUpdate.Click
         blnIsUpdate = False
