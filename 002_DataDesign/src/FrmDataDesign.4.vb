@@ -1,4 +1,4 @@
-﻿Imports DataDesign.Business
+Imports DataDesign.Business
 Imports DataDesign.Common
 Imports DataDesign.MyFactory
 Imports System.Xml
