@@ -113,14 +113,17 @@ Public Class OdbcData
                 cmd.Transaction = tx
 
                 ' The list must not be changed while this runs. Changing it makes MoveNext throw.
-                For Each strSQL In SQLStringList
-                    ' Blank or one-character entries, such as a lone ";", are skipped rather
-                    ' than sent to the driver.
-                    If strSQL.Trim.Length > 1 Then
-                        cmd.CommandText = strSQL
-                        cmd.ExecuteNonQuery()
-                    End If
-                Next
+                Using em As IEnumerator(Of String) = SQLStringList.GetEnumerator
+                    Do While em.MoveNext
+                        strSQL = em.Current
+                        ' Blank or one-character entries, such as a lone ";", are skipped rather
+                        ' than sent to the driver.
+                        If strSQL.Trim.Length > 1 Then
+                            cmd.CommandText = strSQL
+                            cmd.ExecuteNonQuery()
+                        End If
+                    Loop
+                End Using
                 ' Commit happens only after every statement succeeds. Any exception before this
                 ' point rolls back all of them.
                 tx.Commit()
@@ -219,33 +222,36 @@ Public Class OdbcData
 
                 tx = Connection.BeginTransaction
                 cmd.Transaction = tx
-                For Each sci As SqlCommandInfo In SQLStringList
-                    strSQL = sci.CommandText
-                    If strSQL.Trim.Length > 1 Then
-                        cmd.CommandText = strSQL
-                        ' CommandTimeout is in seconds, and 0 waits without limit.
-                        cmd.CommandTimeout = sci.TimeOute
-                        cmd.CommandType = sci.CommnadType
+                Using em As IEnumerator(Of SqlCommandInfo) = SQLStringList.GetEnumerator
+                    Do While em.MoveNext
+                        Dim sci As SqlCommandInfo = em.Current
+                        strSQL = sci.CommandText
+                        If strSQL.Trim.Length > 1 Then
+                            cmd.CommandText = strSQL
+                            ' CommandTimeout is in seconds, and 0 waits without limit.
+                            cmd.CommandTimeout = sci.TimeOute
+                            cmd.CommandType = sci.CommnadType
 
-                        cmd.Parameters.Clear()
-                        ' sci.Parameters must not be Nothing, because reading Length on it
-                        ' throws. An empty array means no parameters.
-                        If sci.Parameters.Length > 0 Then
-                            parameters = CType(sci.Parameters, Odbc.OdbcParameter())
-                            AssignParameters(cmd, parameters)
+                            cmd.Parameters.Clear()
+                            ' sci.Parameters must not be Nothing, because reading Length on it
+                            ' throws. An empty array means no parameters.
+                            If sci.Parameters.Length > 0 Then
+                                parameters = CType(sci.Parameters, Odbc.OdbcParameter())
+                                AssignParameters(cmd, parameters)
+                            End If
+                            rowCount = cmd.ExecuteNonQuery()
+                            ' A statement that changes fewer rows than ChangeRowCount undoes every
+                            ' earlier statement and returns False without raising. For example, an
+                            ' UPDATE that hits 0 rows when 1 is expected.
+                            If rowCount < sci.ChangeRowCount Then
+                                tx.Rollback()
+                                ' Returning here still disposes cmd through the Using block. The
+                                ' connection stays open.
+                                Return False
+                            End If
                         End If
-                        rowCount = cmd.ExecuteNonQuery()
-                        ' A statement that changes fewer rows than ChangeRowCount undoes every
-                        ' earlier statement and returns False without raising. For example, an
-                        ' UPDATE that hits 0 rows when 1 is expected.
-                        If rowCount < sci.ChangeRowCount Then
-                            tx.Rollback()
-                            ' Returning here still disposes cmd through the Using block. The
-                            ' connection stays open.
-                            Return False
-                        End If
-                    End If
-                Next
+                    Loop
+                End Using
                 tx.Commit()
                 res = True
             End Using
@@ -432,6 +438,7 @@ Public Class OdbcData
                 Loop
                 odbcCmd.CommandText = cmdText.ToString
                 odbcCmd.CommandType = CommandType.Text
+                odbcCmd.Parameters.Clear()
                 AssignParameters(odbcCmd, parameters)
                 odbcCmd.ExecuteNonQuery()
             Loop

@@ -37,16 +37,20 @@ Public Class CommonTests
     End Sub
 
     <Fact>
-    Public Sub OdbcCommitsBothKindsOfStatementList()
+    Public Sub OdbcCommitsBothKindsOfStatementListAndAScript()
         Dim db As New PellaDor("Driver=SQLite3;Database=" & Path.GetTempFileName(), DataTypeEnum.SQLite, DataProvider.ODBC)
         db.ExecuteNonQuery("CREATE TABLE Item (Id int, Name varchar(20))", CommandType.Text)
+        db.Connection.Close()
+        Dim script As String = Path.GetTempFileName()
+        File.WriteAllText(script, "INSERT INTO Item VALUES (?, 'c')" & vbLf & "GO" & vbLf & "INSERT INTO Item VALUES (?, 'd')" & vbLf)
+        db.ExecuteScript(script, New OdbcParameter() {New OdbcParameter("Id", 3)})
         Assert.True(db.ExecuteSqlTran(New List(Of String) From {"INSERT INTO Item VALUES (1,'a')"}))
         Assert.True(db.ExecuteSqlTran(New List(Of SqlCommandInfo) From {
             New SqlCommandInfo With {.CommandText = "INSERT INTO Item VALUES (?, 'b')", .ChangeRowCount = 1,
                                      .Parameters = New OdbcParameter() {New OdbcParameter("Id", 2)}}}))
         Dim ds As New DataSet
         db.FillDataset(ds, "Item", "SELECT Id, Name FROM Item ORDER BY Id", CommandType.Text)
-        Assert.Equal(2, ds.Tables("Item").Rows.Count)
+        Assert.Equal(4, ds.Tables("Item").Rows.Count)
         Assert.Equal("b", ds.Tables("Item").Rows(1)("Name"))
     End Sub
 
