@@ -297,13 +297,13 @@ Partial Public Class FrmDataDesign
 
     ''' <summary>
     ''' Cancelling the save dialog leaves without touching the database. The suggested name is the
-    ''' project name, the short date in the current culture, then ".bak".
+    ''' project name, the date as yyyyMMdd, then ".bak".
     ''' </summary>
     Private Sub BackupDatabase()
         Dim FileName As String = ""
         Dim m_Dal As New DAL.DatabaseDAL(My.Application.ServerDataInfo)
         With sfFile
-            .FileName = My.Application.CurrentProject.ProjectName & Now.ToShortDateString & ".bak"
+            .FileName = My.Application.CurrentProject.ProjectName & Now.ToString("yyyyMMdd") & ".bak"
             .Title = "请选择要保存的位置"
             .Filter = "数据备份(*.bak) | *.bak"
         End With

@@ -877,7 +877,6 @@ Partial Class FrmDataDesign
         Me.tsCmdTemplet.Size = New System.Drawing.Size(32, 466)
         Me.tsCmdTemplet.TabIndex = 4
         Me.tsCmdTemplet.Text = "ToolStrip3"
-        Me.tsCmdTemplet.Visible = False
         '
         'ToolStripButton1
         '

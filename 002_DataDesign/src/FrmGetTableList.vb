@@ -157,6 +157,8 @@ Public Class FrmGetTableList
                 If CBool(dgRow.Cells("T_Select").Value) Then
                     strTableName = dgRow.Cells("g_TableName").Value.ToString.Trim
                     If Not TableDal.ExistsTableName(strTableName) Then
+                        Dim lstColumns As List(Of ColumnInfo) = Me.DataDal.GetColumnList(strTableName, strDatabaseName)
+                        If Not CheckDataTypes(lstColumns) Then Exit Function
                         newTableId = TableDal.NewId
                         If newTableId < 0 Then
                             MsgBox("创建表:" & strTableName & "，获取新表Id失败.", MsgBoxStyle.Exclamation, "出错了")
@@ -175,7 +177,7 @@ Public Class FrmGetTableList
                                 MsgBox("创建表:" & strTableName & " 失败.", MsgBoxStyle.Exclamation, "出错了")
                                 Exit Function
                             Else
-                                If Not ImportTableColumn(strDatabaseName, strTableName, newTableId) Then
+                                If Not ImportTableColumn(lstColumns, strTableName, newTableId) Then
                                     Exit Function
                                 End If
                             End If
@@ -192,18 +194,16 @@ Public Class FrmGetTableList
     End Function
 
     ''' <summary>
-    ''' Reads the table's columns again from the external database and inserts each one whose name
+    ''' Inserts each of the table's columns, read from the external database, whose name
     ''' is not yet stored under intTableId. Returns False on the first failure.
     ''' </summary>
-    Private Function ImportTableColumn(ByVal strDatabaseName As String, ByVal strTableName As String, ByVal intTableId As Integer) As Boolean
+    Private Function ImportTableColumn(ByVal ColumnList As List(Of ColumnInfo), ByVal strTableName As String, ByVal intTableId As Integer) As Boolean
         Dim blnResult As Boolean = False
-        Dim ColumnList As List(Of ColumnInfo) = Nothing
         Dim columnid As Integer = -1
 
         Try
             If ColumnDal Is Nothing Then ColumnDal = New DAL.ColumnInfoDAL(My.Settings.SqlConnectString, My.Settings.DataType, My.Settings.ProvidType)
 
-            ColumnList = Me.DataDal.GetColumnList(strTableName, strDatabaseName)
             If Not ColumnList Is Nothing AndAlso ColumnList.Count > 0 Then
                 For Each col As ColumnInfo In ColumnList
                     With col
@@ -250,6 +250,7 @@ Public Class FrmGetTableList
             Me.dgvColumnInfo.EndEdit()
 
             If Not ColumnList Is Nothing AndAlso ColumnList.Count > 0 Then
+                If Not CheckDataTypes(ColumnList.FindAll(Function(col) col.IsSelect AndAlso Not ColumnDal.ExistsColumnName(intTableId, col.ColumnName))) Then Exit Function
                 For Each col As ColumnInfo In ColumnList
                     If col.IsSelect Then
                         With col
@@ -288,6 +289,20 @@ Public Class FrmGetTableList
         Dim rows() As DataRow = My.Application.MainDS.Tables("DataType").Select("TypeName='" & col.DataType.Replace("'", "''") & "'")
         If rows.Length > 0 Then col.DataType = rows(0)("RecordId").ToString
     End Sub
+
+    ''' <summary>
+    ''' True when the project has a DataType of each column's type name. Otherwise names the first
+    ''' type it lacks, so that nothing is imported before the type is added.
+    ''' </summary>
+    Private Function CheckDataTypes(ByVal ColumnList As List(Of ColumnInfo)) As Boolean
+        For Each col As ColumnInfo In ColumnList
+            If My.Application.MainDS.Tables("DataType").Select("TypeName='" & col.DataType.Replace("'", "''") & "'").Length = 0 Then
+                MsgBox("列:" & col.ColumnName & " 的数据类型:" & col.DataType & " 在本项目中不存在，请先在选项设置的数据类型中添加.", MsgBoxStyle.Exclamation, "出错了")
+                Return False
+            End If
+        Next
+        Return True
+    End Function
 
     Private Sub SelectOrClear(ByVal blnSelect As Boolean)
         If SelectMode = 0 Then

@@ -55,7 +55,7 @@ Public Class CodeTests
     End Function
 
     ''' <summary>Runs an action on each tick of a timer while the code under test shows a modal window; not re-entered</summary>
-    Private NotInheritable Class Ticker
+    Friend NotInheritable Class Ticker
         Implements IDisposable
         Private ReadOnly Act As Action
         Private Busy As Boolean
@@ -77,15 +77,18 @@ Public Class CodeTests
         End Sub
     End Class
 
-    ''' <summary>Answers a file dialog with a path once it is open (Mono's dialog keeps its window in private fields)</summary>
-    Private Shared Function AnswerFile(dlg As FileDialog, strFile As String) As Ticker
+    ''' <summary>
+    ''' Answers a file dialog with a path once it is open (Mono's dialog keeps its window in private
+    ''' fields); a folder alone keeps the file name that the program proposes
+    ''' </summary>
+    Friend Shared Function AnswerFile(dlg As FileDialog, strFile As String) As Ticker
         Dim flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
         ' Mono's dialog otherwise opens on ~/Desktop and reports it missing on a machine without one.
         dlg.InitialDirectory = Path.GetDirectoryName(strFile)
         Return New Ticker(Sub()
                               Dim frm As Form = CType(GetType(FileDialog).GetField("form", flags).GetValue(dlg), Form)
                               If frm Is Nothing OrElse Not frm.Visible Then Exit Sub
-                              CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dlg), ComboBox).Text = strFile
+                              If Path.GetFileName(strFile) <> "" Then CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dlg), ComboBox).Text = strFile
                               CType(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(dlg), Button).PerformClick()
                           End Sub)
     End Function

@@ -10,11 +10,16 @@ Imports Xunit
 ''' </summary>
 Public Class ImportTests
 
-    ''' <summary>A new project holding DataType rows named like the SQL types, loaded into MainDS as at login</summary>
+    ''' <summary>A new project holding DataType rows named like the SQL types but text and smallint</summary>
     Private Shared Sub NewProjectWithTypes()
         StandIn.NewProject()
+        AddTypes("int", "varchar", "nvarchar", "char", "decimal", "numeric", "money", "bit", "datetime")
+    End Sub
+
+    ''' <summary>Adds DataType rows to the project, loaded into MainDS as at login</summary>
+    Private Shared Sub AddTypes(ParamArray strTypes() As String)
         Dim dal As New DataTypeDAL(DataDesign.My.MyProject.Application.ServerDataInfo)
-        For Each strType As String In {"int", "varchar", "nvarchar", "char", "decimal", "numeric", "money", "bit", "datetime", "smallint", "text"}
+        For Each strType As String In strTypes
             Assert.True(dal.Insert(New DataDesign.DataType With {.TypeName = strType, .Max_Len = 8000, .Max_Plen = 38, .Max_DecLen = 38, .Note = ""}))
         Next
         dal.Fill(DataDesign.My.MyProject.Application.MainDS, "DataType", True)
@@ -62,8 +67,10 @@ Public Class ImportTests
                 row.Cells("T_Select").Value = CStr(row.Cells("g_TableName").Value) <> "Product"
             Next
             frm.btnImport.PerformClick()
+            Assert.Equal(0, DesignTable("Orders").Count)
+            AddTypes("text")
             frm.btnImport.PerformClick()
-            Assert.Equal("您真的导入选定的表吗？ | 从外部数据库导入表成功！ | 您真的导入选定的表吗？ | 从外部数据库导入表成功！", boxes.All)
+            Assert.Equal("您真的导入选定的表吗？ | 列:Note 的数据类型:text 在本项目中不存在，请先在选项设置的数据类型中添加. | 您真的导入选定的表吗？ | 从外部数据库导入表成功！", boxes.All)
         End Using
         frm.Close()
 
@@ -95,11 +102,14 @@ Public Class ImportTests
         frm.tvDatabase.SelectedNode = dbNode.Nodes("T_Product")
         Assert.True(frm.dgvColumnInfo.Visible, "the column grid is hidden")
         Using boxes As New MessageBoxes
+            frm.btnSelectAll.PerformClick()
+            frm.btnImport.PerformClick()
+            Assert.Empty(DesignTable("Goods").Columns)
             For Each row As DataGridViewRow In frm.dgvColumnInfo.Rows
                 row.Cells("C_Select").Value = CStr(row.Cells("gcColumnName").Value) <> "Stock"
             Next
             frm.btnImport.PerformClick()
-            Assert.Equal("您真的导入选定的列吗？ | 从外部数据库导入列成功！", boxes.All)
+            Assert.Equal("您真的导入选定的列吗？ | 列:Stock 的数据类型:smallint 在本项目中不存在，请先在选项设置的数据类型中添加. | 您真的导入选定的列吗？ | 从外部数据库导入列成功！", boxes.All)
         End Using
         frm.Close()
 
