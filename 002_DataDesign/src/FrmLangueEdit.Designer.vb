@@ -80,7 +80,6 @@ Partial Class FrmLangueEdit
         'txtNote
         '
         Me.txtNote.Location = New System.Drawing.Point(35, 148)
-        Me.txtNote.MaxLength = 100
         Me.txtNote.Multiline = True
         Me.txtNote.Name = "txtNote"
         Me.txtNote.Size = New System.Drawing.Size(395, 132)
@@ -89,7 +88,6 @@ Partial Class FrmLangueEdit
         'txtLangueName
         '
         Me.txtLangueName.Location = New System.Drawing.Point(92, 69)
-        Me.txtLangueName.MaxLength = 30
         Me.txtLangueName.Name = "txtLangueName"
         Me.txtLangueName.Size = New System.Drawing.Size(338, 21)
         Me.txtLangueName.TabIndex = 0

@@ -35,8 +35,6 @@ Partial Class FrmNewProject
         Me.txtDataPath = New System.Windows.Forms.TextBox
         Me.Label5 = New System.Windows.Forms.Label
         Me.txtOperatorPWD = New System.Windows.Forms.TextBox
-        Me.Label6 = New System.Windows.Forms.Label
-        Me.txtConfirmPWD = New System.Windows.Forms.TextBox
         Me.btnBackupFile = New System.Windows.Forms.Button
         Me.ofdFile = New System.Windows.Forms.OpenFileDialog
         Me.ToolStrip1.SuspendLayout()
@@ -81,7 +79,6 @@ Partial Class FrmNewProject
         'txtDatabaseName
         '
         Me.txtDatabaseName.Location = New System.Drawing.Point(112, 50)
-        Me.txtDatabaseName.MaxLength = 128
         Me.txtDatabaseName.Name = "txtDatabaseName"
         Me.txtDatabaseName.Size = New System.Drawing.Size(304, 21)
         Me.txtDatabaseName.TabIndex = 0
@@ -98,7 +95,6 @@ Partial Class FrmNewProject
         'txtProjectName
         '
         Me.txtProjectName.Location = New System.Drawing.Point(112, 82)
-        Me.txtProjectName.MaxLength = 60
         Me.txtProjectName.Name = "txtProjectName"
         Me.txtProjectName.Size = New System.Drawing.Size(304, 21)
         Me.txtProjectName.TabIndex = 1
@@ -161,23 +157,6 @@ Partial Class FrmNewProject
         Me.txtOperatorPWD.Size = New System.Drawing.Size(304, 21)
         Me.txtOperatorPWD.TabIndex = 5
         '
-        'Label6
-        '
-        Me.Label6.AutoSize = True
-        Me.Label6.Location = New System.Drawing.Point(24, 214)
-        Me.Label6.Name = "Label6"
-        Me.Label6.Size = New System.Drawing.Size(53, 12)
-        Me.Label6.TabIndex = 12
-        Me.Label6.Text = "确认密码:"
-        '
-        'txtConfirmPWD
-        '
-        Me.txtConfirmPWD.Location = New System.Drawing.Point(112, 210)
-        Me.txtConfirmPWD.Name = "txtConfirmPWD"
-        Me.txtConfirmPWD.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
-        Me.txtConfirmPWD.Size = New System.Drawing.Size(304, 21)
-        Me.txtConfirmPWD.TabIndex = 6
-        '
         'ofdFile
         '
         Me.ofdFile.Filter = "数据备份(*.bak)|*.bak|所有文件(*.*)|*.*"
@@ -187,9 +166,7 @@ Partial Class FrmNewProject
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(440, 256)
-        Me.Controls.Add(Me.txtConfirmPWD)
-        Me.Controls.Add(Me.Label6)
+        Me.ClientSize = New System.Drawing.Size(440, 224)
         Me.Controls.Add(Me.txtOperatorPWD)
         Me.Controls.Add(Me.Label5)
         Me.Controls.Add(Me.txtDataPath)
@@ -227,8 +204,6 @@ Partial Class FrmNewProject
     Friend WithEvents txtDataPath As System.Windows.Forms.TextBox
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents txtOperatorPWD As System.Windows.Forms.TextBox
-    Friend WithEvents Label6 As System.Windows.Forms.Label
-    Friend WithEvents txtConfirmPWD As System.Windows.Forms.TextBox
     Friend WithEvents btnBackupFile As System.Windows.Forms.Button
     Friend WithEvents ofdFile As System.Windows.Forms.OpenFileDialog
 End Class

@@ -34,12 +34,6 @@ Public Class FrmNewProject
                 txtDataPath.Focus()
                 Return False
             End If
-            If txtOperatorPWD.Text <> txtConfirmPWD.Text Then
-                MsgBox("两次输入的密码不一致，请重新输入.", MsgBoxStyle.Information, "操作提示")
-                txtConfirmPWD.Text = ""
-                txtOperatorPWD.Focus()
-                Return False
-            End If
 
             Dim m_DAL As New DatabaseDAL(My.Application.ServerDataInfo)
             ' The restore runs WITH REPLACE, so an existing database of that name must be refused

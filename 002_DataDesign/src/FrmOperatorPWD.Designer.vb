@@ -27,8 +27,6 @@ Partial Class FrmOperatorPWD
         Me.btnCancel = New System.Windows.Forms.ToolStripButton
         Me.Label1 = New System.Windows.Forms.Label
         Me.txtOperatorPWD = New System.Windows.Forms.TextBox
-        Me.Label2 = New System.Windows.Forms.Label
-        Me.txtConfirmPWD = New System.Windows.Forms.TextBox
         Me.ToolStrip1.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -76,30 +74,11 @@ Partial Class FrmOperatorPWD
         Me.txtOperatorPWD.Size = New System.Drawing.Size(180, 21)
         Me.txtOperatorPWD.TabIndex = 0
         '
-        'Label2
-        '
-        Me.Label2.AutoSize = True
-        Me.Label2.Location = New System.Drawing.Point(24, 91)
-        Me.Label2.Name = "Label2"
-        Me.Label2.Size = New System.Drawing.Size(59, 12)
-        Me.Label2.TabIndex = 3
-        Me.Label2.Text = "确认密码:"
-        '
-        'txtConfirmPWD
-        '
-        Me.txtConfirmPWD.Location = New System.Drawing.Point(96, 87)
-        Me.txtConfirmPWD.Name = "txtConfirmPWD"
-        Me.txtConfirmPWD.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
-        Me.txtConfirmPWD.Size = New System.Drawing.Size(180, 21)
-        Me.txtConfirmPWD.TabIndex = 1
-        '
         'FrmOperatorPWD
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(300, 130)
-        Me.Controls.Add(Me.txtConfirmPWD)
-        Me.Controls.Add(Me.Label2)
+        Me.ClientSize = New System.Drawing.Size(300, 96)
         Me.Controls.Add(Me.txtOperatorPWD)
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.ToolStrip1)
@@ -120,6 +99,4 @@ Partial Class FrmOperatorPWD
     Friend WithEvents btnCancel As System.Windows.Forms.ToolStripButton
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents txtOperatorPWD As System.Windows.Forms.TextBox
-    Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents txtConfirmPWD As System.Windows.Forms.TextBox
 End Class

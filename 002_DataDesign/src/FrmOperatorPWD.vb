@@ -1,5 +1,5 @@
 ''' <summary>
-''' Sets an operator's password from a new password typed twice. Callers set m_DAL and OperatorId
+''' Sets an operator's password from a new password. Callers set m_DAL and OperatorId
 ''' before showing it. The DAL belongs to the caller, which disposes it after the dialog closes,
 ''' so this form never disposes it.
 ''' </summary>
@@ -21,13 +21,6 @@ Public Class FrmOperatorPWD
     Private Function SaveRecord() As Boolean
         Dim bsuccess As Boolean = False
         Try
-            If txtOperatorPWD.Text <> txtConfirmPWD.Text Then
-                MsgBox("两次输入的密码不一致，请重新输入.", MsgBoxStyle.Information, "操作提示")
-                txtConfirmPWD.Text = ""
-                txtOperatorPWD.Focus()
-                Return False
-            End If
-
             ' The login check trims what is typed before comparing, so the password is stored
             ' trimmed as well; otherwise surrounding spaces would make it unusable.
             If Not m_DAL.UpdatePWD(txtOperatorPWD.Text.Trim, OperatorId) Then

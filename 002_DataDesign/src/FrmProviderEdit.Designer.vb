@@ -80,7 +80,6 @@ Partial Class FrmProviderEdit
         'txtNote
         '
         Me.txtNote.Location = New System.Drawing.Point(35, 148)
-        Me.txtNote.MaxLength = 100
         Me.txtNote.Multiline = True
         Me.txtNote.Name = "txtNote"
         Me.txtNote.Size = New System.Drawing.Size(395, 132)
@@ -89,7 +88,6 @@ Partial Class FrmProviderEdit
         'txtProviderName
         '
         Me.txtProviderName.Location = New System.Drawing.Point(116, 69)
-        Me.txtProviderName.MaxLength = 30
         Me.txtProviderName.Name = "txtProviderName"
         Me.txtProviderName.Size = New System.Drawing.Size(314, 21)
         Me.txtProviderName.TabIndex = 0

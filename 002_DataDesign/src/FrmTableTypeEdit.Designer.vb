@@ -80,7 +80,6 @@ Partial Class FrmTableTypeEdit
         'txtNote
         '
         Me.txtNote.Location = New System.Drawing.Point(35, 148)
-        Me.txtNote.MaxLength = 60
         Me.txtNote.Multiline = True
         Me.txtNote.Name = "txtNote"
         Me.txtNote.Size = New System.Drawing.Size(395, 132)
@@ -89,7 +88,6 @@ Partial Class FrmTableTypeEdit
         'txtTypeName
         '
         Me.txtTypeName.Location = New System.Drawing.Point(92, 69)
-        Me.txtTypeName.MaxLength = 30
         Me.txtTypeName.Name = "txtTypeName"
         Me.txtTypeName.Size = New System.Drawing.Size(338, 21)
         Me.txtTypeName.TabIndex = 0

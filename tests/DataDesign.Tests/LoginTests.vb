@@ -39,7 +39,7 @@ Public Class LoginTests
     End Sub
 
     ''' <summary>Fills FrmNewProject as frmLogin's 新 opens it and presses 创建</summary>
-    Private Shared Function CreateProject(strDatabase As String, strPassword As String, strConfirm As String) As String
+    Private Shared Function CreateProject(strDatabase As String, strPassword As String) As String
         Dim strBackup As String = StandIn.BackupFile()
         StandIn.UseDatabase("master")
         Using frm As New DataDesign.FrmNewProject, boxes As New MessageBoxes
@@ -49,7 +49,6 @@ Public Class LoginTests
             frm.txtBackupFile.Text = strBackup
             frm.txtDataPath.Text = IO.Path.GetTempPath()
             frm.txtOperatorPWD.Text = strPassword
-            frm.txtConfirmPWD.Text = strConfirm
             frm.btnSave.PerformClick()
             Return boxes.All
         End Using
@@ -58,17 +57,16 @@ Public Class LoginTests
     <Fact>
     Public Sub NewProjectIsRestoredFromABackupAndListedWithItsPassword()
         Dim strDatabase As String = "N" & Guid.NewGuid().ToString("N").Substring(0, 10)
-        Assert.Equal("设计方案创建成功.", CreateProject(strDatabase, "pw1", "pw1"))
+        Assert.Equal("设计方案创建成功.", CreateProject(strDatabase, "pw1"))
         Assert.Equal("Shop " & strDatabase, New DatabaseDAL(DataDesign.My.MyProject.Application.ServerDataInfo).GetProjectDatabaseList()(strDatabase))
         StandIn.UseDatabase(strDatabase)
         Assert.True(New OperatorDAL(DataDesign.My.MyProject.Application.ServerDataInfo).CheckPWD("pw1", 1))
     End Sub
 
     <Fact>
-    Public Sub NewProjectRefusesDifferingPasswordsAndAnExistingDatabase()
+    Public Sub NewProjectRefusesAnExistingDatabase()
         Dim strExisting As String = StandIn.NewProject()
-        Assert.Equal("两次输入的密码不一致，请重新输入.", CreateProject("N1", "a", "b"))
-        Assert.Equal("数据库:" & strExisting & " 已经存在。", CreateProject(strExisting, "a", "a"))
+        Assert.Equal("数据库:" & strExisting & " 已经存在。", CreateProject(strExisting, "a"))
     End Sub
 
 End Class
