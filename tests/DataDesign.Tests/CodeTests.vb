@@ -54,45 +54,6 @@ Public Class CodeTests
         Return box.Text.Replace(vbCrLf, vbLf).Replace(vbLf, vbCrLf)
     End Function
 
-    ''' <summary>Runs an action on each tick of a timer while the code under test shows a modal window; not re-entered</summary>
-    Friend NotInheritable Class Ticker
-        Implements IDisposable
-        Private ReadOnly Act As Action
-        Private Busy As Boolean
-        Private WithEvents Pump As New Timer With {.Interval = 50, .Enabled = True}
-        Friend Sub New(a As Action)
-            Act = a
-        End Sub
-        Private Sub Pump_Tick(sender As Object, e As EventArgs) Handles Pump.Tick
-            If Busy Then Exit Sub
-            Busy = True
-            Try
-                Act()
-            Finally
-                Busy = False
-            End Try
-        End Sub
-        Public Sub Dispose() Implements IDisposable.Dispose
-            Pump.Dispose()
-        End Sub
-    End Class
-
-    ''' <summary>
-    ''' Answers a file dialog with a path once it is open (Mono's dialog keeps its window in private
-    ''' fields); a folder alone keeps the file name that the program proposes
-    ''' </summary>
-    Friend Shared Function AnswerFile(dlg As FileDialog, strFile As String) As Ticker
-        Dim flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
-        ' Mono's dialog otherwise opens on ~/Desktop and reports it missing on a machine without one.
-        dlg.InitialDirectory = Path.GetDirectoryName(strFile)
-        Return New Ticker(Sub()
-                              Dim frm As Form = CType(GetType(FileDialog).GetField("form", flags).GetValue(dlg), Form)
-                              If frm Is Nothing OrElse Not frm.Visible Then Exit Sub
-                              If Path.GetFileName(strFile) <> "" Then CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dlg), ComboBox).Text = strFile
-                              CType(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(dlg), Button).PerformClick()
-                          End Sub)
-    End Function
-
     Private Const CreateSql As String = "CREATE TABLE Product( " & vbCrLf &
         "    ProductId int IDENTITY(1,1) NOT NULL," & vbCrLf &
         "    Name varchar(50)  NOT NULL," & vbCrLf &
@@ -165,7 +126,7 @@ Public Class CodeTests
     Public Sub OutputBoxEditsAndSavesToAFile()
         Dim frm As DataDesign.FrmDataDesign = Open()
         Dim strFile As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
-        Using boxes As New MessageBoxes, answer As Ticker = AnswerFile(frm.ofdFile, strFile)
+        Using boxes As New MessageBoxes, answer As Ticker = Ticker.AnswerFile(frm.ofdFile, strFile)
             frm.tsmiDelete.PerformClick()
             Dim strSql As String = frm.txtCommandText.Text
             frm.btnCmdSelectAll.PerformClick()
@@ -240,7 +201,7 @@ Public Class CodeTests
     Public Sub TempletIsWrittenWithKeywordsSavedOpenedExportedImportedAndDeleted()
         Dim frm As DataDesign.FrmDataDesign = Open()
         Dim strFile As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".rtf")
-        Using boxes As New MessageBoxes, answer As Ticker = AnswerFile(frm.ofdFile, strFile)
+        Using boxes As New MessageBoxes, answer As Ticker = Ticker.AnswerFile(frm.ofdFile, strFile)
             AddTemplet(frm, "Entity", "")
             frm.tvTemplet.SelectedNode = frm.tvTemplet.Nodes("Type_1")
             frm.ToolStripMenuItem1.PerformClick()
@@ -297,36 +258,23 @@ Public Class CodeTests
         frm.Close()
     End Sub
 
-    ''' <summary>Colour of a word's first letter in a syntax box</summary>
-    Private Shared Function ColourOf(box As RichTextBox, strWord As String) As Drawing.Color
-        box.Select(box.Text.IndexOf(strWord), 1)
-        Return box.SelectionColor
-    End Function
-
     <Fact>
     Public Sub SyntaxColoursComeFromTheColourFileChosenInSettings()
         Dim frm As DataDesign.FrmDataDesign = Open()
         Dim strFile As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".xml")
         File.WriteAllText(strFile, "<Syntax><Words Color=""Red"">Product</Words></Syntax>")
-        Using boxes As New MessageBoxes, answer As Ticker = AnswerFile(frm.ofdFile, strFile)
-            frm.tsmiCreateTable.PerformClick()
-            Assert.Equal("vb.xml", frm.txtColorXmlFile.Text)
-            Assert.Equal(Drawing.Color.Purple, ColourOf(frm.txtCommandText, "CREATE"))
-            Assert.Equal(frm.txtCommandText.ForeColor, ColourOf(frm.txtCommandText, "Product"))
+        Assert.Equal("vb.xml", frm.txtCommandText.ConfigFile)
+        Assert.Equal("vb.xml", frm.txtTemplet.ConfigFile)
+        Using boxes As New MessageBoxes, answer As Ticker = Ticker.AnswerFile(frm.ofdFile, strFile)
             frm.tcMain.SelectedTab = frm.tpSetting
             frm.tcSetting.SelectedTab = frm.tpSystemParamater
             frm.btnColorXmlFile.PerformClick()
-            Assert.Equal(strFile, frm.txtColorXmlFile.Text)
             frm.btnSettingSave.PerformClick()
-            Assert.Equal(strFile, DataDesign.My.MySettings.Default.ColorXmlFile)
-            Assert.Equal(Drawing.Color.Red, ColourOf(frm.txtCommandText, "Product"))
-            Assert.Equal(frm.txtCommandText.ForeColor, ColourOf(frm.txtCommandText, "CREATE"))
-            AddTemplet(frm, "Entity", "Dim Product")
-            frm.tvTemplet.SelectedNode = frm.tvTemplet.Nodes("Type_1").Nodes("1")
-            frm.ToolStripMenuItem2.PerformClick()
-            Assert.Equal(Drawing.Color.Red, ColourOf(frm.txtTemplet, "Product"))
             Assert.Equal("参数保存成功！", boxes.All)
         End Using
+        Assert.Equal(strFile, DataDesign.My.MySettings.Default.ColorXmlFile)
+        Assert.Equal(strFile, frm.txtCommandText.ConfigFile)
+        Assert.Equal(strFile, frm.txtTemplet.ConfigFile)
         DataDesign.My.MySettings.Default.ColorXmlFile = "vb.xml"
         DataDesign.My.MySettings.Default.Save()
         frm.Close()

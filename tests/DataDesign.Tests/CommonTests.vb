@@ -21,7 +21,8 @@ Public Class CommonTests
         db.FillDataset(ds, "Item", "SELECT Id, Name FROM Item ORDER BY Id", CommandType.Text)
         Assert.Equal("b", ds.Tables("Item").Rows(1)("Name"))
         Assert.Equal(2L, CLng(db.ExecuteScalar("SELECT COUNT(*) FROM Item", CommandType.Text)))
-        Assert.True(db.Exists("SELECT COUNT(*) FROM Item WHERE Name=@Name", New SQLiteParameter() {New SQLiteParameter("@Name", "a")}))
+        Assert.True(db.Exists("SELECT Id FROM Item WHERE Name=@Name", New SQLiteParameter() {New SQLiteParameter("@Name", "a")}))
+        Assert.False(db.Exists("SELECT Id FROM Item WHERE Name=@Name", New SQLiteParameter() {New SQLiteParameter("@Name", "z")}))
         Assert.Equal(8, db.GetMaxID("Id", "Item"))
     End Sub
 

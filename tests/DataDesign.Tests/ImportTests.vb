@@ -28,14 +28,13 @@ Public Class ImportTests
     ''' <summary>Shows the form; its data-connection dialog is answered with the stand-in's address and login</summary>
     Private Shared Function OpenTableList(bytMode As Byte, Optional strTableId As String = Nothing) As DataDesign.FrmGetTableList
         Dim frm As New DataDesign.FrmGetTableList With {.SelectMode = bytMode, .TableId = strTableId}
-        Using pump As New Timer With {.Interval = 50, .Enabled = True}
-            AddHandler pump.Tick, Sub()
-                                      For Each dialog In Application.OpenForms.OfType(Of Microsoft.Data.ConnectionUI.DataConnectionDialog)().Where(Function(d) d.Visible).ToList()
-                                          SetText(dialog, "txtPort", StandIn.Port.ToString)
-                                          SetText(dialog, "txtPWD", StandIn.Password)
-                                          dialog.DialogResult = DialogResult.OK
-                                      Next
-                                  End Sub
+        Using New Ticker(Sub()
+                             For Each dialog In Application.OpenForms.OfType(Of Microsoft.Data.ConnectionUI.DataConnectionDialog)().Where(Function(d) d.Visible).ToList()
+                                 SetText(dialog, "txtPort", StandIn.Port.ToString)
+                                 SetText(dialog, "txtPWD", StandIn.Password)
+                                 dialog.DialogResult = DialogResult.OK
+                             Next
+                         End Sub)
             frm.Show()
         End Using
         frm.tvDatabase.SelectedNode = frm.tvDatabase.Nodes("D_ImportSource")

@@ -1,3 +1,4 @@
+Imports System.Windows.Forms
 Imports DataDesign.DAL
 Imports Xunit
 
@@ -36,6 +37,39 @@ Public Class LoginTests
         Dim result = Login(strDatabase, "wrong", "wrong", "admin")
         Assert.False(result.Form.FormResult)
         Assert.Equal("您输入的密码验证失败！ | 您输入的密码验证失败！ | 您的登录次数超过了系统限制。", result.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub ConnectionSettingsOpenedByTheLoginAreTestedAndSaved()
+        StandIn.UseDatabase("master")
+        With DataDesign.My.MySettings.Default
+            .ServerName = "localhost"
+            .PortId = "1"
+            .UserId = "nobody"
+        End With
+        Using boxes As New MessageBoxes, settings As New Ticker(
+                Sub()
+                    For Each dlg As DataDesign.frmDatabaseType In Application.OpenForms.OfType(Of DataDesign.frmDatabaseType)().Where(Function(f) f.Visible).ToList()
+                        dlg.txtServerName_1.Text = "127.0.0.1"
+                        dlg.txtPort_1.Text = StandIn.Port.ToString
+                        dlg.txtUserId_1.Text = "sa"
+                        dlg.txtUserPWD_1.Text = "wrong"
+                        dlg.btnTest.PerformClick()
+                        dlg.txtUserPWD_1.Text = StandIn.Password
+                        dlg.btnTest.PerformClick()
+                        dlg.btnSave.PerformClick()
+                        dlg.btnExit.PerformClick()
+                    Next
+                End Sub), frm As New DataDesign.frmLogin
+            frm.Show()
+            Application.DoEvents()
+            Assert.Equal("数据库连接失败，是否重新设置服务器连接参数？ | 数据库连接失败！请检查服务器名称、文件路径、用户ID、用户密码及端口是否设置正确。 | " &
+                         "数据库连接成功！请按[保存]将当前设置保存。 | 数据库设置保存成功。", boxes.All)
+            Assert.Contains("DataDesign", frm.cmbProject.Items.Cast(Of String)())
+        End Using
+        With DataDesign.My.MySettings.Default
+            Assert.Equal("127.0.0.1 " & StandIn.Port & " sa", String.Join(" ", .ServerName, .PortId, .UserId))
+        End With
     End Sub
 
     ''' <summary>Fills FrmNewProject as frmLogin's 新 opens it and presses 创建</summary>

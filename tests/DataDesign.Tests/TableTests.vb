@@ -34,14 +34,12 @@ Public Class TableTests
     ''' </summary>
     Private Shared Sub OnDialog(Of T As Form)(open As Action, act As Action(Of T))
         Dim shown As T = Nothing
-        Using tm As New Timer With {.Interval = 50}
-            AddHandler tm.Tick, Sub()
-                                    Dim d As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
-                                    If d Is Nothing OrElse shown IsNot Nothing Then Return
-                                    shown = d
-                                    act(d)
-                                End Sub
-            tm.Start()
+        Using New Ticker(Sub()
+                             Dim d As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
+                             If d Is Nothing OrElse shown IsNot Nothing Then Return
+                             shown = d
+                             act(d)
+                         End Sub)
             open()
         End Using
         Assert.True(shown IsNot Nothing, GetType(T).Name & " was not shown")
