@@ -7,671 +7,1057 @@ Imports System.IO
 Imports System.Text
 Imports System.Text.RegularExpressions
 
-Public Class SqlErr
+''' <summary>
+''' A SQL Server error: its number, class and message, as the ERROR token carries them.
+''' </summary>
+Public Class SqlServerError
     Inherits Exception
-    Public Num As Integer, Cls As Byte
-    Sub New(num As Integer, msg As String, Optional cls As Byte = 16)
-        MyBase.New(msg) : Me.Num = num : Me.Cls = cls
+
+    Public Number As Integer
+    Public ErrorClass As Byte
+
+    ''' <summary>
+    ''' An error of class 16 unless another class is given.
+    ''' </summary>
+    Public Sub New(ByVal intNumber As Integer, ByVal strMessage As String, Optional ByVal bytClass As Byte = 16)
+        MyBase.New(strMessage)
+        Me.Number = intNumber
+        Me.ErrorClass = bytClass
     End Sub
 End Class
 
-''' <summary>A result column: T is int, smallint, tinyint, bigint, bit, datetime, float, decimal, nvarchar or varbinary.</summary>
-Public Class Col
-    Public Name As String, T As String, Len As Integer = -1, Scale As Integer
+''' <summary>
+''' A result column: TypeName is int, smallint, tinyint, bigint, bit, datetime, float, decimal, nvarchar or varbinary.
+''' </summary>
+Public Class ResultColumn
+    Public ColumnName As String
+    Public TypeName As String
+    Public Length As Integer = -1
+    Public Scale As Integer
 End Class
 
-''' <summary>What one statement gives back: an environment change, rows, a row count, or an error.</summary>
-Public Class Res
-    Public Cols As List(Of Col), Rows As New List(Of Object())
-    Public Count As Long = -1, Cmd As Integer
-    Public Env As Integer, EnvNew As Object, EnvOld As Object
-    Public Err As SqlErr
+''' <summary>
+''' What one statement gives back: an environment change, rows, a row count, or an error.
+''' </summary>
+Public Class StatementResult
+    Public Columns As List(Of ResultColumn)
+    Public Rows As New List(Of Object())
+    Public RowCount As Long = -1
+    Public CommandCode As Integer
+    Public EnvChangeType As Integer
+    Public EnvNewValue As Object
+    Public EnvOldValue As Object
+    Public ErrorInfo As SqlServerError
 End Class
 
-''' <summary>One client session: its current database, its SQLite connection and transaction.</summary>
+''' <summary>
+''' One client session: its current database, its SQLite connection and transaction.
+''' </summary>
 Public Class Session
-    Public Shared DataDir As String, Lock As New Object, Ansi As Encoding = Encoding.GetEncoding(936)
-    Shared spids As Integer = 50
-    Public Db As String = "master", LoginDb As String = "master", Spid As Integer, Tran As Integer, TranId As Long
-    Private cn As SQLiteConnection, att As New List(Of String), cats As New HashSet(Of String), lastCat As String
-    Private lastId As Object = DBNull.Value, rowCnt As Long
-    Shared ReadOnly CI As StringComparison = StringComparison.OrdinalIgnoreCase, Inv As CultureInfo = CultureInfo.InvariantCulture
-    Shared ReadOnly CatNames As String() = {"sysobjects", "syscolumns", "systypes", "sysindexes", "sysindexkeys", "syscomments", "sysproperties"}
-    Const NowSql As String = "(strftime('%Y-%m-%d %H:%M:%f','now','localtime'))"
+    Public Shared DataFolder As String
+    ''' <summary>
+    ''' Held while a request runs, so that one request runs at a time.
+    ''' </summary>
+    Public Shared Lock As New Object
+    ''' <summary>
+    ''' The code page of varchar text (Chinese_PRC_CI_AS).
+    ''' </summary>
+    Public Shared AnsiEncoding As Encoding = Encoding.GetEncoding(936)
+    Public Database As String = "master"
+    Private _LoginDatabase As String = "master"
+    Private _TranCount As Integer
+    Private _TranId As Long
+    Private _Connection As SQLiteConnection
+    Private _Attached As New List(Of String)
+    Private _BuiltCatalogs As New HashSet(Of String)
+    Private _LastCatalogDatabase As String
+    Private _LastIdentity As Object = DBNull.Value
+    Private Shared ReadOnly IgnoreCase As StringComparison = StringComparison.OrdinalIgnoreCase
+    Private Shared ReadOnly Invariant As CultureInfo = CultureInfo.InvariantCulture
+    Private Shared ReadOnly CatalogNames As String() = {"sysobjects", "syscolumns", "systypes", "sysindexes", "sysindexkeys", "syscomments", "sysproperties"}
+    Private Const NowSql As String = "(strftime('%Y-%m-%d %H:%M:%f','now','localtime'))"
+    Private Const DateFormat As String = "yyyy-MM-dd HH:mm:ss.fff"
     ' name xtype xusertype length prec scale ("-" = NULL)
-    Shared ReadOnly Types As Dictionary(Of String, String()) = "bit 104 104 1 1 0|tinyint 48 48 1 3 0|smallint 52 52 2 5 0|int 56 56 4 10 0|bigint 127 127 8 19 0|real 59 59 4 24 -|float 62 62 8 53 -|money 60 60 8 19 4|smallmoney 122 122 4 10 4|decimal 106 106 17 38 0|numeric 108 108 17 38 0|datetime 61 61 8 23 3|smalldatetime 58 58 4 16 0|char 175 175 8000 8000 -|varchar 167 167 8000 8000 -|text 35 35 16 0 -|nchar 239 239 8000 4000 -|nvarchar 231 231 8000 4000 -|ntext 99 99 16 0 -|binary 173 173 8000 8000 -|varbinary 165 165 8000 8000 -|image 34 34 16 0 -|uniqueidentifier 36 36 16 0 -|timestamp 189 189 8 0 -|sql_variant 98 98 8016 0 -|sysname 231 256 256 128 -".Split("|"c).ToDictionary(Function(x) x.Split(" "c)(0), Function(x) x.Split(" "c))
+    Private Shared ReadOnly SqlTypes As Dictionary(Of String, String()) = "bit 104 104 1 1 0|tinyint 48 48 1 3 0|smallint 52 52 2 5 0|int 56 56 4 10 0|bigint 127 127 8 19 0|real 59 59 4 24 -|float 62 62 8 53 -|money 60 60 8 19 4|smallmoney 122 122 4 10 4|decimal 106 106 17 38 0|numeric 108 108 17 38 0|datetime 61 61 8 23 3|smalldatetime 58 58 4 16 0|char 175 175 8000 8000 -|varchar 167 167 8000 8000 -|text 35 35 16 0 -|nchar 239 239 8000 4000 -|nvarchar 231 231 8000 4000 -|ntext 99 99 16 0 -|binary 173 173 8000 8000 -|varbinary 165 165 8000 8000 -|image 34 34 16 0 -|uniqueidentifier 36 36 16 0 -|timestamp 189 189 8 0 -|sql_variant 98 98 8016 0 -|sysname 231 256 256 128 -".Split("|"c).ToDictionary(Function(strType) strType.Split(" "c)(0), Function(strType) strType.Split(" "c))
 
-    Sub New()
-        Spid = Threading.Interlocked.Increment(spids)
-        Open("master")
+    ''' <summary>
+    ''' A new session starts in master.
+    ''' </summary>
+    Public Sub New()
+        OpenDatabase("master")
     End Sub
 
 #Region "Helpers"
-    Public Shared Function Q(s As String) As String
-        Return """" & s.Replace("""", """""") & """"
+    ''' <summary>
+    ''' A name quoted for SQLite: "name", with " doubled.
+    ''' </summary>
+    Private Shared Function QuoteName(ByVal strName As String) As String
+        Return """" & strName.Replace("""", """""") & """"
     End Function
-    Shared Function Unq(s As String) As String
-        If s.Length > 1 AndAlso (s(0) = """"c OrElse s(0) = "'"c) Then Return s.Substring(1, s.Length - 2).Replace(s(0) & s(0), s(0))
-        Return s
+
+    ''' <summary>
+    ''' A "name" or 'text' token without its quotes; any other token as it is.
+    ''' </summary>
+    Private Shared Function Unquote(ByVal strToken As String) As String
+        If strToken.Length > 1 AndAlso (strToken(0) = """"c OrElse strToken(0) = "'"c) Then
+            Dim strQuote As String = strToken.Substring(0, 1)
+            Return strToken.Substring(1, strToken.Length - 2).Replace(strQuote & strQuote, strQuote)
+        End If
+        Return strToken
     End Function
-    Shared Function Lit(v As Object) As String
-        If v Is Nothing OrElse v Is DBNull.Value Then Return "NULL"
-        If TypeOf v Is Boolean Then Return If(CBool(v), "1", "0")
-        If TypeOf v Is DateTime Then Return "'" & CDate(v).ToString("yyyy-MM-dd HH:mm:ss.fff", Inv) & "'"
-        If TypeOf v Is Byte() Then Return "X'" & BitConverter.ToString(CType(v, Byte())).Replace("-", "") & "'"
-        If TypeOf v Is String OrElse TypeOf v Is Guid OrElse TypeOf v Is Char Then Return "'" & v.ToString().Replace("'", "''") & "'"
-        Return Convert.ToString(v, Inv)
+
+    ''' <summary>
+    ''' A value written as a SQLite literal.
+    ''' </summary>
+    Private Shared Function Literal(ByVal objValue As Object) As String
+        If objValue Is Nothing OrElse objValue Is DBNull.Value Then Return "NULL"
+        If TypeOf objValue Is Boolean Then Return If(CBool(objValue), "1", "0")
+        If TypeOf objValue Is DateTime Then Return "'" & CDate(objValue).ToString(DateFormat, Invariant) & "'"
+        If TypeOf objValue Is Byte() Then Return "X'" & BitConverter.ToString(CType(objValue, Byte())).Replace("-", "") & "'"
+        If TypeOf objValue Is String OrElse TypeOf objValue Is Guid OrElse TypeOf objValue Is Char Then Return "'" & objValue.ToString().Replace("'", "''") & "'"
+        Return Convert.ToString(objValue, Invariant)
     End Function
-    Shared Function Kw(t As List(Of String), i As Integer, w As String) As Boolean
-        Return i >= 0 AndAlso i < t.Count AndAlso String.Equals(t(i), w, CI)
+
+    ''' <summary>
+    ''' A client parameter's value as SQLite is handed it: NULL, 1 or 0 for a bit, text for dates,
+    ''' strings and GUIDs, bytes, and for a number the integer or real its invariant text reads as.
+    ''' </summary>
+    Private Shared Function BindValue(ByVal objValue As Object) As Object
+        If objValue Is Nothing OrElse objValue Is DBNull.Value Then Return DBNull.Value
+        If TypeOf objValue Is Boolean Then Return If(CBool(objValue), 1L, 0L)
+        If TypeOf objValue Is DateTime Then Return CDate(objValue).ToString(DateFormat, Invariant)
+        If TypeOf objValue Is Byte() Then Return objValue
+        If TypeOf objValue Is String OrElse TypeOf objValue Is Guid OrElse TypeOf objValue Is Char Then Return objValue.ToString()
+        Dim strNumber As String = Convert.ToString(objValue, Invariant)
+        Dim lngNumber As Long
+        If Long.TryParse(strNumber, NumberStyles.AllowLeadingSign, Invariant, lngNumber) Then Return lngNumber
+        Return Double.Parse(strNumber, Invariant)
     End Function
-    Shared Function IsId(x As String) As Boolean
-        Return x.Length > 0 AndAlso (x(0) = """"c OrElse x(0) = "_"c OrElse x(0) = "#"c OrElse Char.IsLetter(x(0)))
+
+    ''' <summary>
+    ''' Whether token intIndex is the keyword strWord, in any case.
+    ''' </summary>
+    Private Shared Function IsWord(ByVal lstTokens As List(Of String), ByVal intIndex As Integer, ByVal strWord As String) As Boolean
+        Return intIndex >= 0 AndAlso intIndex < lstTokens.Count AndAlso String.Equals(lstTokens(intIndex), strWord, IgnoreCase)
     End Function
-    ''' <summary>Index of the ")" closing the level that starts at i, or t.Count.</summary>
-    Shared Function SegEnd(t As List(Of String), i As Integer) As Integer
-        Dim d = 0
-        For k = i To t.Count - 1
-            If t(k) = "(" Then d += 1
-            If t(k) = ")" Then
-                If d = 0 Then Return k
-                d -= 1
+
+    ''' <summary>
+    ''' Whether a token is a name: quoted, or starting with a letter, _ or #.
+    ''' </summary>
+    Private Shared Function IsName(ByVal strToken As String) As Boolean
+        Return strToken.Length > 0 AndAlso (strToken(0) = """"c OrElse strToken(0) = "_"c OrElse strToken(0) = "#"c OrElse Char.IsLetter(strToken(0)))
+    End Function
+
+    ''' <summary>
+    ''' Index of the ")" closing the level that starts at intStart, or the token count.
+    ''' </summary>
+    Private Shared Function LevelEnd(ByVal lstTokens As List(Of String), ByVal intStart As Integer) As Integer
+        Dim intDepth As Integer = 0
+        For intIndex As Integer = intStart To lstTokens.Count - 1
+            If lstTokens(intIndex) = "(" Then intDepth += 1
+            If lstTokens(intIndex) = ")" Then
+                If intDepth = 0 Then Return intIndex
+                intDepth -= 1
             End If
         Next
-        Return t.Count
+        Return lstTokens.Count
     End Function
-    Shared Function FixPath(p As String) As String
-        p = p.Trim().Replace("\"c, "/"c)
-        If p.Length > 1 AndAlso p(1) = ":"c Then p = p.Substring(2)
-        Return Path.GetFullPath(p)
+
+    ''' <summary>
+    ''' A Windows path as a full path here: backslashes become slashes and a drive letter goes.
+    ''' </summary>
+    Private Shared Function LocalPath(ByVal strPath As String) As String
+        strPath = strPath.Trim().Replace("\"c, "/"c)
+        If strPath.Length > 1 AndAlso strPath(1) = ":"c Then strPath = strPath.Substring(2)
+        Return Path.GetFullPath(strPath)
     End Function
-    Shared Function DbFile(name As String) As String
-        For Each f In Directory.GetFiles(DataDir, "*.db")
-            If String.Equals(Path.GetFileNameWithoutExtension(f), name, CI) Then Return f
+
+    ''' <summary>
+    ''' The SQLite file of a database, found without regard to case, or Nothing.
+    ''' </summary>
+    Private Shared Function DatabaseFile(ByVal strName As String) As String
+        For Each strFile As String In Directory.GetFiles(DataFolder, "*.db")
+            If String.Equals(Path.GetFileNameWithoutExtension(strFile), strName, IgnoreCase) Then Return strFile
         Next
         Return Nothing
     End Function
-    Shared Function NoDb(name As String) As SqlErr
-        Return New SqlErr(911, $"Database '{name}' does not exist. Make sure that the name is entered correctly.")
+
+    ''' <summary>
+    ''' The error SQL Server gives for a database that does not exist.
+    ''' </summary>
+    Private Shared Function NoDatabase(ByVal strName As String) As SqlServerError
+        Return New SqlServerError(911, $"Database '{strName}' does not exist. Make sure that the name is entered correctly.")
     End Function
-    Shared Function Conn(f As String) As SQLiteConnection
-        Dim c As New SQLiteConnection("Data Source=" & f & ";Pooling=False;Default Timeout=5")
-        c.Open()
-        Using cmd As New SQLiteCommand("PRAGMA busy_timeout=5000", c) : cmd.ExecuteNonQuery() : End Using
-        Return c
+
+    ''' <summary>
+    ''' An open SQLite connection to a file (or :memory:) that waits up to 5 seconds for a lock.
+    ''' </summary>
+    Private Shared Function OpenFile(ByVal strFile As String) As SQLiteConnection
+        Dim objConnection As New SQLiteConnection("Data Source=" & strFile & ";Pooling=False;Default Timeout=5")
+        objConnection.Open()
+        Using objCommand As New SQLiteCommand("PRAGMA busy_timeout=5000", objConnection)
+            objCommand.ExecuteNonQuery()
+        End Using
+        Return objConnection
     End Function
-    Shared Sub CopyDb(src As String, dst As String)
-        Using a = Conn(src), b = Conn(dst)
-            a.BackupDatabase(b, "main", "main", -1, Nothing, 0)
+
+    ''' <summary>
+    ''' Copies one SQLite file into another with SQLite's backup.
+    ''' </summary>
+    Private Shared Sub CopyDatabase(ByVal strSource As String, ByVal strTarget As String)
+        Using objSource As SQLiteConnection = OpenFile(strSource), objTarget As SQLiteConnection = OpenFile(strTarget)
+            objSource.BackupDatabase(objTarget, "main", "main", -1, Nothing, 0)
         End Using
     End Sub
-    Sub Run(sql As String)
-        Using cmd As New SQLiteCommand(sql, cn) : cmd.ExecuteNonQuery() : End Using
+
+    ''' <summary>
+    ''' Runs SQLite text on the session's connection.
+    ''' </summary>
+    Private Sub RunSql(ByVal strSql As String)
+        Using objCommand As New SQLiteCommand(strSql, _Connection)
+            objCommand.ExecuteNonQuery()
+        End Using
     End Sub
-    Function Rows(sql As String) As List(Of Object())
-        Dim l As New List(Of Object())
-        Using cmd As New SQLiteCommand(sql, cn), r = cmd.ExecuteReader()
-            While r.Read()
-                Dim a(r.FieldCount - 1) As Object
-                r.GetValues(a) : l.Add(a)
+
+    ''' <summary>
+    ''' The rows a SQLite query gives on the session's connection.
+    ''' </summary>
+    Private Function ReadRows(ByVal strSql As String) As List(Of Object())
+        Dim lstRows As New List(Of Object())
+        Using objCommand As New SQLiteCommand(strSql, _Connection), objReader As SQLiteDataReader = objCommand.ExecuteReader()
+            While objReader.Read()
+                Dim arrValues(objReader.FieldCount - 1) As Object
+                objReader.GetValues(arrValues)
+                lstRows.Add(arrValues)
             End While
         End Using
-        Return l
+        Return lstRows
     End Function
-    Public Shared Function ToErr(ex As Exception) As SqlErr
-        If TypeOf ex Is SqlErr Then Return CType(ex, SqlErr)
-        Dim m = ex.Message.Split({vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries).Last().Trim()
-        Dim g = Regex.Match(m, "^no such (table|column): (.+)$")
-        If g.Success Then Return New SqlErr(If(g.Groups(1).Value = "table", 208, 207), $"Invalid {If(g.Groups(1).Value = "table", "object", "column")} name '{g.Groups(2).Value}'.")
-        If m.StartsWith("UNIQUE constraint failed") Then Return New SqlErr(2627, "Violation of PRIMARY KEY or UNIQUE KEY constraint. Cannot insert duplicate key (" & m & ").", 14)
-        If m.StartsWith("NOT NULL constraint failed") Then Return New SqlErr(515, "Cannot insert the value NULL into column (" & m & "); column does not allow nulls.")
-        If m.Contains("database is locked") Then Return New SqlErr(1222, "Lock request time out period exceeded.")
-        Return New SqlErr(If(m.Contains("syntax error"), 102, 50000), m)
+
+    ''' <summary>
+    ''' The SQL Server error that stands for an exception, SQLite's ones mapped to the nearest number.
+    ''' </summary>
+    Public Shared Function ToSqlError(ByVal ex As Exception) As SqlServerError
+        If TypeOf ex Is SqlServerError Then Return CType(ex, SqlServerError)
+        Dim strMessage As String = ex.Message.Split({vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries).Last().Trim()
+        Dim objMatch As Match = Regex.Match(strMessage, "^no such (table|column): (.+)$")
+        If objMatch.Success Then
+            Dim blnTable As Boolean = objMatch.Groups(1).Value = "table"
+            Return New SqlServerError(If(blnTable, 208, 207), $"Invalid {If(blnTable, "object", "column")} name '{objMatch.Groups(2).Value}'.")
+        End If
+        If strMessage.StartsWith("UNIQUE constraint failed") Then Return New SqlServerError(2627, "Violation of PRIMARY KEY or UNIQUE KEY constraint. Cannot insert duplicate key (" & strMessage & ").", 14)
+        If strMessage.StartsWith("NOT NULL constraint failed") Then Return New SqlServerError(515, "Cannot insert the value NULL into column (" & strMessage & "); column does not allow nulls.")
+        If strMessage.Contains("database is locked") Then Return New SqlServerError(1222, "Lock request time out period exceeded.")
+        Return New SqlServerError(If(strMessage.Contains("syntax error"), 102, 50000), strMessage)
     End Function
 #End Region
 
 #Region "Databases and transactions"
-    Sub Open(name As String)
-        Dim f As String = Nothing
-        If Not String.Equals(name, "master", CI) Then
-            f = DbFile(name)
-            If f Is Nothing Then Throw NoDb(name)
+    ''' <summary>
+    ''' Makes a database the current one, on a new SQLite connection.
+    ''' </summary>
+    Private Sub OpenDatabase(ByVal strName As String)
+        Dim strFile As String = Nothing
+        If Not String.Equals(strName, "master", IgnoreCase) Then
+            strFile = DatabaseFile(strName)
+            If strFile Is Nothing Then Throw NoDatabase(strName)
         End If
-        If cn IsNot Nothing Then cn.Dispose()
-        cn = Conn(If(f, ":memory:")) : att.Clear() : Tran = 0
-        Db = If(f Is Nothing, "master", Path.GetFileNameWithoutExtension(f))
+        If _Connection IsNot Nothing Then _Connection.Dispose()
+        _Connection = OpenFile(If(strFile, ":memory:"))
+        _Attached.Clear()
+        _TranCount = 0
+        Database = If(strFile Is Nothing, "master", Path.GetFileNameWithoutExtension(strFile))
     End Sub
-    Public Sub Login(name As String)
-        Open(name) : LoginDb = Db
+
+    ''' <summary>
+    ''' Opens the database a login asks for; a reset goes back to it.
+    ''' </summary>
+    Public Sub Login(ByVal strName As String)
+        OpenDatabase(strName)
+        _LoginDatabase = Database
     End Sub
-    ''' <summary>A pooled connection handed out again: undo its transaction and go back to the login database.</summary>
+
+    ''' <summary>
+    ''' A pooled connection handed out again: undo its transaction and go back to the login database.
+    ''' </summary>
     Public Sub Reset()
-        If Tran > 0 AndAlso Not cn.AutoCommit Then Run("ROLLBACK")
-        Tran = 0
-        If Db <> LoginDb Then Open(LoginDb)
+        If _TranCount > 0 AndAlso Not _Connection.AutoCommit Then RunSql("ROLLBACK")
+        _TranCount = 0
+        If Database <> _LoginDatabase Then OpenDatabase(_LoginDatabase)
     End Sub
+
+    ''' <summary>
+    ''' Closes the session's SQLite connection.
+    ''' </summary>
     Public Sub Close()
-        If cn IsNot Nothing Then cn.Dispose()
+        If _Connection IsNot Nothing Then _Connection.Dispose()
     End Sub
-    ''' <summary>The SQLite schema holding database name: main for the current one, else attached.</summary>
-    Function Sch(name As String) As String
-        If String.Equals(name, Db, CI) Then Return "main"
-        Dim k = name.ToLowerInvariant()
-        If Not att.Contains(k) Then
-            Dim f = If(String.Equals(name, "master", CI), ":memory:", DbFile(name))
-            If f Is Nothing Then Throw NoDb(name)
-            Run("ATTACH DATABASE " & Lit(f) & " AS " & Q(k)) : att.Add(k)
+
+    ''' <summary>
+    ''' The SQLite schema holding a database: main for the current one, else attached.
+    ''' </summary>
+    Private Function SchemaOf(ByVal strName As String) As String
+        If String.Equals(strName, Database, IgnoreCase) Then Return "main"
+        Dim strKey As String = strName.ToLowerInvariant()
+        If Not _Attached.Contains(strKey) Then
+            Dim strFile As String = If(String.Equals(strName, "master", IgnoreCase), ":memory:", DatabaseFile(strName))
+            If strFile Is Nothing Then Throw NoDatabase(strName)
+            RunSql("ATTACH DATABASE " & Literal(strFile) & " AS " & QuoteName(strKey))
+            _Attached.Add(strKey)
         End If
-        Return Q(k)
+        Return QuoteName(strKey)
     End Function
-    Public Function BeginTran() As Res
-        Tran += 1
-        If Tran > 1 Then Return Nothing
-        Run("BEGIN") : TranId += 1
-        Return New Res With {.Env = 8, .EnvNew = BitConverter.GetBytes(TranId), .EnvOld = New Byte() {}}
+
+    ''' <summary>
+    ''' BEGIN TRANSACTION; only the outermost one begins in SQLite and is reported.
+    ''' </summary>
+    Public Function BeginTran() As StatementResult
+        _TranCount += 1
+        If _TranCount > 1 Then Return Nothing
+        RunSql("BEGIN")
+        _TranId += 1
+        Return New StatementResult With {.EnvChangeType = 8, .EnvNewValue = BitConverter.GetBytes(_TranId), .EnvOldValue = New Byte() {}}
     End Function
-    Public Function EndTran(commit As Boolean) As Res
-        If Tran = 0 Then Throw New SqlErr(If(commit, 3902, 3903), $"The {If(commit, "COMMIT", "ROLLBACK")} TRANSACTION request has no corresponding BEGIN TRANSACTION.")
-        Tran -= 1
-        If commit AndAlso Tran > 0 Then Return Nothing
-        Tran = 0
-        If Not cn.AutoCommit Then Run(If(commit, "COMMIT", "ROLLBACK"))
-        Return New Res With {.Env = If(commit, 9, 10), .EnvNew = New Byte() {}, .EnvOld = BitConverter.GetBytes(TranId)}
+
+    ''' <summary>
+    ''' COMMIT or ROLLBACK: an inner commit only counts down, a rollback ends every level.
+    ''' </summary>
+    Public Function EndTran(ByVal blnCommit As Boolean) As StatementResult
+        If _TranCount = 0 Then Throw New SqlServerError(If(blnCommit, 3902, 3903), $"The {If(blnCommit, "COMMIT", "ROLLBACK")} TRANSACTION request has no corresponding BEGIN TRANSACTION.")
+        _TranCount -= 1
+        If blnCommit AndAlso _TranCount > 0 Then Return Nothing
+        _TranCount = 0
+        If Not _Connection.AutoCommit Then RunSql(If(blnCommit, "COMMIT", "ROLLBACK"))
+        Return New StatementResult With {.EnvChangeType = If(blnCommit, 9, 10), .EnvNewValue = New Byte() {}, .EnvOldValue = BitConverter.GetBytes(_TranId)}
     End Function
 #End Region
 
 #Region "System catalogs"
-    ''' <summary>Materialises the SQL Server 2000 catalogs of a database as temp tables, read off its SQLite schema.</summary>
-    Function Cat(dbn As String, obj As String) As String
-        Dim k = dbn.ToLowerInvariant()
-        If cats.Add(k) Then BuildCat(k, Sch(dbn))
-        lastCat = dbn
-        Return "temp." & Q(k & "$" & obj)
+    ''' <summary>
+    ''' The temp table that stands for a system catalog of a database, built on first use in a statement.
+    ''' </summary>
+    Private Function CatalogTable(ByVal strDatabase As String, ByVal strCatalog As String) As String
+        Dim strKey As String = strDatabase.ToLowerInvariant()
+        If _BuiltCatalogs.Add(strKey) Then BuildCatalogs(strKey, SchemaOf(strDatabase))
+        _LastCatalogDatabase = strDatabase
+        Return "temp." & QuoteName(strKey & "$" & strCatalog)
     End Function
-    Sub BuildCat(k As String, s As String)
-        For Each d In {"sysobjects(id int, name nvarchar(128) COLLATE NOCASE, xtype char(2), type char(2), uid smallint, parent_obj int, crdate datetime)",
+
+    ''' <summary>
+    ''' Materialises the SQL Server 2000 catalogs of a database as temp tables, read off its SQLite schema.
+    ''' </summary>
+    Private Sub BuildCatalogs(ByVal strKey As String, ByVal strSchema As String)
+        For Each strDefinition As String In {"sysobjects(id int, name nvarchar(128) COLLATE NOCASE, xtype char(2), type char(2), uid smallint, parent_obj int, crdate datetime)",
                        "syscolumns(id int, colid smallint, colorder smallint, name nvarchar(128) COLLATE NOCASE, xtype tinyint, xusertype smallint, length smallint, prec smallint, scale int, isnullable int, cdefault int, iscomputed int, isidentity int)",
                        "systypes(name nvarchar(128) COLLATE NOCASE, xtype tinyint, xusertype smallint, length smallint, prec smallint, scale tinyint)",
                        "sysindexes(id int, indid smallint, name nvarchar(128) COLLATE NOCASE, keycnt smallint)",
                        "sysindexkeys(id int, indid smallint, colid smallint, keyno smallint)",
                        "syscomments(id int, colid smallint, text nvarchar(4000))",
                        "sysproperties(id int, smallid smallint, type tinyint, name nvarchar(128), value nvarchar(4000))"}
-            Dim nm = "temp." & Q(k & "$" & d.Substring(0, d.IndexOf("("c)))
-            Run("DROP TABLE IF EXISTS " & nm) : Run("CREATE TABLE " & nm & d.Substring(d.IndexOf("("c)))
+            Dim intOpen As Integer = strDefinition.IndexOf("("c)
+            Dim strTable As String = "temp." & QuoteName(strKey & "$" & strDefinition.Substring(0, intOpen))
+            RunSql("DROP TABLE IF EXISTS " & strTable)
+            RunSql("CREATE TABLE " & strTable & strDefinition.Substring(intOpen))
         Next
-        Dim ins = Sub(tb As String, v As Object()) Run("INSERT INTO temp." & Q(k & "$" & tb) & " VALUES(" & String.Join(",", v.Select(AddressOf Lit)) & ")")
-        Dim N = Function(x As String) If(x = "-", CObj(DBNull.Value), CObj(CInt(x)))
-        For Each ty In Types.Values
-            ins("systypes", {ty(0), N(ty(1)), N(ty(2)), N(ty(3)), N(ty(4)), N(ty(5))})
+        For Each arrType As String() In SqlTypes.Values
+            InsertCatalogRow(strKey, "systypes", {arrType(0), TypeNumber(arrType(1)), TypeNumber(arrType(2)), TypeNumber(arrType(3)), TypeNumber(arrType(4)), TypeNumber(arrType(5))})
         Next
-        Dim hasId = Rows("SELECT 1 FROM " & s & ".sqlite_master WHERE name='__identity'").Count > 0
-        For Each tb In Rows("SELECT rowid, name, type, sql FROM " & s & ".sqlite_master WHERE type IN ('table','view') AND name NOT LIKE 'sqlite%' AND substr(name,1,2)<>'__' ORDER BY rowid")
-            Dim tid = CInt(tb(0)) * 1000, tn = CStr(tb(1)), sql = Convert.ToString(tb(3)), idc = ""
-            ins("sysobjects", {tid, tn, If(CStr(tb(2)) = "view", "V", "U"), If(CStr(tb(2)) = "view", "V", "U"), 1, 0, Now})
-            If hasId Then
-                Dim r = Rows("SELECT col FROM " & s & ".__identity WHERE tbl=" & Lit(tn))
-                If r.Count > 0 Then idc = CStr(r(0)(0))
-            End If
-            Dim pk As New SortedList(Of Integer, Integer)
-            For Each c In Rows("PRAGMA " & s & ".table_info(" & Q(tn) & ")")
-                Dim colid = CInt(c(0)) + 1, cname = CStr(c(1)), isid = String.Equals(cname, idc, CI)
-                Dim pt = ParseType(Convert.ToString(c(2))), ty As String() = Nothing
-                If Not Types.TryGetValue(If(pt.Item1 = "integer", "int", pt.Item1), ty) Then ty = Types("nvarchar")
-                Dim len = CInt(ty(3)), prec = N(ty(4)), scale = N(ty(5)), a = If(pt.Item2 = -2, 1, pt.Item2)
-                Select Case ty(0)
-                    Case "char", "varchar", "binary", "varbinary" : len = a : prec = a
-                    Case "nchar", "nvarchar" : len = If(a < 0, -1, a * 2) : prec = a
-                    Case "decimal", "numeric"
-                        prec = If(pt.Item2 < 0, 18, pt.Item2) : scale = Math.Max(pt.Item3, 0)
-                        len = If(CInt(prec) < 10, 5, If(CInt(prec) < 20, 9, If(CInt(prec) < 29, 13, 17)))
-                End Select
-                Dim dflt As Object = DBNull.Value
-                If c(4) IsNot DBNull.Value Then
-                    dflt = tid + colid
-                    ins("sysobjects", {dflt, "DF_" & tn & "_" & cname, "D", "D", 1, tid, Now})
-                    ins("syscomments", {dflt, 1, "(" & CStr(c(4)).Replace(NowSql.Substring(1, NowSql.Length - 2), "getdate()") & ")"})
-                End If
-                If CInt(c(5)) > 0 Then pk.Add(CInt(c(5)), colid)
-                ins("syscolumns", {tid, colid, colid, cname, N(ty(1)), N(ty(2)), len, prec, scale,
-                    If(CLng(c(3)) <> 0 OrElse isid OrElse CInt(c(5)) > 0, 0, 1), dflt, 0, If(isid, 1, 0)})
-            Next
-            If pk.Count > 0 Then
-                Dim m = Regex.Match(sql, "CONSTRAINT\s+(""(?:[^""]|"""")+""|\S+)\s+PRIMARY\s+KEY", RegexOptions.IgnoreCase)
-                Dim pkn = If(m.Success, Unq(m.Groups(1).Value), "PK_" & tn)
-                ins("sysobjects", {tid + 999, pkn, "PK", "K", 1, tid, Now})
-                ins("sysindexes", {tid, 1, pkn, pk.Count})
-                For i = 0 To pk.Count - 1 : ins("sysindexkeys", {tid, 1, pk.Values(i), i + 1}) : Next
-            End If
-            Dim indid = 2
-            For Each ix In Rows("PRAGMA " & s & ".index_list(" & Q(tn) & ")")
-                If CStr(ix(3)) = "pk" Then Continue For
-                Dim ixn = CStr(ix(1)), keys = Rows("PRAGMA " & s & ".index_info(" & Q(ixn) & ")")
-                If CStr(ix(3)) = "u" Then
-                    ixn = "UQ_" & tn & "_" & indid
-                    ins("sysobjects", {tid + 900 + indid, ixn, "UQ", "K", 1, tid, Now})
-                End If
-                ins("sysindexes", {tid, indid, ixn, keys.Count})
-                For Each kc In keys : ins("sysindexkeys", {tid, indid, CInt(kc(1)) + 1, CInt(kc(0)) + 1}) : Next
-                indid += 1
-            Next
+        Dim blnHasIdentity As Boolean = ReadRows("SELECT 1 FROM " & strSchema & ".sqlite_master WHERE name='__identity'").Count > 0
+        For Each arrTable As Object() In ReadRows("SELECT rowid, name, type, sql FROM " & strSchema & ".sqlite_master WHERE type IN ('table','view') AND name NOT LIKE 'sqlite%' AND substr(name,1,2)<>'__' ORDER BY rowid")
+            AddTableToCatalogs(strKey, strSchema, blnHasIdentity, arrTable)
         Next
     End Sub
-    Function SysDbs() As String
-        If cats.Add("$sysdatabases") Then
-            Run("DROP TABLE IF EXISTS temp.sysdatabases")
-            Run("CREATE TABLE temp.sysdatabases(name nvarchar(128) COLLATE NOCASE, dbid smallint, crdate datetime, filename nvarchar(260))")
-            Run("INSERT INTO temp.sysdatabases VALUES('master',1,NULL,'master')")
-            Dim i = 5
-            For Each f In Directory.GetFiles(DataDir, "*.db").OrderBy(Function(x) x)
-                Run($"INSERT INTO temp.sysdatabases VALUES({Lit(Path.GetFileNameWithoutExtension(f))},{i},{Lit(File.GetCreationTime(f))},{Lit(f)})") : i += 1
+
+    ''' <summary>
+    ''' Adds one table or view (rowid, name, type, sql) with its columns, defaults, key and indexes to the catalogs.
+    ''' </summary>
+    Private Sub AddTableToCatalogs(ByVal strKey As String, ByVal strSchema As String, ByVal blnHasIdentity As Boolean, ByVal arrTable As Object())
+        Dim intTableId As Integer = CInt(arrTable(0)) * 1000
+        Dim strTableName As String = CStr(arrTable(1))
+        Dim strTableSql As String = Convert.ToString(arrTable(3))
+        Dim strIdentityColumn As String = ""
+        Dim strXType As String = If(CStr(arrTable(2)) = "view", "V", "U")
+        InsertCatalogRow(strKey, "sysobjects", {intTableId, strTableName, strXType, strXType, 1, 0, Now})
+        If blnHasIdentity Then
+            Dim lstIdentity As List(Of Object()) = ReadRows("SELECT col FROM " & strSchema & ".__identity WHERE tbl=" & Literal(strTableName))
+            If lstIdentity.Count > 0 Then strIdentityColumn = CStr(lstIdentity(0)(0))
+        End If
+        Dim lstKeyColumns As New SortedList(Of Integer, Integer)
+        For Each arrColumn As Object() In ReadRows("PRAGMA " & strSchema & ".table_info(" & QuoteName(strTableName) & ")")
+            Dim intColumnId As Integer = CInt(arrColumn(0)) + 1
+            Dim strColumnName As String = CStr(arrColumn(1))
+            Dim blnIdentity As Boolean = String.Equals(strColumnName, strIdentityColumn, IgnoreCase)
+            Dim tupType As Tuple(Of String, Integer, Integer) = ParseType(Convert.ToString(arrColumn(2)))
+            Dim arrType As String() = Nothing
+            If Not SqlTypes.TryGetValue(If(tupType.Item1 = "integer", "int", tupType.Item1), arrType) Then arrType = SqlTypes("nvarchar")
+            Dim intLength As Integer = CInt(arrType(3))
+            Dim objPrecision As Object = TypeNumber(arrType(4))
+            Dim objScale As Object = TypeNumber(arrType(5))
+            Dim intArgument As Integer = If(tupType.Item2 = -2, 1, tupType.Item2)
+            Select Case arrType(0)
+                Case "char", "varchar", "binary", "varbinary"
+                    intLength = intArgument
+                    objPrecision = intArgument
+                Case "nchar", "nvarchar"
+                    intLength = If(intArgument < 0, -1, intArgument * 2)
+                    objPrecision = intArgument
+                Case "decimal", "numeric"
+                    objPrecision = If(tupType.Item2 < 0, 18, tupType.Item2)
+                    objScale = Math.Max(tupType.Item3, 0)
+                    intLength = If(CInt(objPrecision) < 10, 5, If(CInt(objPrecision) < 20, 9, If(CInt(objPrecision) < 29, 13, 17)))
+            End Select
+            Dim objDefaultId As Object = DBNull.Value
+            If arrColumn(4) IsNot DBNull.Value Then
+                objDefaultId = intTableId + intColumnId
+                InsertCatalogRow(strKey, "sysobjects", {objDefaultId, "DF_" & strTableName & "_" & strColumnName, "D", "D", 1, intTableId, Now})
+                InsertCatalogRow(strKey, "syscomments", {objDefaultId, 1, "(" & CStr(arrColumn(4)).Replace(NowSql.Substring(1, NowSql.Length - 2), "getdate()") & ")"})
+            End If
+            If CInt(arrColumn(5)) > 0 Then lstKeyColumns.Add(CInt(arrColumn(5)), intColumnId)
+            InsertCatalogRow(strKey, "syscolumns", {intTableId, intColumnId, intColumnId, strColumnName, TypeNumber(arrType(1)), TypeNumber(arrType(2)), intLength, objPrecision, objScale,
+                If(CLng(arrColumn(3)) <> 0 OrElse blnIdentity OrElse CInt(arrColumn(5)) > 0, 0, 1), objDefaultId, 0, If(blnIdentity, 1, 0)})
+        Next
+        If lstKeyColumns.Count > 0 Then
+            Dim objMatch As Match = Regex.Match(strTableSql, "CONSTRAINT\s+(""(?:[^""]|"""")+""|\S+)\s+PRIMARY\s+KEY", RegexOptions.IgnoreCase)
+            Dim strKeyName As String = If(objMatch.Success, Unquote(objMatch.Groups(1).Value), "PK_" & strTableName)
+            InsertCatalogRow(strKey, "sysobjects", {intTableId + 999, strKeyName, "PK", "K", 1, intTableId, Now})
+            InsertCatalogRow(strKey, "sysindexes", {intTableId, 1, strKeyName, lstKeyColumns.Count})
+            For intIndex As Integer = 0 To lstKeyColumns.Count - 1
+                InsertCatalogRow(strKey, "sysindexkeys", {intTableId, 1, lstKeyColumns.Values(intIndex), intIndex + 1})
+            Next
+        End If
+        Dim intIndexId As Integer = 2
+        For Each arrIndex As Object() In ReadRows("PRAGMA " & strSchema & ".index_list(" & QuoteName(strTableName) & ")")
+            If CStr(arrIndex(3)) = "pk" Then Continue For
+            Dim strIndexName As String = CStr(arrIndex(1))
+            Dim lstIndexColumns As List(Of Object()) = ReadRows("PRAGMA " & strSchema & ".index_info(" & QuoteName(strIndexName) & ")")
+            If CStr(arrIndex(3)) = "u" Then
+                strIndexName = "UQ_" & strTableName & "_" & intIndexId
+                InsertCatalogRow(strKey, "sysobjects", {intTableId + 900 + intIndexId, strIndexName, "UQ", "K", 1, intTableId, Now})
+            End If
+            InsertCatalogRow(strKey, "sysindexes", {intTableId, intIndexId, strIndexName, lstIndexColumns.Count})
+            For Each arrIndexColumn As Object() In lstIndexColumns
+                InsertCatalogRow(strKey, "sysindexkeys", {intTableId, intIndexId, CInt(arrIndexColumn(1)) + 1, CInt(arrIndexColumn(0)) + 1})
+            Next
+            intIndexId += 1
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Adds a row to one catalog temp table of a database.
+    ''' </summary>
+    Private Sub InsertCatalogRow(ByVal strKey As String, ByVal strCatalog As String, ByVal arrValues As Object())
+        RunSql("INSERT INTO temp." & QuoteName(strKey & "$" & strCatalog) & " VALUES(" & String.Join(",", arrValues.Select(AddressOf Literal)) & ")")
+    End Sub
+
+    ''' <summary>
+    ''' A number of the type table: "-" is NULL.
+    ''' </summary>
+    Private Shared Function TypeNumber(ByVal strNumber As String) As Object
+        Return If(strNumber = "-", CObj(DBNull.Value), CObj(CInt(strNumber)))
+    End Function
+
+    ''' <summary>
+    ''' The temp table that stands for master's sysdatabases: master and one row per SQLite file.
+    ''' </summary>
+    Private Function SysDatabases() As String
+        If _BuiltCatalogs.Add("$sysdatabases") Then
+            RunSql("DROP TABLE IF EXISTS temp.sysdatabases")
+            RunSql("CREATE TABLE temp.sysdatabases(name nvarchar(128) COLLATE NOCASE, dbid smallint, crdate datetime, filename nvarchar(260))")
+            RunSql("INSERT INTO temp.sysdatabases VALUES('master',1,NULL,'master')")
+            Dim intDatabaseId As Integer = 5
+            For Each strFile As String In Directory.GetFiles(DataFolder, "*.db").OrderBy(Function(strName) strName)
+                RunSql($"INSERT INTO temp.sysdatabases VALUES({Literal(Path.GetFileNameWithoutExtension(strFile))},{intDatabaseId},{Literal(File.GetCreationTime(strFile))},{Literal(strFile)})")
+                intDatabaseId += 1
             Next
         End If
         Return "temp.sysdatabases"
     End Function
-    ''' <summary>The SQLite name of object obj in database dbn.</summary>
-    Function Ref(dbn As String, obj As String) As String
-        Dim lo = obj.ToLowerInvariant()
-        If lo = "sysdatabases" Then Return SysDbs()
-        If CatNames.Contains(lo) Then Return Cat(dbn, lo)
-        Dim s = Sch(dbn)
-        Return If(s = "main", Q(obj), s & "." & Q(obj))
+
+    ''' <summary>
+    ''' The SQLite name of an object of a database.
+    ''' </summary>
+    Private Function ObjectName(ByVal strDatabase As String, ByVal strObject As String) As String
+        Dim strLower As String = strObject.ToLowerInvariant()
+        If strLower = "sysdatabases" Then Return SysDatabases()
+        If CatalogNames.Contains(strLower) Then Return CatalogTable(strDatabase, strLower)
+        Dim strSchema As String = SchemaOf(strDatabase)
+        Return If(strSchema = "main", QuoteName(strObject), strSchema & "." & QuoteName(strObject))
     End Function
 #End Region
 
 #Region "Translation"
-    ''' <summary>Splits T-SQL into tokens: comments go, [names] become "names", N'..' becomes '..'.</summary>
-    Shared Function Lex(s As String) As List(Of String)
-        Dim t As New List(Of String), i = 0, n = s.Length
-        Dim W = Function(c As Char) Char.IsLetterOrDigit(c) OrElse "_@#$".IndexOf(c) >= 0
-        While i < n
-            Dim c = s(i), j = i + 1, nx = If(j < n, s(j), ChrW(0))
-            If Char.IsWhiteSpace(c) Then
-                i = j : Continue While
-            ElseIf c = "-"c AndAlso nx = "-"c Then
-                j = s.IndexOf(vbLf, i) : i = If(j < 0, n, j) : Continue While
-            ElseIf c = "/"c AndAlso nx = "*"c Then
-                j = s.IndexOf("*/", i + 2) : i = If(j < 0, n, j + 2) : Continue While
-            ElseIf c = "'"c OrElse c = "["c OrElse c = """"c OrElse ((c = "N"c OrElse c = "n"c) AndAlso nx = "'"c) Then
-                If c = "N"c OrElse c = "n"c Then i = j : c = "'"c
-                Dim e = If(c = "["c, "]"c, c)
-                j = i + 1
-                Do
-                    j = s.IndexOf(e, j) : If j < 0 Then j = n : Exit Do
-                    If j + 1 < n AndAlso s(j + 1) = e Then j += 2 Else j += 1 : Exit Do
-                Loop
-                Dim tok = s.Substring(i, j - i)
-                If c = "["c Then tok = Q(tok.Substring(1, tok.Length - 2).Replace("]]", "]"))
-                t.Add(tok)
-            ElseIf W(c) Then
-                While j < n AndAlso (W(s(j)) OrElse (s(j) = "."c AndAlso Char.IsDigit(c)))
-                    j += 1
-                End While
-                t.Add(s.Substring(i, j - i))
-            Else
-                If "<>|!".IndexOf(c) >= 0 AndAlso "=<>|".IndexOf(nx) >= 0 Then j += 1
-                t.Add(s.Substring(i, j - i))
-            End If
-            i = j
-        End While
-        Return t
-    End Function
-    ''' <summary>(base type in lower case, first argument or -1 for max or -2 if none, second argument).</summary>
-    Shared Function ParseType(decl As String) As Tuple(Of String, Integer, Integer)
-        Dim m = Regex.Match(If(decl, "").ToLowerInvariant(), "^\s*([a-z_][a-z0-9_]*)[^(]*(?:\(\s*(-?\d+|max)\s*(?:,\s*(\d+)\s*)?\))?")
-        If Not m.Success Then Return Tuple.Create("", -2, -2)
-        Dim a = If(m.Groups(2).Success, If(m.Groups(2).Value = "max", -1, CInt(m.Groups(2).Value)), -2)
-        Return Tuple.Create(m.Groups(1).Value, a, If(m.Groups(3).Success, CInt(m.Groups(3).Value), -2))
-    End Function
-    ''' <summary>Function arguments of the call whose "(" is at index o; e gets the index of its ")".</summary>
-    Shared Function Args(t As List(Of String), o As Integer, ByRef e As Integer) As List(Of String)
-        e = SegEnd(t, o + 1)
-        Dim l As New List(Of String), cur As New List(Of String), d = 0
-        For k = o + 1 To e - 1
-            If t(k) = "(" Then d += 1
-            If t(k) = ")" Then d -= 1
-            If d = 0 AndAlso t(k) = "," Then l.Add(String.Join(" ", cur)) : cur.Clear() Else cur.Add(t(k))
-        Next
-        l.Add(String.Join(" ", cur))
-        Return l
+    ''' <summary>
+    ''' Whether a character belongs to a word: letters, digits, _, @, # and $.
+    ''' </summary>
+    Private Shared Function IsWordChar(ByVal chrText As Char) As Boolean
+        Return Char.IsLetterOrDigit(chrText) OrElse "_@#$".IndexOf(chrText) >= 0
     End Function
 
-    Sub Translate(t As List(Of String), prm As Dictionary(Of String, Object))
-        ' variables and parameters become literals
-        For ix = 0 To t.Count - 1
-            Dim x = t(ix)
-            If x.StartsWith("@@") Then
-                Select Case x.ToUpperInvariant()
-                    Case "@@IDENTITY" : t(ix) = Lit(lastId)
-                    Case "@@ROWCOUNT" : t(ix) = rowCnt.ToString()
-                    Case "@@TRANCOUNT" : t(ix) = Tran.ToString()
-                    Case "@@SPID" : t(ix) = Spid.ToString()
-                    Case "@@ERROR" : t(ix) = "0"
-                    Case "@@VERSION" : t(ix) = Lit("Microsoft SQL Server stand-in on SQLite " & cn.ServerVersion)
-                    Case "@@SERVERNAME", "@@SERVICENAME" : t(ix) = "'localhost'"
-                End Select
-            ElseIf x.StartsWith("@") Then
-                If prm Is Nothing OrElse Not prm.ContainsKey(x) Then Throw New SqlErr(137, $"Must declare the scalar variable ""{x}"".", 15)
-                t(ix) = Lit(prm(x))
+    ''' <summary>
+    ''' Splits T-SQL into tokens: comments go, [names] become "names", N'..' becomes '..'.
+    ''' </summary>
+    Private Shared Function Tokenize(ByVal strSql As String) As List(Of String)
+        Dim lstTokens As New List(Of String)
+        Dim intPos As Integer = 0
+        Dim intLength As Integer = strSql.Length
+        While intPos < intLength
+            Dim chrText As Char = strSql(intPos)
+            Dim intNext As Integer = intPos + 1
+            Dim chrNext As Char = If(intNext < intLength, strSql(intNext), ChrW(0))
+            If Char.IsWhiteSpace(chrText) Then
+                intPos = intNext
+                Continue While
+            ElseIf chrText = "-"c AndAlso chrNext = "-"c Then
+                intNext = strSql.IndexOf(vbLf, intPos)
+                intPos = If(intNext < 0, intLength, intNext)
+                Continue While
+            ElseIf chrText = "/"c AndAlso chrNext = "*"c Then
+                intNext = strSql.IndexOf("*/", intPos + 2)
+                intPos = If(intNext < 0, intLength, intNext + 2)
+                Continue While
+            ElseIf chrText = "'"c OrElse chrText = "["c OrElse chrText = """"c OrElse ((chrText = "N"c OrElse chrText = "n"c) AndAlso chrNext = "'"c) Then
+                If chrText = "N"c OrElse chrText = "n"c Then
+                    intPos = intNext
+                    chrText = "'"c
+                End If
+                Dim chrClose As Char = If(chrText = "["c, "]"c, chrText)
+                intNext = intPos + 1
+                Do
+                    intNext = strSql.IndexOf(chrClose, intNext)
+                    If intNext < 0 Then
+                        intNext = intLength
+                        Exit Do
+                    End If
+                    If intNext + 1 < intLength AndAlso strSql(intNext + 1) = chrClose Then
+                        intNext += 2
+                    Else
+                        intNext += 1
+                        Exit Do
+                    End If
+                Loop
+                Dim strToken As String = strSql.Substring(intPos, intNext - intPos)
+                If chrText = "["c Then strToken = QuoteName(strToken.Substring(1, strToken.Length - 2).Replace("]]", "]"))
+                lstTokens.Add(strToken)
+            ElseIf IsWordChar(chrText) Then
+                While intNext < intLength AndAlso (IsWordChar(strSql(intNext)) OrElse (strSql(intNext) = "."c AndAlso Char.IsDigit(chrText)))
+                    intNext += 1
+                End While
+                lstTokens.Add(strSql.Substring(intPos, intNext - intPos))
+            Else
+                If "<>|!".IndexOf(chrText) >= 0 AndAlso "=<>|".IndexOf(chrNext) >= 0 Then intNext += 1
+                lstTokens.Add(strSql.Substring(intPos, intNext - intPos))
+            End If
+            intPos = intNext
+        End While
+        Return lstTokens
+    End Function
+
+    ''' <summary>
+    ''' (base type in lower case, first argument or -1 for max or -2 if none, second argument).
+    ''' </summary>
+    Private Shared Function ParseType(ByVal strDeclared As String) As Tuple(Of String, Integer, Integer)
+        Dim objMatch As Match = Regex.Match(If(strDeclared, "").ToLowerInvariant(), "^\s*([a-z_][a-z0-9_]*)[^(]*(?:\(\s*(-?\d+|max)\s*(?:,\s*(\d+)\s*)?\))?")
+        If Not objMatch.Success Then Return Tuple.Create("", -2, -2)
+        Dim intFirst As Integer = If(objMatch.Groups(2).Success, If(objMatch.Groups(2).Value = "max", -1, CInt(objMatch.Groups(2).Value)), -2)
+        Return Tuple.Create(objMatch.Groups(1).Value, intFirst, If(objMatch.Groups(3).Success, CInt(objMatch.Groups(3).Value), -2))
+    End Function
+
+    ''' <summary>
+    ''' The tokens from intFirst to intLast split at the commas of their own level.
+    ''' </summary>
+    Private Shared Function SplitAtCommas(ByVal lstTokens As List(Of String), ByVal intFirst As Integer, ByVal intLast As Integer) As List(Of List(Of String))
+        Dim lstParts As New List(Of List(Of String))
+        Dim lstCurrent As New List(Of String)
+        Dim intDepth As Integer = 0
+        For intIndex As Integer = intFirst To intLast
+            If lstTokens(intIndex) = "(" Then intDepth += 1
+            If lstTokens(intIndex) = ")" Then intDepth -= 1
+            If intDepth = 0 AndAlso lstTokens(intIndex) = "," Then
+                lstParts.Add(lstCurrent)
+                lstCurrent = New List(Of String)
+            Else
+                lstCurrent.Add(lstTokens(intIndex))
             End If
         Next
-        ' dotted names: db.dbo.obj, db..obj, dbo.obj and the system catalogs
-        Dim p = 0
-        While p < t.Count
-            If IsId(t(p)) AndAlso (p = 0 OrElse t(p - 1) <> ".") Then
-                Dim parts As New List(Of String) From {Unq(t(p))}, j = p + 1
-                While j + 1 < t.Count AndAlso t(j) = "."
-                    If t(j + 1) = "." Then
-                        parts.Add("") : j += 1
-                    ElseIf IsId(t(j + 1)) Then
-                        parts.Add(Unq(t(j + 1))) : j += 2
+        lstParts.Add(lstCurrent)
+        Return lstParts
+    End Function
+
+    ''' <summary>
+    ''' The arguments of the call whose "(" is at intOpen; intClose gets the index of its ")".
+    ''' </summary>
+    Private Shared Function CallArguments(ByVal lstTokens As List(Of String), ByVal intOpen As Integer, ByRef intClose As Integer) As List(Of String)
+        intClose = LevelEnd(lstTokens, intOpen + 1)
+        Return SplitAtCommas(lstTokens, intOpen + 1, intClose - 1).Select(Function(lstPart) String.Join(" ", lstPart)).ToList()
+    End Function
+
+    ''' <summary>
+    ''' Translates a statement's tokens into SQLite's dialect; returns the client parameters it uses,
+    ''' by the names the client sent them under, with their values.
+    ''' </summary>
+    Private Function Translate(ByVal lstTokens As List(Of String), ByVal dicParameters As Dictionary(Of String, Object)) As Dictionary(Of String, Object)
+        Dim dicUsed As Dictionary(Of String, Object) = TranslateVariables(lstTokens, dicParameters)
+        TranslateNames(lstTokens)
+        TranslateFunctions(lstTokens)
+        TranslateSelects(lstTokens)
+        If IsWord(lstTokens, 0, "INSERT") AndAlso Not IsWord(lstTokens, 1, "INTO") Then lstTokens.Insert(1, "INTO")
+        If IsWord(lstTokens, 0, "DELETE") AndAlso Not IsWord(lstTokens, 1, "FROM") Then lstTokens.Insert(1, "FROM")
+        Return dicUsed
+    End Function
+
+    ''' <summary>
+    ''' @@IDENTITY becomes its value. A parameter keeps its token, spelt as the client sent its name
+    ''' (T-SQL names ignore case, SQLite's do not), and goes into the list of those to bind.
+    ''' </summary>
+    Private Function TranslateVariables(ByVal lstTokens As List(Of String), ByVal dicParameters As Dictionary(Of String, Object)) As Dictionary(Of String, Object)
+        Dim dicUsed As New Dictionary(Of String, Object)
+        For intIndex As Integer = 0 To lstTokens.Count - 1
+            Dim strToken As String = lstTokens(intIndex)
+            If strToken.StartsWith("@@") Then
+                If strToken.ToUpperInvariant() = "@@IDENTITY" Then lstTokens(intIndex) = Literal(_LastIdentity)
+            ElseIf strToken.StartsWith("@") Then
+                Dim strName As String = Nothing
+                If dicParameters IsNot Nothing Then strName = dicParameters.Keys.FirstOrDefault(Function(strKey) String.Equals(strKey, strToken, IgnoreCase))
+                If strName Is Nothing Then Throw New SqlServerError(137, $"Must declare the scalar variable ""{strToken}"".", 15)
+                lstTokens(intIndex) = strName
+                dicUsed(strName) = dicParameters(strName)
+            End If
+        Next
+        Return dicUsed
+    End Function
+
+    ''' <summary>
+    ''' Dotted names (db.dbo.obj, db..obj, dbo.obj) and the system catalogs become SQLite names.
+    ''' </summary>
+    Private Sub TranslateNames(ByVal lstTokens As List(Of String))
+        Dim intPos As Integer = 0
+        While intPos < lstTokens.Count
+            If IsName(lstTokens(intPos)) AndAlso (intPos = 0 OrElse lstTokens(intPos - 1) <> ".") Then
+                Dim lstParts As New List(Of String) From {Unquote(lstTokens(intPos))}
+                Dim intEnd As Integer = intPos + 1
+                While intEnd + 1 < lstTokens.Count AndAlso lstTokens(intEnd) = "."
+                    If lstTokens(intEnd + 1) = "." Then
+                        lstParts.Add("")
+                        intEnd += 1
+                    ElseIf IsName(lstTokens(intEnd + 1)) Then
+                        lstParts.Add(Unquote(lstTokens(intEnd + 1)))
+                        intEnd += 2
                     Else
                         Exit While
                     End If
                 End While
-                Dim r As String = Nothing
-                If parts.Count >= 3 Then
-                    r = Ref(If(parts(0) = "", Db, parts(0)), parts(2)) & String.Concat(parts.Skip(3).Select(Function(z) "." & Q(z)))
-                ElseIf parts.Count = 2 AndAlso (String.Equals(parts(0), "dbo", CI) OrElse String.Equals(parts(0), "sys", CI)) Then
-                    r = Ref(Db, parts(1))
-                ElseIf parts.Count = 1 AndAlso (parts(0).ToLowerInvariant() = "sysdatabases" OrElse CatNames.Contains(parts(0).ToLowerInvariant())) Then
-                    r = Ref(Db, parts(0))
+                Dim strName As String = Nothing
+                If lstParts.Count >= 3 Then
+                    strName = ObjectName(If(lstParts(0) = "", Database, lstParts(0)), lstParts(2)) & String.Concat(lstParts.Skip(3).Select(Function(strPart) "." & QuoteName(strPart)))
+                ElseIf lstParts.Count = 2 AndAlso (String.Equals(lstParts(0), "dbo", IgnoreCase) OrElse String.Equals(lstParts(0), "sys", IgnoreCase)) Then
+                    strName = ObjectName(Database, lstParts(1))
+                ElseIf lstParts.Count = 1 AndAlso (lstParts(0).ToLowerInvariant() = "sysdatabases" OrElse CatalogNames.Contains(lstParts(0).ToLowerInvariant())) Then
+                    strName = ObjectName(Database, lstParts(0))
                 End If
-                If r IsNot Nothing Then t.RemoveRange(p, j - p) : t.Insert(p, r)
-            End If
-            p += 1
-        End While
-        ' functions
-        Dim i = -1
-        While i + 1 < t.Count
-            i += 1
-            Dim u = t(i).ToUpperInvariant(), call_ = i + 1 < t.Count AndAlso t(i + 1) = "("
-            If u = "CURRENT_TIMESTAMP" Then t(i) = NowSql
-            If Not call_ Then Continue While
-            Dim e = 0, rep As String = Nothing
-            Select Case u
-                Case "GETDATE", "SYSDATETIME" : rep = NowSql
-                Case "GETUTCDATE" : rep = "(strftime('%Y-%m-%d %H:%M:%f','now'))"
-                Case "ISNULL" : t(i) = "IFNULL"
-                Case "LEN" : t(i) = "LENGTH"
-                Case "SUBSTRING" : t(i) = "SUBSTR"
-                Case "DB_NAME" : rep = Lit(Db)
-                Case "SCOPE_IDENTITY", "IDENT_CURRENT" : rep = Lit(lastId)
-                Case "OBJECT_ID"
-                    Dim a = Args(t, i + 1, e)
-                    rep = "(SELECT id FROM " & Cat(Db, "sysobjects") & " WHERE name=" & Lit(Regex.Replace(Unq(a(0)), "^(\[?dbo\]?\.)", "", RegexOptions.IgnoreCase)) & ")"
-                Case "COLUMNPROPERTY"
-                    Dim a = Args(t, i + 1, e)
-                    rep = If(Unq(a(2)).ToLowerInvariant() = "isidentity", "(SELECT isidentity FROM " & Cat(If(lastCat, Db), "syscolumns") & " WHERE id=(" & a(0) & ") AND name=(" & a(1) & "))", "NULL")
-            End Select
-            If rep IsNot Nothing Then
-                If e = 0 Then e = SegEnd(t, i + 2)
-                t.RemoveRange(i, e - i + 1) : t.Insert(i, rep)
-            End If
-        End While
-        ' SELECT TOP n -> LIMIT n; "alias = expression" in a select list -> "expression AS alias"
-        i = -1
-        While i + 1 < t.Count
-            i += 1
-            If Not Kw(t, i, "SELECT") Then Continue While
-            Dim j = i + 1
-            If Kw(t, j, "DISTINCT") OrElse Kw(t, j, "ALL") Then j += 1
-            Dim lim As String = Nothing
-            If Kw(t, j, "TOP") Then
-                If t(j + 1) = "(" Then lim = t(j + 2) : t.RemoveRange(j, 4) Else lim = t(j + 1) : t.RemoveRange(j, 2)
-                If Kw(t, j, "PERCENT") Then t.RemoveAt(j)
-            End If
-            Dim e = SegEnd(t, j), s = j, d = 0
-            If lim IsNot Nothing Then t.Insert(e, "LIMIT " & lim)
-            For k = j To e
-                Dim x = If(k < e, t(k), ",")
-                If x = "(" Then d += 1
-                If x = ")" Then d -= 1
-                If d <> 0 OrElse Not (x = "," OrElse k = e OrElse {"FROM", "INTO", "WHERE", "GROUP", "ORDER", "UNION", "HAVING"}.Contains(x.ToUpperInvariant())) Then Continue For
-                If k - s >= 3 AndAlso t(s + 1) = "=" AndAlso (IsId(t(s)) OrElse t(s).StartsWith("'")) Then
-                    Dim a = Q(Unq(t(s)))
-                    t.RemoveRange(s, 2) : t.Insert(k - 2, "AS") : t.Insert(k - 1, a)
+                If strName IsNot Nothing Then
+                    lstTokens.RemoveRange(intPos, intEnd - intPos)
+                    lstTokens.Insert(intPos, strName)
                 End If
-                If x <> "," Then Exit For
-                s = k + 1
-            Next
+            End If
+            intPos += 1
         End While
-        If Kw(t, 0, "INSERT") AndAlso Not Kw(t, 1, "INTO") Then t.Insert(1, "INTO")
-        If Kw(t, 0, "DELETE") AndAlso Not Kw(t, 1, "FROM") Then t.Insert(1, "FROM")
     End Sub
 
-    ''' <summary>Rewrites CREATE TABLE for SQLite; returns {column, seed, step} of its IDENTITY column, if any.</summary>
-    Shared Function FixCreate(t As List(Of String)) As String()
-        Dim o = t.IndexOf("(")
-        If o < 0 Then Return Nothing
-        Dim e = SegEnd(t, o + 1), defs As New List(Of List(Of String)), cur As New List(Of String), d = 0
-        For i = o + 1 To e - 1
-            If t(i) = "(" Then d += 1
-            If t(i) = ")" Then d -= 1
-            If d = 0 AndAlso t(i) = "," Then defs.Add(cur) : cur = New List(Of String) Else cur.Add(t(i))
-        Next
-        defs.Add(cur)
-        Dim id As String() = Nothing, outp As New List(Of String)
-        For Each dd In defs
-            Dim x As New List(Of String), con = {"CONSTRAINT", "PRIMARY", "UNIQUE", "FOREIGN", "CHECK"}.Contains(dd(0).ToUpperInvariant()), isid = False, i = 0
-            While i < dd.Count
-                Dim u = dd(i).ToUpperInvariant()
-                If u = "CLUSTERED" OrElse u = "NONCLUSTERED" OrElse u = "ROWGUIDCOL" Then
-                    i += 1
-                ElseIf u = "COLLATE" OrElse (u = "ON" AndAlso i + 1 < dd.Count AndAlso Not {"DELETE", "UPDATE", "CONFLICT"}.Contains(dd(i + 1).ToUpperInvariant())) Then
-                    i += 2
-                ElseIf u = "IDENTITY" AndAlso Not con Then
-                    Dim a = {"1", "1"}
-                    If i + 1 < dd.Count AndAlso dd(i + 1) = "(" Then
-                        Dim j = SegEnd(dd, i + 2)
-                        a = String.Concat(dd.GetRange(i + 2, j - i - 2)).Split(","c) : i = j + 1
+    ''' <summary>
+    ''' The functions the program calls: GETDATE, ISNULL and COLUMNPROPERTY(..., 'IsIdentity').
+    ''' </summary>
+    Private Sub TranslateFunctions(ByVal lstTokens As List(Of String))
+        Dim intPos As Integer = -1
+        While intPos + 1 < lstTokens.Count
+            intPos += 1
+            If Not (intPos + 1 < lstTokens.Count AndAlso lstTokens(intPos + 1) = "(") Then Continue While
+            Dim intClose As Integer = 0
+            Dim strReplacement As String = Nothing
+            Select Case lstTokens(intPos).ToUpperInvariant()
+                Case "GETDATE"
+                    strReplacement = NowSql
+                Case "ISNULL"
+                    lstTokens(intPos) = "IFNULL"
+                Case "COLUMNPROPERTY"
+                    Dim lstArguments As List(Of String) = CallArguments(lstTokens, intPos + 1, intClose)
+                    If Unquote(lstArguments(2)).ToLowerInvariant() = "isidentity" Then
+                        strReplacement = "(SELECT isidentity FROM " & CatalogTable(If(_LastCatalogDatabase, Database), "syscolumns") & " WHERE id=(" & lstArguments(0) & ") AND name=(" & lstArguments(1) & "))"
                     Else
-                        i += 1
+                        strReplacement = "NULL"
                     End If
-                    id = {Unq(dd(0)), CLng(a(0)).ToString(), CLng(a(a.Length - 1)).ToString()} : isid = True
+            End Select
+            If strReplacement IsNot Nothing Then
+                If intClose = 0 Then intClose = LevelEnd(lstTokens, intPos + 2)
+                lstTokens.RemoveRange(intPos, intClose - intPos + 1)
+                lstTokens.Insert(intPos, strReplacement)
+            End If
+        End While
+    End Sub
+
+    ''' <summary>
+    ''' SELECT TOP n becomes LIMIT n; "alias = expression" in a select list becomes "expression AS alias".
+    ''' </summary>
+    Private Shared Sub TranslateSelects(ByVal lstTokens As List(Of String))
+        Dim intPos As Integer = -1
+        While intPos + 1 < lstTokens.Count
+            intPos += 1
+            If Not IsWord(lstTokens, intPos, "SELECT") Then Continue While
+            Dim intStart As Integer = intPos + 1
+            If IsWord(lstTokens, intStart, "DISTINCT") OrElse IsWord(lstTokens, intStart, "ALL") Then intStart += 1
+            Dim strLimit As String = Nothing
+            If IsWord(lstTokens, intStart, "TOP") Then
+                If lstTokens(intStart + 1) = "(" Then
+                    strLimit = lstTokens(intStart + 2)
+                    lstTokens.RemoveRange(intStart, 4)
                 Else
-                    x.Add(If(u = "MAX" AndAlso dd(i - 1) = "(", "-1", If(i = 1 AndAlso Not con, Unq(dd(i)), dd(i)))) : i += 1
+                    strLimit = lstTokens(intStart + 1)
+                    lstTokens.RemoveRange(intStart, 2)
+                End If
+            End If
+            Dim intEnd As Integer = LevelEnd(lstTokens, intStart)
+            Dim intItem As Integer = intStart
+            Dim intDepth As Integer = 0
+            If strLimit IsNot Nothing Then lstTokens.Insert(intEnd, "LIMIT " & strLimit)
+            For intIndex As Integer = intStart To intEnd
+                Dim strToken As String = If(intIndex < intEnd, lstTokens(intIndex), ",")
+                If strToken = "(" Then intDepth += 1
+                If strToken = ")" Then intDepth -= 1
+                If intDepth <> 0 OrElse Not (strToken = "," OrElse intIndex = intEnd OrElse {"FROM", "INTO", "WHERE", "GROUP", "ORDER", "UNION", "HAVING"}.Contains(strToken.ToUpperInvariant())) Then Continue For
+                If intIndex - intItem >= 3 AndAlso lstTokens(intItem + 1) = "=" AndAlso (IsName(lstTokens(intItem)) OrElse lstTokens(intItem).StartsWith("'")) Then
+                    Dim strAlias As String = QuoteName(Unquote(lstTokens(intItem)))
+                    lstTokens.RemoveRange(intItem, 2)
+                    lstTokens.Insert(intIndex - 2, "AS")
+                    lstTokens.Insert(intIndex - 1, strAlias)
+                End If
+                If strToken <> "," Then Exit For
+                intItem = intIndex + 1
+            Next
+        End While
+    End Sub
+
+    ''' <summary>
+    ''' Rewrites CREATE TABLE for SQLite; returns {column, seed, step} of its IDENTITY column, if any.
+    ''' </summary>
+    Private Shared Function TranslateCreateTable(ByVal lstTokens As List(Of String)) As String()
+        Dim intOpen As Integer = lstTokens.IndexOf("(")
+        If intOpen < 0 Then Return Nothing
+        Dim lstDefinitions As List(Of List(Of String)) = SplitAtCommas(lstTokens, intOpen + 1, LevelEnd(lstTokens, intOpen + 1) - 1)
+        Dim arrIdentity As String() = Nothing
+        Dim lstOutput As New List(Of String)
+        For Each lstDefinition As List(Of String) In lstDefinitions
+            Dim lstColumn As New List(Of String)
+            Dim blnConstraint As Boolean = {"CONSTRAINT", "PRIMARY", "UNIQUE", "FOREIGN", "CHECK"}.Contains(lstDefinition(0).ToUpperInvariant())
+            Dim blnIdentity As Boolean = False
+            Dim intIndex As Integer = 0
+            While intIndex < lstDefinition.Count
+                Dim strWord As String = lstDefinition(intIndex).ToUpperInvariant()
+                If strWord = "CLUSTERED" OrElse strWord = "NONCLUSTERED" OrElse strWord = "ROWGUIDCOL" Then
+                    intIndex += 1
+                ElseIf strWord = "COLLATE" OrElse (strWord = "ON" AndAlso intIndex + 1 < lstDefinition.Count AndAlso Not {"DELETE", "UPDATE", "CONFLICT"}.Contains(lstDefinition(intIndex + 1).ToUpperInvariant())) Then
+                    intIndex += 2
+                ElseIf strWord = "IDENTITY" AndAlso Not blnConstraint Then
+                    Dim arrSeedStep As String() = {"1", "1"}
+                    If intIndex + 1 < lstDefinition.Count AndAlso lstDefinition(intIndex + 1) = "(" Then
+                        Dim intEnd As Integer = LevelEnd(lstDefinition, intIndex + 2)
+                        arrSeedStep = String.Concat(lstDefinition.GetRange(intIndex + 2, intEnd - intIndex - 2)).Split(","c)
+                        intIndex = intEnd + 1
+                    Else
+                        intIndex += 1
+                    End If
+                    arrIdentity = {Unquote(lstDefinition(0)), CLng(arrSeedStep(0)).ToString(), CLng(arrSeedStep(arrSeedStep.Length - 1)).ToString()}
+                    blnIdentity = True
+                Else
+                    If strWord = "MAX" AndAlso lstDefinition(intIndex - 1) = "(" Then
+                        lstColumn.Add("-1")
+                    Else
+                        lstColumn.Add(If(intIndex = 1 AndAlso Not blnConstraint, Unquote(lstDefinition(intIndex)), lstDefinition(intIndex)))
+                    End If
+                    intIndex += 1
                 End If
             End While
-            If Not con AndAlso x.Count > 1 AndAlso {"char", "varchar", "nchar", "nvarchar", "text", "ntext", "sysname"}.Contains(x(1).ToLowerInvariant()) Then
-                x.Insert(If(x.Count > 2 AndAlso x(2) = "(", x.IndexOf(")") + 1, 2), "COLLATE NOCASE")
+            If Not blnConstraint AndAlso lstColumn.Count > 1 AndAlso {"char", "varchar", "nchar", "nvarchar", "text", "ntext", "sysname"}.Contains(lstColumn(1).ToLowerInvariant()) Then
+                lstColumn.Insert(If(lstColumn.Count > 2 AndAlso lstColumn(2) = "(", lstColumn.IndexOf(")") + 1, 2), "COLLATE NOCASE")
             End If
-            If isid Then
-                For k = x.Count - 2 To 0 Step -1
-                    If Kw(x, k, "NOT") AndAlso Kw(x, k + 1, "NULL") Then x.RemoveRange(k, 2)
+            If blnIdentity Then
+                For intWord As Integer = lstColumn.Count - 2 To 0 Step -1
+                    If IsWord(lstColumn, intWord, "NOT") AndAlso IsWord(lstColumn, intWord + 1, "NULL") Then lstColumn.RemoveRange(intWord, 2)
                 Next
             End If
-            If outp.Count > 0 Then outp.Add(",")
-            outp.AddRange(x)
+            If lstOutput.Count > 0 Then lstOutput.Add(",")
+            lstOutput.AddRange(lstColumn)
         Next
-        t.RemoveRange(o + 1, t.Count - o - 1) : t.AddRange(outp) : t.Add(")")
-        Return id
+        lstTokens.RemoveRange(intOpen + 1, lstTokens.Count - intOpen - 1)
+        lstTokens.AddRange(lstOutput)
+        lstTokens.Add(")")
+        Return arrIdentity
     End Function
-    ''' <summary>Splits a translated table name into (schema prefix with ".", table).</summary>
-    Shared Function Split2(tok As String) As String()
-        Dim m = Regex.Match(tok, "^(?:(""(?:[^""]|"""")*"")\.)?(.+)$")
-        Return {If(m.Groups(1).Success, m.Groups(1).Value & ".", ""), Unq(m.Groups(2).Value)}
+
+    ''' <summary>
+    ''' Splits a translated table name into (schema prefix with ".", table).
+    ''' </summary>
+    Private Shared Function SplitTableName(ByVal strToken As String) As String()
+        Dim objMatch As Match = Regex.Match(strToken, "^(?:(""(?:[^""]|"""")*"")\.)?(.+)$")
+        Return {If(objMatch.Groups(1).Success, objMatch.Groups(1).Value & ".", ""), Unquote(objMatch.Groups(2).Value)}
     End Function
 #End Region
 
 #Region "Execution"
-    ''' <summary>Runs a batch; an error ends it and comes last in the list.</summary>
-    Public Function Exec(sql As String, prm As Dictionary(Of String, Object)) As List(Of Res)
-        Dim out As New List(Of Res), stmts As New List(Of List(Of String)), cur As New List(Of String), d = 0
-        For Each x In Lex(sql)
-            If x = "(" Then d += 1
-            If x = ")" Then d -= 1
-            If x = ";" OrElse (d = 0 AndAlso NewStmt(cur, x)) Then
-                If cur.Count > 0 Then stmts.Add(cur)
-                cur = New List(Of String)
-                If x = ";" Then Continue For
-            End If
-            cur.Add(x)
-        Next
-        If cur.Count > 0 Then stmts.Add(cur)
-        For Each st In stmts
+    ''' <summary>
+    ''' Runs a batch; an error ends it and comes last in the list.
+    ''' </summary>
+    Public Function Exec(ByVal strSql As String, ByVal dicParameters As Dictionary(Of String, Object)) As List(Of StatementResult)
+        Dim lstResults As New List(Of StatementResult)
+        For Each lstStatement As List(Of String) In SplitStatements(strSql)
             Try
-                Dim r = Stmt(st, prm)
-                If r IsNot Nothing Then out.Add(r)
+                Dim objResult As StatementResult = RunStatement(lstStatement, dicParameters)
+                If objResult IsNot Nothing Then lstResults.Add(objResult)
             Catch ex As Exception
-                out.Add(New Res With {.Err = ToErr(ex)}) : Exit For
+                lstResults.Add(New StatementResult With {.ErrorInfo = ToSqlError(ex)})
+                Exit For
             End Try
         Next
-        Return out
+        Return lstResults
     End Function
-    ''' <summary>Whether keyword x begins a new statement in a batch written without semicolons.</summary>
-    Shared Function NewStmt(cur As List(Of String), x As String) As Boolean
-        If cur.Count = 0 Then Return False
-        Dim u = x.ToUpperInvariant(), f = cur(0).ToUpperInvariant(), pv = cur.Last().ToUpperInvariant()
-        Select Case u
+
+    ''' <summary>
+    ''' The statements of a batch as token lists: each ends at a ";" or where the next begins.
+    ''' </summary>
+    Private Shared Function SplitStatements(ByVal strSql As String) As List(Of List(Of String))
+        Dim lstStatements As New List(Of List(Of String))
+        Dim lstCurrent As New List(Of String)
+        Dim intDepth As Integer = 0
+        For Each strToken As String In Tokenize(strSql)
+            If strToken = "(" Then intDepth += 1
+            If strToken = ")" Then intDepth -= 1
+            If strToken = ";" OrElse (intDepth = 0 AndAlso StartsStatement(lstCurrent, strToken)) Then
+                If lstCurrent.Count > 0 Then lstStatements.Add(lstCurrent)
+                lstCurrent = New List(Of String)
+                If strToken = ";" Then Continue For
+            End If
+            lstCurrent.Add(strToken)
+        Next
+        If lstCurrent.Count > 0 Then lstStatements.Add(lstCurrent)
+        Return lstStatements
+    End Function
+
+    ''' <summary>
+    ''' Whether a keyword begins a new statement in a batch written without semicolons.
+    ''' </summary>
+    Private Shared Function StartsStatement(ByVal lstCurrent As List(Of String), ByVal strToken As String) As Boolean
+        If lstCurrent.Count = 0 Then Return False
+        Dim strFirst As String = lstCurrent(0).ToUpperInvariant()
+        Dim strPrevious As String = lstCurrent.Last().ToUpperInvariant()
+        Select Case strToken.ToUpperInvariant()
             Case "INSERT", "CREATE", "USE", "BACKUP", "RESTORE", "COMMIT", "ROLLBACK", "PRINT", "EXEC", "EXECUTE", "DECLARE", "TRUNCATE", "BEGIN"
                 Return True
-            Case "UPDATE", "DELETE" : Return pv <> "ON" AndAlso pv <> "FOR" AndAlso f <> "ALTER"
-            Case "DROP", "ALTER" : Return f <> "ALTER"
-            Case "SET" : Return f <> "UPDATE"
-            Case "SELECT" : Return Not {"UNION", "ALL", "EXCEPT", "INTERSECT", "AS"}.Contains(pv) AndAlso f <> "CREATE" AndAlso Not (f = "INSERT" AndAlso Not cur.Any(Function(z) z.ToUpperInvariant() = "VALUES"))
+            Case "UPDATE", "DELETE"
+                Return strPrevious <> "ON" AndAlso strPrevious <> "FOR" AndAlso strFirst <> "ALTER"
+            Case "DROP", "ALTER"
+                Return strFirst <> "ALTER"
+            Case "SET"
+                Return strFirst <> "UPDATE"
+            Case "SELECT"
+                Return Not {"UNION", "ALL", "EXCEPT", "INTERSECT", "AS"}.Contains(strPrevious) AndAlso strFirst <> "CREATE" AndAlso Not (strFirst = "INSERT" AndAlso Not lstCurrent.Any(Function(strWord) strWord.ToUpperInvariant() = "VALUES"))
         End Select
         Return False
     End Function
 
-    Function Stmt(t As List(Of String), prm As Dictionary(Of String, Object)) As Res
-        cats.Clear() : lastCat = Nothing
-        If att.Count > 6 AndAlso cn.AutoCommit Then
-            For Each a In att : Run("DETACH DATABASE " & Q(a)) : Next
-            att.Clear()
+    ''' <summary>
+    ''' Runs one statement: the server's own statements here, the rest translated and run on SQLite.
+    ''' </summary>
+    Private Function RunStatement(ByVal lstTokens As List(Of String), ByVal dicParameters As Dictionary(Of String, Object)) As StatementResult
+        _BuiltCatalogs.Clear()
+        _LastCatalogDatabase = Nothing
+        If _Attached.Count > 6 AndAlso _Connection.AutoCommit Then
+            For Each strAttached As String In _Attached
+                RunSql("DETACH DATABASE " & QuoteName(strAttached))
+            Next
+            _Attached.Clear()
         End If
-        Dim k0 = t(0).ToUpperInvariant(), k1 = If(t.Count > 1, t(1).ToUpperInvariant(), "")
-        Select Case k0
+        Dim strKeyword As String = lstTokens(0).ToUpperInvariant()
+        Dim strSecond As String = If(lstTokens.Count > 1, lstTokens(1).ToUpperInvariant(), "")
+        Select Case strKeyword
             Case "USE"
-                Dim old = Db : Open(Unq(t(1)))
-                Return New Res With {.Env = 1, .EnvNew = Db, .EnvOld = old}
-            Case "SET", "PRINT" : Return Nothing
-            Case "BEGIN" : If k1.StartsWith("TRAN") Then Return BeginTran()
-            Case "COMMIT", "ROLLBACK" : Return EndTran(k0 = "COMMIT")
-            Case "EXEC", "EXECUTE" : Throw New SqlErr(2812, $"Could not find stored procedure '{Unq(t(1))}'.")
+                Dim strOld As String = Database
+                OpenDatabase(Unquote(lstTokens(1)))
+                Return New StatementResult With {.EnvChangeType = 1, .EnvNewValue = Database, .EnvOldValue = strOld}
+            Case "SET", "PRINT"
+                Return Nothing
+            Case "BEGIN"
+                If strSecond.StartsWith("TRAN") Then Return BeginTran()
+            Case "COMMIT", "ROLLBACK"
+                Return EndTran(strKeyword = "COMMIT")
+            Case "EXEC", "EXECUTE"
+                Throw New SqlServerError(2812, $"Could not find stored procedure '{Unquote(lstTokens(1))}'.")
             Case "BACKUP"
-                Dim f = DbFile(Unq(t(2)))
-                If f Is Nothing Then Throw NoDb(Unq(t(2)))
-                CopyDb(f, Disk(t)) : Return Nothing
-            Case "RESTORE" : Return Restore(t, k1)
+                Dim strFile As String = DatabaseFile(Unquote(lstTokens(2)))
+                If strFile Is Nothing Then Throw NoDatabase(Unquote(lstTokens(2)))
+                CopyDatabase(strFile, DiskFile(lstTokens))
+                Return Nothing
+            Case "RESTORE"
+                Return Restore(lstTokens, strSecond)
         End Select
-        If k1 = "DATABASE" AndAlso (k0 = "CREATE" OrElse k0 = "DROP") Then
-            Dim name = Unq(t(2)), f = DbFile(name)
-            If k0 = "CREATE" Then
-                If f IsNot Nothing OrElse String.Equals(name, "master", CI) Then Throw New SqlErr(1801, $"Database '{name}' already exists. Choose a different database name.")
-                Conn(Path.Combine(DataDir, name & ".db")).Dispose()
-            Else
-                If f Is Nothing Then Throw NoDb(name)
-                If String.Equals(name, Db, CI) Then Throw New SqlErr(3702, $"Cannot drop database ""{name}"" because it is currently in use.")
-                If att.Contains(name.ToLowerInvariant()) Then Run("DETACH DATABASE " & Q(name.ToLowerInvariant())) : att.Remove(name.ToLowerInvariant())
-                File.Delete(f)
-            End If
+        If strKeyword = "CREATE" AndAlso strSecond = "DATABASE" Then
+            Dim strName As String = Unquote(lstTokens(2))
+            If DatabaseFile(strName) IsNot Nothing OrElse String.Equals(strName, "master", IgnoreCase) Then Throw New SqlServerError(1801, $"Database '{strName}' already exists. Choose a different database name.")
+            OpenFile(Path.Combine(DataFolder, strName & ".db")).Dispose()
             Return Nothing
         End If
-        Translate(t, prm)
-        Dim id = If(k0 = "CREATE" AndAlso k1 = "TABLE", FixCreate(t), Nothing)
-        Dim res = Query(String.Join(" ", t), k0)
-        If id IsNot Nothing Then
-            Dim n = Split2(t(2)), w = " WHERE tbl=" & Lit(n(1)), c = Q(id(0))
-            Run($"CREATE TABLE IF NOT EXISTS {n(0)}__identity(tbl TEXT PRIMARY KEY COLLATE NOCASE, col TEXT, seed INTEGER, step INTEGER, cur INTEGER)")
-            Run($"INSERT OR REPLACE INTO {n(0)}__identity VALUES({Lit(n(1))},{Lit(id(0))},{id(1)},{id(2)},{id(1)}-{id(2)})")
-            Run($"CREATE TRIGGER {n(0)}{Q("__id_" & n(1))} AFTER INSERT ON {Q(n(1))} BEGIN UPDATE __identity SET cur=CASE WHEN NEW.{c} IS NULL THEN cur+step WHEN NEW.{c}>cur THEN NEW.{c} ELSE cur END{w}; UPDATE {Q(n(1))} SET {c}=(SELECT cur FROM __identity{w}) WHERE rowid=NEW.rowid AND NEW.{c} IS NULL; END")
-        End If
-        If k0 = "INSERT" OrElse (k0 = "DROP" AndAlso k1 = "TABLE") Then
-            Dim n = Split2(If(k0 = "INSERT", t(2), t.Last())), ids As List(Of Object()) = Nothing
+        Dim dicUsed As Dictionary(Of String, Object) = Translate(lstTokens, dicParameters)
+        Dim arrIdentity As String() = If(strKeyword = "CREATE" AndAlso strSecond = "TABLE", TranslateCreateTable(lstTokens), Nothing)
+        Dim objResult As StatementResult = RunQuery(String.Join(" ", lstTokens), strKeyword, dicUsed)
+        If arrIdentity IsNot Nothing Then AddIdentity(lstTokens(2), arrIdentity)
+        If strKeyword = "INSERT" OrElse (strKeyword = "DROP" AndAlso strSecond = "TABLE") Then
+            Dim arrName As String() = SplitTableName(If(strKeyword = "INSERT", lstTokens(2), lstTokens.Last()))
+            Dim lstIdentity As List(Of Object()) = Nothing
             Try
-                ids = Rows($"SELECT cur FROM {n(0)}__identity WHERE tbl={Lit(n(1))}")
-                If k0 = "DROP" Then Run($"DELETE FROM {n(0)}__identity WHERE tbl={Lit(n(1))}")
+                lstIdentity = ReadRows($"SELECT cur FROM {arrName(0)}__identity WHERE tbl={Literal(arrName(1))}")
+                If strKeyword = "DROP" Then RunSql($"DELETE FROM {arrName(0)}__identity WHERE tbl={Literal(arrName(1))}")
             Catch ex As SQLiteException
             End Try
-            If k0 = "INSERT" Then lastId = If(ids IsNot Nothing AndAlso ids.Count > 0, ids(0)(0), DBNull.Value)
+            If strKeyword = "INSERT" Then _LastIdentity = If(lstIdentity IsNot Nothing AndAlso lstIdentity.Count > 0, lstIdentity(0)(0), DBNull.Value)
         End If
-        rowCnt = Math.Max(res.Count, 0)
-        Return res
+        Return objResult
     End Function
 
-    Function Query(sql As String, k0 As String) As Res
-        Dim res As New Res
-        Using cmd As New SQLiteCommand(sql, cn), r = cmd.ExecuteReader()
-            If r.FieldCount > 0 Then
-                Dim decl = Enumerable.Range(0, r.FieldCount).Select(Function(i) r.GetDataTypeName(i)).ToArray()
-                While r.Read()
-                    Dim a(r.FieldCount - 1) As Object
-                    For i = 0 To a.Length - 1
-                        Try
-                            a(i) = r.GetValue(i)
-                        Catch ex As Exception
-                            a(i) = DBNull.Value
-                        End Try
+    ''' <summary>
+    ''' Records a new table's IDENTITY column {column, seed, step} in __identity, with the trigger that numbers its rows.
+    ''' </summary>
+    Private Sub AddIdentity(ByVal strTable As String, ByVal arrIdentity As String())
+        Dim arrName As String() = SplitTableName(strTable)
+        Dim strWhere As String = " WHERE tbl=" & Literal(arrName(1))
+        Dim strColumn As String = QuoteName(arrIdentity(0))
+        RunSql($"CREATE TABLE IF NOT EXISTS {arrName(0)}__identity(tbl TEXT PRIMARY KEY COLLATE NOCASE, col TEXT, seed INTEGER, step INTEGER, cur INTEGER)")
+        RunSql($"INSERT OR REPLACE INTO {arrName(0)}__identity VALUES({Literal(arrName(1))},{Literal(arrIdentity(0))},{arrIdentity(1)},{arrIdentity(2)},{arrIdentity(1)}-{arrIdentity(2)})")
+        RunSql($"CREATE TRIGGER {arrName(0)}{QuoteName("__id_" & arrName(1))} AFTER INSERT ON {QuoteName(arrName(1))} BEGIN UPDATE __identity SET cur=CASE WHEN NEW.{strColumn} IS NULL THEN cur+step WHEN NEW.{strColumn}>cur THEN NEW.{strColumn} ELSE cur END{strWhere}; UPDATE {QuoteName(arrName(1))} SET {strColumn}=(SELECT cur FROM __identity{strWhere}) WHERE rowid=NEW.rowid AND NEW.{strColumn} IS NULL; END")
+    End Sub
+
+    ''' <summary>
+    ''' Runs translated SQLite text with its parameters bound; gives its rows or its row count.
+    ''' </summary>
+    Private Function RunQuery(ByVal strSql As String, ByVal strKeyword As String, ByVal dicUsed As Dictionary(Of String, Object)) As StatementResult
+        Dim objResult As New StatementResult
+        Using objCommand As New SQLiteCommand(strSql, _Connection)
+            For Each kvpParameter As KeyValuePair(Of String, Object) In dicUsed
+                objCommand.Parameters.Add(New SQLiteParameter(kvpParameter.Key, BindValue(kvpParameter.Value)))
+            Next
+            Using objReader As SQLiteDataReader = objCommand.ExecuteReader()
+                If objReader.FieldCount > 0 Then
+                    Dim arrDeclared As String() = Enumerable.Range(0, objReader.FieldCount).Select(Function(intField) objReader.GetDataTypeName(intField)).ToArray()
+                    While objReader.Read()
+                        Dim arrValues(objReader.FieldCount - 1) As Object
+                        For intField As Integer = 0 To arrValues.Length - 1
+                            Try
+                                arrValues(intField) = objReader.GetValue(intField)
+                            Catch ex As Exception
+                                arrValues(intField) = DBNull.Value
+                            End Try
+                        Next
+                        objResult.Rows.Add(arrValues)
+                    End While
+                    objResult.Columns = New List(Of ResultColumn)
+                    For intField As Integer = 0 To objReader.FieldCount - 1
+                        Dim strName As String = objReader.GetName(intField)
+                        ' an expression without an alias has no name in SQL Server
+                        If arrDeclared(intField) = "" AndAlso (Not Regex.IsMatch(strName, "^[^\W\d][\w#@$]*$") OrElse strName.ToUpperInvariant() = "NULL") Then strName = ""
+                        objResult.Columns.Add(MakeColumn(strName, arrDeclared(intField), objResult.Rows, intField))
                     Next
-                    res.Rows.Add(a)
-                End While
-                ' an expression without an alias has no name in SQL Server
-                res.Cols = Enumerable.Range(0, r.FieldCount).Select(Function(i) MakeCol(If(decl(i) = "" AndAlso (Not Regex.IsMatch(r.GetName(i), "^[^\W\d][\w#@$]*$") OrElse r.GetName(i).ToUpperInvariant() = "NULL"), "", r.GetName(i)), decl(i), res.Rows, i)).ToList()
-                res.Count = res.Rows.Count : res.Cmd = &HC1
-            ElseIf k0 = "INSERT" OrElse k0 = "UPDATE" OrElse k0 = "DELETE" Then
-                r.Close()
-                res.Count = r.RecordsAffected : res.Cmd = If(k0 = "INSERT", &HC3, If(k0 = "DELETE", &HC4, &HC5))
-            End If
+                    objResult.RowCount = objResult.Rows.Count
+                    objResult.CommandCode = &HC1
+                ElseIf strKeyword = "INSERT" OrElse strKeyword = "UPDATE" OrElse strKeyword = "DELETE" Then
+                    objReader.Close()
+                    objResult.RowCount = objReader.RecordsAffected
+                    objResult.CommandCode = If(strKeyword = "INSERT", &HC3, If(strKeyword = "DELETE", &HC4, &HC5))
+                End If
+            End Using
         End Using
-        Return res
+        Return objResult
     End Function
 
-    ''' <summary>The SQL Server type a result column gets: its declared T-SQL type, else one that fits its values.</summary>
-    Shared Function MakeCol(name As String, decl As String, rows As List(Of Object()), i As Integer) As Col
-        Dim c As New Col With {.Name = name}, pt = ParseType(decl)
-        Select Case pt.Item1
-            Case "int", "integer" : c.T = "int"
-            Case "smallint", "tinyint", "bigint", "bit" : c.T = pt.Item1
-            Case "datetime", "smalldatetime", "date", "datetime2" : c.T = "datetime"
-            Case "float", "real", "double" : c.T = "float"
-            Case "decimal", "numeric" : c.T = "decimal" : c.Scale = Math.Max(pt.Item3, 0)
-            Case "money", "smallmoney" : c.T = "decimal" : c.Scale = 4
-            Case "char", "varchar", "nchar", "nvarchar" : c.T = "nvarchar" : c.Len = If(pt.Item2 = -2, 1, pt.Item2)
-            Case "sysname" : c.T = "nvarchar" : c.Len = 128
-            Case "binary", "varbinary", "image", "blob", "timestamp" : c.T = "varbinary"
+    ''' <summary>
+    ''' The SQL Server type a result column gets: its declared T-SQL type, else one that fits its values.
+    ''' </summary>
+    Private Shared Function MakeColumn(ByVal strName As String, ByVal strDeclared As String, ByVal lstRows As List(Of Object()), ByVal intField As Integer) As ResultColumn
+        Dim objColumn As New ResultColumn With {.ColumnName = strName}
+        Dim tupType As Tuple(Of String, Integer, Integer) = ParseType(strDeclared)
+        Select Case tupType.Item1
+            Case "int", "integer"
+                objColumn.TypeName = "int"
+            Case "smallint", "tinyint", "bigint", "bit"
+                objColumn.TypeName = tupType.Item1
+            Case "datetime", "smalldatetime", "date", "datetime2"
+                objColumn.TypeName = "datetime"
+            Case "float", "real", "double"
+                objColumn.TypeName = "float"
+            Case "decimal", "numeric"
+                objColumn.TypeName = "decimal"
+                objColumn.Scale = Math.Max(tupType.Item3, 0)
+            Case "money", "smallmoney"
+                objColumn.TypeName = "decimal"
+                objColumn.Scale = 4
+            Case "char", "varchar", "nchar", "nvarchar"
+                objColumn.TypeName = "nvarchar"
+                objColumn.Length = If(tupType.Item2 = -2, 1, tupType.Item2)
+            Case "sysname"
+                objColumn.TypeName = "nvarchar"
+                objColumn.Length = 128
+            Case "binary", "varbinary", "image", "blob", "timestamp"
+                objColumn.TypeName = "varbinary"
             Case ""
-                Dim rank = -1, kinds = {"int", "bigint", "float", "nvarchar", "varbinary"}, dates = True
-                For Each row In rows
-                    Dim v = row(i), k = -1
-                    If TypeOf v Is Long OrElse TypeOf v Is Integer Then
-                        k = If(CLng(v) >= Integer.MinValue AndAlso CLng(v) <= Integer.MaxValue, 0, 1)
-                    ElseIf TypeOf v Is Double OrElse TypeOf v Is Decimal Then
-                        k = 2
-                    ElseIf TypeOf v Is Byte() Then
-                        k = 4
-                    ElseIf v IsNot DBNull.Value Then
-                        k = 3 : dates = dates AndAlso Regex.IsMatch(v.ToString(), "^\d{4}-\d\d-\d\d \d\d:\d\d:\d\d(\.\d+)?$")
+                ' kinds: 0 int, 1 bigint, 2 float, 3 nvarchar (datetime if every text is a date), 4 varbinary
+                Dim intRank As Integer = -1
+                Dim arrKinds As String() = {"int", "bigint", "float", "nvarchar", "varbinary"}
+                Dim blnDates As Boolean = True
+                For Each arrRow As Object() In lstRows
+                    Dim objValue As Object = arrRow(intField)
+                    Dim intKind As Integer = -1
+                    If TypeOf objValue Is Long OrElse TypeOf objValue Is Integer Then
+                        intKind = If(CLng(objValue) >= Integer.MinValue AndAlso CLng(objValue) <= Integer.MaxValue, 0, 1)
+                    ElseIf TypeOf objValue Is Double OrElse TypeOf objValue Is Decimal Then
+                        intKind = 2
+                    ElseIf TypeOf objValue Is Byte() Then
+                        intKind = 4
+                    ElseIf objValue IsNot DBNull.Value Then
+                        intKind = 3
+                        blnDates = blnDates AndAlso Regex.IsMatch(objValue.ToString(), "^\d{4}-\d\d-\d\d \d\d:\d\d:\d\d(\.\d+)?$")
                     End If
-                    rank = Math.Max(rank, k)
+                    intRank = Math.Max(intRank, intKind)
                 Next
-                c.T = If(rank = 3 AndAlso dates, "datetime", kinds(Math.Max(rank, 0)))
-            Case Else : c.T = "nvarchar"
+                objColumn.TypeName = If(intRank = 3 AndAlso blnDates, "datetime", arrKinds(Math.Max(intRank, 0)))
+            Case Else
+                objColumn.TypeName = "nvarchar"
         End Select
-        Return c
+        Return objColumn
     End Function
 
-    Shared Function Disk(t As List(Of String)) As String
-        Dim i = t.FindIndex(Function(x) String.Equals(x, "DISK", CI))
-        If i < 0 OrElse i + 2 >= t.Count Then Throw New SqlErr(102, "Incorrect syntax: DISK='file' expected.", 15)
-        Return FixPath(Unq(t(i + 2)))
+    ''' <summary>
+    ''' The local path of the DISK = 'file' of a BACKUP or RESTORE.
+    ''' </summary>
+    Private Shared Function DiskFile(ByVal lstTokens As List(Of String)) As String
+        Dim intIndex As Integer = lstTokens.FindIndex(Function(strToken) String.Equals(strToken, "DISK", IgnoreCase))
+        If intIndex < 0 OrElse intIndex + 2 >= lstTokens.Count Then Throw New SqlServerError(102, "Incorrect syntax: DISK='file' expected.", 15)
+        Return LocalPath(Unquote(lstTokens(intIndex + 2)))
     End Function
-    ''' <summary>RESTORE FILELISTONLY / DATABASE from a backup, which is a copy of the SQLite file.</summary>
-    Function Restore(t As List(Of String), k1 As String) As Res
-        Dim src = Disk(t)
-        If Not File.Exists(src) Then Throw New SqlErr(3201, $"Cannot open backup device '{src}'. Operating system error 2(The system cannot find the file specified.).")
-        If k1 = "DATABASE" Then
-            Dim name = Unq(t(2))
-            CopyDb(src, If(DbFile(name), Path.Combine(DataDir, name & ".db")))
+
+    ''' <summary>
+    ''' RESTORE FILELISTONLY / DATABASE from a backup, which is a copy of the SQLite file.
+    ''' </summary>
+    Private Function Restore(ByVal lstTokens As List(Of String), ByVal strSecond As String) As StatementResult
+        Dim strSource As String = DiskFile(lstTokens)
+        If Not File.Exists(strSource) Then Throw New SqlServerError(3201, $"Cannot open backup device '{strSource}'. Operating system error 2(The system cannot find the file specified.).")
+        If strSecond = "DATABASE" Then
+            Dim strName As String = Unquote(lstTokens(2))
+            CopyDatabase(strSource, If(DatabaseFile(strName), Path.Combine(DataFolder, strName & ".db")))
             Return Nothing
         End If
-        Dim res As New Res With {.Cmd = &HC1, .Count = 2, .Cols = New List(Of Col)}
-        For Each c In "LogicalName nvarchar|PhysicalName nvarchar|Type nvarchar|FileGroupName nvarchar|Size bigint|MaxSize bigint|FileId bigint".Split("|"c)
-            res.Cols.Add(New Col With {.Name = c.Split(" "c)(0), .T = c.Split(" "c)(1), .Len = 260})
+        Dim objResult As New StatementResult With {.CommandCode = &HC1, .RowCount = 2, .Columns = New List(Of ResultColumn)}
+        For Each strColumn As String In "LogicalName nvarchar|PhysicalName nvarchar|Type nvarchar|FileGroupName nvarchar|Size bigint|MaxSize bigint|FileId bigint".Split("|"c)
+            objResult.Columns.Add(New ResultColumn With {.ColumnName = strColumn.Split(" "c)(0), .TypeName = strColumn.Split(" "c)(1), .Length = 260})
         Next
-        Dim ln = Path.GetFileNameWithoutExtension(src)
-        res.Rows.Add(New Object() {ln, ln & ".mdf", "D", "PRIMARY", New FileInfo(src).Length, -1L, 1L})
-        res.Rows.Add(New Object() {ln & "_log", ln & "_log.ldf", "L", DBNull.Value, 0L, -1L, 2L})
-        Return res
+        Dim strLogicalName As String = Path.GetFileNameWithoutExtension(strSource)
+        objResult.Rows.Add(New Object() {strLogicalName, strLogicalName & ".mdf", "D", "PRIMARY", New FileInfo(strSource).Length, -1L, 1L})
+        objResult.Rows.Add(New Object() {strLogicalName & "_log", strLogicalName & "_log.ldf", "L", DBNull.Value, 0L, -1L, 2L})
+        Return objResult
     End Function
 #End Region
 End Class
