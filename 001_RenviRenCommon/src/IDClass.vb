@@ -237,11 +237,11 @@ Public Class IDClass
 
             With strSql
                 .Append("INSERT INTO IdTable (IdName, IdType, MaxID, YYYY, MM, DD, LastTime, StationId, IsPublic) ")
-                ' The placeholder style follows ProviderType: OleDb takes ? markers, the others
-                ' take named @ parameters. The timestamp function follows DataType. So LastTime
+                ' The placeholder style follows ProviderType: OleDb and ODBC take ? markers, the
+                ' others take named @ parameters. The timestamp function follows DataType. So LastTime
                 ' comes from the database clock, while YYYY, MM and DD come from the date given to
                 ' the constructor.
-                If Me.ProviderType = DataProvider.OleDB Then
+                If Me.ProviderType = DataProvider.OleDB OrElse Me.ProviderType = DataProvider.ODBC Then
                     Select Case Me.DataType
                         Case DataTypeEnum.Access
                             .Append("VALUES (?, ?, ?, ?, ?, ?, NOW(), ?, ?)")
@@ -483,7 +483,7 @@ Public Class IDClass
         Try
 
             With strSql
-                If Me.ProviderType = DataProvider.OleDB Then
+                If Me.ProviderType = DataProvider.OleDB OrElse Me.ProviderType = DataProvider.ODBC Then
                     ' Dated types must also match the day, so only that day's row advances.
                     ' Undated types match on IdName alone.
                     If Me.IsDateId = True Then
@@ -685,7 +685,7 @@ Public Class IDClass
         Dim intMaxID As Integer = -1
         Dim objTmp As Object = Nothing
         Try
-            If Me.ProviderType = DataProvider.OleDB Then
+            If Me.ProviderType = DataProvider.OleDB OrElse Me.ProviderType = DataProvider.ODBC Then
                 If Me.IsDateId = True Then
                     strSql.Append("SELECT MaxID FROM IdTable WHERE IdName=? AND YYYY=? AND MM=? AND DD=? ")
                 Else
@@ -1005,7 +1005,7 @@ Public Class IDClass
         Dim strSql As New System.Text.StringBuilder
         Dim objTmp As Object = Nothing
         Try
-            If Me.ProviderType = DataProvider.OleDB Then
+            If Me.ProviderType = DataProvider.OleDB OrElse Me.ProviderType = DataProvider.ODBC Then
                 If Me.IsDateId = True Then
                     strSql.Append("SELECT TOP 1 RecId FROM IdTable WHERE IdName=? AND YYYY=? AND MM=? AND DD=? ")
                 Else
