@@ -4,9 +4,13 @@
 ''' </summary>
 Public Class OdbcData
     Private _Connection As Odbc.OdbcConnection
+    Private _ConnectionString As String
 
     Public ReadOnly Property ConnectionString() As String
         Get
+            ' Once opened, a connection forgets its password, so the reader methods build theirs
+            ' from the string given to the constructor.
+            If _ConnectionString IsNot Nothing Then Return _ConnectionString
             If Connection IsNot Nothing Then
                 Return Connection.ConnectionString
             End If
@@ -46,6 +50,7 @@ Public Class OdbcData
     ''' </summary>
     ''' <param name="strConnectionString">数据库连接字符串</param><remarks></remarks>
     Public Sub New(ByVal strConnectionString As String)
+        _ConnectionString = strConnectionString
         Connection = New Odbc.OdbcConnection(strConnectionString)
     End Sub
 
@@ -88,6 +93,8 @@ Public Class OdbcData
         Catch ex As Exception
             ' The original exception is kept as InnerException.
             Throw New Exception(ex.Message, ex)
+        Finally
+            If odbcCmd IsNot Nothing Then odbcCmd.Dispose()
         End Try
         Return rowCount
     End Function
@@ -302,6 +309,8 @@ Public Class OdbcData
             val = odbcCmd.ExecuteScalar()
         Catch ex As Exception
             Throw New Exception(ex.Message, ex)
+        Finally
+            If odbcCmd IsNot Nothing Then odbcCmd.Dispose()
         End Try
         Return val
     End Function
@@ -329,7 +338,8 @@ Public Class OdbcData
             AssignParameters(odbcCmd, parameters)
             dr = odbcCmd.ExecuteReader(CommandBehavior.CloseConnection)
         Catch ex As Exception
-            Throw New Exception(ex.Message, ex.InnerException)
+            If odbcCmd IsNot Nothing Then odbcCmd.Connection.Dispose()
+            Throw New Exception(ex.Message, ex)
         End Try
         Return dr
     End Function
@@ -356,6 +366,7 @@ Public Class OdbcData
             AssignParameters(odbcCmd, parameters)
             dr = odbcCmd.ExecuteReader(CommandBehavior.CloseConnection)
         Catch ex As Exception
+            If odbcCmd IsNot Nothing Then odbcCmd.Connection.Dispose()
             Throw New Exception(ex.Message, ex)
         End Try
         Return dr
@@ -391,7 +402,7 @@ Public Class OdbcData
                 adapter.Fill(res)
             End If
         Catch ex As Exception
-            Throw New Exception(ex.Message, ex.InnerException)
+            Throw New Exception(ex.Message, ex)
         Finally
             If sqlcmd IsNot Nothing Then
                 sqlcmd.Dispose()
@@ -417,9 +428,10 @@ Public Class OdbcData
             fs = New IO.FileStream(filename, IO.FileMode.Open, IO.FileAccess.Read)
             sr = New IO.StreamReader(fs)
             odbcCmd = Connection.CreateCommand
-            ' Open is called without a state check, so Connection must be closed on entry. Open on
-            ' an already open connection throws.
-            Connection.Open()
+            ' The shared connection is opened here unless an earlier call left it open.
+            If Connection.State <> ConnectionState.Open Then
+                Connection.Open()
+            End If
             tx = Connection.BeginTransaction
             odbcCmd.Transaction = tx
             Do While Not sr.EndOfStream
@@ -448,7 +460,7 @@ Public Class OdbcData
             If tx IsNot Nothing Then
                 tx.Rollback()
             End If
-            Throw New Exception(ex.Message, ex.InnerException)
+            Throw New Exception(ex.Message, ex)
         Finally
             ' The shared connection is always left closed afterward, even if the caller had it
             ' open before the call.

@@ -41,7 +41,6 @@ Public Class CommonTests
     Public Sub OdbcCommitsBothKindsOfStatementListAndAScript()
         Dim db As New PellaDor("Driver=SQLite3;Database=" & Path.GetTempFileName(), DataTypeEnum.SQLite, DataProvider.ODBC)
         db.ExecuteNonQuery("CREATE TABLE Item (Id int, Name varchar(20))", CommandType.Text)
-        db.Connection.Close()
         Dim script As String = Path.GetTempFileName()
         File.WriteAllText(script, "INSERT INTO Item VALUES (?, 'c')" & vbLf & "GO" & vbLf & "INSERT INTO Item VALUES (?, 'd')" & vbLf)
         db.ExecuteScript(script, New OdbcParameter() {New OdbcParameter("Id", 3)})
