@@ -19,6 +19,7 @@ Public Class OleDbData
 
     Sub New(ByVal connOleDbConnection As OleDbConnection)
         Me._Connection = connOleDbConnection
+        If Not connOleDbConnection Is Nothing Then Me._ConnectionString = connOleDbConnection.ConnectionString
     End Sub
 #End Region
 
@@ -27,7 +28,7 @@ Public Class OleDbData
     Public ReadOnly Property ConnectionString() As String
         Get
             If Not Me.Connection Is Nothing Then
-                Return Me.Connection.ConnectionString
+                Return _ConnectionString
             End If
             ' With no connection set, this returns an empty string, and methods that build their
             ' own connection from it will fail to open.
@@ -36,12 +37,14 @@ Public Class OleDbData
     End Property
 
     Private _Connection As OleDbConnection
+    Private _ConnectionString As String = ""
     Public Property Connection() As OleDbConnection
         Get
             Return _Connection
         End Get
         Set(ByVal value As OleDbConnection)
             _Connection = value
+            If Not value Is Nothing Then _ConnectionString = value.ConnectionString
         End Set
     End Property
 
@@ -92,10 +95,12 @@ Public Class OleDbData
     Public Function ExecuteSqlTran(ByVal SQLStringList As List(Of String)) As Boolean
         Dim res As Boolean = False
         Dim tran As OleDbTransaction = Nothing
+        Dim conn As OleDbConnection = Nothing
         Try
             ' Each batch runs on a new connection built from ConnectionString, so the shared
             ' Connection and any transaction on it are not involved.
-            Using cmd As New OleDbCommand("", New OleDbConnection(Me.ConnectionString))
+            conn = New OleDbConnection(Me.ConnectionString)
+            Using cmd As New OleDbCommand("", conn)
                 If cmd.Connection.State <> ConnectionState.Open Then
                     cmd.Connection.Open()
                 End If
@@ -126,6 +131,8 @@ Public Class OleDbData
                 Throw New Exception(ex1.Message, ex1)
             End Try
             Throw New Exception(ex.Message, ex)
+        Finally
+            If Not conn Is Nothing Then conn.Dispose()
         End Try
         Return res
     End Function
@@ -138,8 +145,10 @@ Public Class OleDbData
         Dim sql As String = Nothing
         Dim prms As OleDbParameter()
         Dim de As DictionaryEntry
+        Dim conn As OleDbConnection = Nothing
         Try
-            Using cmd As New OleDbCommand("", New OleDbConnection(Me.ConnectionString))
+            conn = New OleDbConnection(Me.ConnectionString)
+            Using cmd As New OleDbCommand("", conn)
                 '打开连接
                 If cmd.Connection.State <> ConnectionState.Open Then
                     cmd.Connection.Open()
@@ -179,6 +188,8 @@ Public Class OleDbData
                 Throw New Exception(ex1.Message, ex1)
             End Try
             Throw New Exception(ex.Message, ex)
+        Finally
+            If Not conn Is Nothing Then conn.Dispose()
         End Try
         Return res
     End Function
@@ -190,8 +201,10 @@ Public Class OleDbData
         Dim sql As String = Nothing
         Dim prms As OleDbParameter()
         Dim rowcount As Integer = 0
+        Dim conn As OleDbConnection = Nothing
         Try
-            Using cmd As New OleDbCommand("", New OleDbConnection(Me.ConnectionString))
+            conn = New OleDbConnection(Me.ConnectionString)
+            Using cmd As New OleDbCommand("", conn)
                 '打开连接
                 If cmd.Connection.State <> ConnectionState.Open Then
                     cmd.Connection.Open()
@@ -238,6 +251,8 @@ Public Class OleDbData
                 Throw New Exception(ex1.Message, ex1)
             End Try
             Throw New Exception(ex.Message, ex)
+        Finally
+            If Not conn Is Nothing Then conn.Dispose()
         End Try
         Return res
     End Function
@@ -301,7 +316,8 @@ Public Class OleDbData
             ' must close the reader to release that connection.
             res = cmdOleDbCommand.ExecuteReader(CommandBehavior.CloseConnection)
         Catch ex As Exception
-            Throw New Exception(ex.Message, ex.InnerException)
+            If Not cmdOleDbCommand Is Nothing Then cmdOleDbCommand.Connection.Dispose()
+            Throw New Exception(ex.Message, ex)
         End Try
 
         Return res
@@ -321,6 +337,7 @@ Public Class OleDbData
             ' must close the reader to release that connection.
             res = cmdOleDbCommand.ExecuteReader(CommandBehavior.CloseConnection)
         Catch ex As Exception
+            If Not cmdOleDbCommand Is Nothing Then cmdOleDbCommand.Connection.Dispose()
             Throw New Exception(ex.Message, ex)
         End Try
 
@@ -357,7 +374,7 @@ Public Class OleDbData
                 adapter.Fill(res)
             End If
         Catch ex As Exception
-            Throw New Exception(ex.Message, ex.InnerException)
+            Throw New Exception(ex.Message, ex)
         Finally
             If Not command Is Nothing Then
                 command.Dispose()
@@ -379,9 +396,11 @@ Public Class OleDbData
             fs = New FileStream(filename, FileMode.Open, FileAccess.Read)
             sr = New System.IO.StreamReader(fs)
             cmd = Me.Connection.CreateCommand
-            ' The shared connection is opened without a state check, so it must be closed on
-            ' entry. The Finally block leaves it closed.
-            Me.Connection.Open()
+            ' The shared connection is opened here if it is not already open. The Finally block
+            ' leaves it closed.
+            If Me.Connection.State <> ConnectionState.Open Then
+                Me.Connection.Open()
+            End If
             tran = Me.Connection.BeginTransaction
             cmd.Transaction = tran
             Do While (Not sr.EndOfStream)
@@ -412,7 +431,7 @@ Public Class OleDbData
             If tran IsNot Nothing Then
                 tran.Rollback()
             End If
-            Throw New Exception(ex.Message, ex.InnerException)
+            Throw New Exception(ex.Message, ex)
         Finally
             If Me.Connection IsNot Nothing AndAlso Me.Connection.State = ConnectionState.Open Then
                 Me.Connection.Close()
