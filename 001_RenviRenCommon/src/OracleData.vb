@@ -7,12 +7,15 @@ Imports System.Data.OracleClient
 ''' </summary>
 Public Class OracleData
     Private _Connection As OracleClient.OracleConnection
+    Private _ConnectionString As String
     Private _ClearBeforeFill As Boolean = False
 
     Public ReadOnly Property ConnectionString() As String
         Get
             ' Gives an empty string rather than Nothing when no connection is set. The reader
-            ' methods build their connection from this value.
+            ' methods build their connection from this value, so the string given to the
+            ' constructor is kept: once opened, a connection forgets its password.
+            If _ConnectionString IsNot Nothing Then Return _ConnectionString
             If Connection Is Nothing Then
                 Return ""
             Else
@@ -40,6 +43,7 @@ Public Class OracleData
     End Property
 
     Public Sub New(ByVal strConnectionString As String)
+        _ConnectionString = strConnectionString
         Connection = New OracleClient.OracleConnection(strConnectionString)
     End Sub
 
@@ -324,9 +328,10 @@ Public Class OracleData
             Reader = cmdOrale.ExecuteReader(CommandBehavior.CloseConnection)
 
         Catch ex As Exception
-            ' Only the message and the original's InnerException are kept. The provider
-            ' exception itself is not attached.
-            Throw New Exception(ex.Message, ex.InnerException)
+            If cmdOrale IsNot Nothing AndAlso cmdOrale.Connection IsNot Nothing Then
+                cmdOrale.Connection.Dispose()
+            End If
+            Throw New Exception(ex.Message, ex)
         End Try
 
         Return Reader
@@ -350,6 +355,9 @@ Public Class OracleData
             Reader = cmdOrale.ExecuteReader(CommandBehavior.CloseConnection)
 
         Catch ex As Exception
+            If cmdOrale IsNot Nothing AndAlso cmdOrale.Connection IsNot Nothing Then
+                cmdOrale.Connection.Dispose()
+            End If
             Throw New Exception(ex.Message, ex)
         End Try
 
@@ -387,7 +395,7 @@ Public Class OracleData
             End If
 
         Catch ex As Exception
-            Throw New Exception(ex.Message, ex.InnerException)
+            Throw New Exception(ex.Message, ex)
         Finally
             If Not (cmdOracle Is Nothing) Then
                 cmdOracle.Dispose()
@@ -411,9 +419,10 @@ Public Class OracleData
             rdSmFile = New System.IO.FileStream(filename, IO.FileMode.Open, IO.FileAccess.Read)
             rdReader = New System.IO.StreamReader(rdSmFile)
             cmdOracle = Connection.CreateCommand
-            ' Opens without checking state. Opening an already open connection throws, so
-            ' Connection must be closed on entry.
-            Connection.Open()
+            ' Opens the shared Connection unless an earlier call left it open.
+            If Connection.State <> ConnectionState.Open Then
+                Connection.Open()
+            End If
             trans = Connection.BeginTransaction
             cmdOracle.Transaction = trans
             While Not rdReader.EndOfStream
@@ -421,6 +430,7 @@ Public Class OracleData
                 If Not String.IsNullOrEmpty(cmd) Then
                     cmdOracle.CommandText = cmd
                     cmdOracle.CommandType = CommandType.Text
+                    cmdOracle.Parameters.Clear()
                     Me.AssignParameters(cmdOracle, parameters)
                     cmdOracle.ExecuteNonQuery()
                 End If
@@ -431,7 +441,7 @@ Public Class OracleData
             If Not trans Is Nothing Then
                 trans.Rollback()
             End If
-            Throw New Exception(ex.Message, ex.InnerException)
+            Throw New Exception(ex.Message, ex)
         Finally
             ' Always leaves the shared Connection closed on return.
             If Not Connection Is Nothing AndAlso Connection.State = ConnectionState.Open Then
