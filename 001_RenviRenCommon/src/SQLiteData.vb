@@ -97,6 +97,10 @@ Public Class SQLiteData
             ' The original error is kept as InnerException. Callers only ever see a plain
             ' Exception.
             Throw New Exception(ex.Message, ex)
+        Finally
+            If Not res Is Nothing Then
+                res.Dispose()
+            End If
         End Try
 
         '-- 返回值
@@ -304,6 +308,10 @@ Public Class SQLiteData
             rValue = res.ExecuteScalar
         Catch ex As Exception
             Throw New Exception(ex.Message, ex)
+        Finally
+            If Not res Is Nothing Then
+                res.Dispose()
+            End If
         End Try
 
         '-- 返回
@@ -335,8 +343,11 @@ Public Class SQLiteData
             Call Me.AssignParameters(res, parameters)
             resReader = res.ExecuteReader(CommandBehavior.CloseConnection)
         Catch ex As Exception
-            ' The inner exception of ex is attached, not ex itself.
-            Throw New Exception(ex.Message, ex.InnerException)
+            If Not res Is Nothing Then
+                res.Connection.Dispose()
+                res.Dispose()
+            End If
+            Throw New Exception(ex.Message, ex)
         End Try
 
         '-- 返回
@@ -367,6 +378,10 @@ Public Class SQLiteData
             '-- 获取返回值
             rReader = res.ExecuteReader(CommandBehavior.CloseConnection)
         Catch ex As Exception
+            If Not res Is Nothing Then
+                res.Connection.Dispose()
+                res.Dispose()
+            End If
             Throw New Exception(ex.Message, ex)
         End Try
 
@@ -416,7 +431,7 @@ Public Class SQLiteData
                 myAdapter.Fill(res)
             End If
         Catch ex As Exception
-            Throw New Exception(ex.Message, ex.InnerException)
+            Throw New Exception(ex.Message, ex)
         Finally
             If Not myCmd Is Nothing Then
                 myCmd.Dispose()
@@ -446,9 +461,10 @@ Public Class SQLiteData
             rd = New StreamReader(res)
 
             cmd = Me.Connection.CreateCommand()
-            ' Open is called unconditionally, so Connection must be closed when this runs or
-            ' Open throws.
-            Me.Connection.Open()
+            ' The shared connection is opened only if it is not open already.
+            If Me.Connection.State <> ConnectionState.Open Then
+                Me.Connection.Open()
+            End If
             tran = Me.Connection.BeginTransaction()
             ' All lines run in one transaction, so a failing line undoes every earlier line.
             cmd.Transaction = tran
@@ -476,8 +492,7 @@ Public Class SQLiteData
                 tran.Rollback()
             End If
 
-            ' The inner exception of ex is attached, not ex itself.
-            Throw New Exception(ex.Message, ex.InnerException)
+            Throw New Exception(ex.Message, ex)
         Finally
             '-- 最后，记得关闭连接
             If (Not Connection Is Nothing) AndAlso (Connection.State = ConnectionState.Open) Then
