@@ -115,11 +115,13 @@ Public Class SqlData
 
         Dim res As Boolean = False
         Dim tran As SqlTransaction = Nothing
+        Dim conn As SqlConnection = Nothing
         Try
             ' The transaction runs on a new connection built from ConnectionString, so the shared
             ' Connection is neither opened nor closed here. Commands issued on the shared
             ' Connection are outside this transaction.
-            Using cmd As New SqlCommand("", New SqlConnection(Me.ConnectionString))
+            conn = New SqlConnection(Me.ConnectionString)
+            Using cmd As New SqlCommand("", conn)
                 If cmd.Connection.State <> ConnectionState.Open Then cmd.Connection.Open()
                 tran = cmd.Connection.BeginTransaction
                 cmd.Transaction = tran
@@ -150,6 +152,8 @@ Public Class SqlData
                 Throw New Exception(ee.Message, ee)
             End Try
             Throw New Exception(ex.Message, ex)
+        Finally
+            If Not conn Is Nothing Then conn.Dispose()
         End Try
         Return res
     End Function
@@ -165,9 +169,11 @@ Public Class SqlData
         Dim cmdParms() As SqlParameter
         Dim cmdText As String = Nothing
         Dim q As DictionaryEntry
+        Dim conn As SqlConnection = Nothing
 
         Try
-            Using cmd As New SqlCommand("", New SqlConnection(Me.ConnectionString))
+            conn = New SqlConnection(Me.ConnectionString)
+            Using cmd As New SqlCommand("", conn)
                 If cmd.Connection.State <> ConnectionState.Open Then cmd.Connection.Open()
                 tran = cmd.Connection.BeginTransaction
                 cmd.Transaction = tran
@@ -205,6 +211,8 @@ Public Class SqlData
                 Throw New Exception(ee.Message, ee)
             End Try
             Throw New Exception(ex.Message, ex)
+        Finally
+            If Not conn Is Nothing Then conn.Dispose()
         End Try
         Return res
     End Function
@@ -332,7 +340,7 @@ Public Class SqlData
             rdr = cmd1.ExecuteReader(CommandBehavior.CloseConnection)
 
         Catch ex As Exception
-            Throw New Exception(ex.Message, ex.InnerException)
+            Throw New Exception(ex.Message, ex)
         End Try
         Return rdr
     End Function
@@ -358,7 +366,7 @@ Public Class SqlData
             rdr = cmd1.ExecuteReader(CommandBehavior.CloseConnection)
 
         Catch ex As Exception
-            Throw New Exception(ex.Message, ex.InnerException)
+            Throw New Exception(ex.Message, ex)
         End Try
         Return rdr
     End Function
@@ -401,7 +409,7 @@ Public Class SqlData
                 End If
             End Using
         Catch ex As Exception
-            Throw New Exception(ex.Message, ex.InnerException)
+            Throw New Exception(ex.Message, ex)
         Finally
             If Not adp Is Nothing Then adp.Dispose()
             ' Connection is closed afterwards even if another call had opened it.
@@ -425,9 +433,8 @@ Public Class SqlData
             fs = New FileStream(filename, IO.FileMode.Open, IO.FileAccess.Read)
             textReader = New StreamReader(fs)
             cmd = Me.Connection.CreateCommand()
-            ' Open is called unconditionally, so Connection must be closed on entry or Open
-            ' throws.
-            Me.Connection.Open()
+            ' Opened here unless an earlier call left the shared Connection open.
+            If Me.Connection.State <> ConnectionState.Open Then Me.Connection.Open()
             tran = Me.Connection.BeginTransaction()
             cmd.Transaction = tran
             Do While Not textReader.EndOfStream
@@ -459,7 +466,7 @@ Public Class SqlData
             If Not tran Is Nothing Then
                 tran.Rollback()
             End If
-            Throw New Exception(ex.Message, ex.InnerException)
+            Throw New Exception(ex.Message, ex)
         Finally
             If Not Me.Connection Is Nothing Then
                 If Me.Connection.State = ConnectionState.Open Then
