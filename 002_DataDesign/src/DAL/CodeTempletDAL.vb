@@ -94,7 +94,7 @@ Namespace DAL
                 spParam0 = New SqlParameter("@TempletName", SqlDbType.VarChar)
                 spParam0.Value = strTempletName
                 spParam1 = New SqlParameter("@TempletFile", SqlDbType.Text)
-                spParam1.Value = byteData
+                spParam1.Value = Encoding.Default.GetString(byteData)
                 spParam2 = New SqlParameter("@TypeId", SqlDbType.Int)
                 spParam2.Value = intTypeId
                 ' 关闭文件
