@@ -609,6 +609,10 @@ Public Class ColumnInfoDAL
             Return blnResult
         Catch ex As System.Exception
             Throw New System.Exception(ex.Message, ex)
+        Finally
+            If Not Reader Is Nothing Then
+                Reader.Dispose() : Reader = Nothing
+            End If
         End Try
     End Function
     ''' <summary>
@@ -721,6 +725,10 @@ Public Class ColumnInfoDAL
             Return model
         Catch ex As System.Exception
             Throw New System.Exception(ex.Message, ex)
+        Finally
+            If Not Reader Is Nothing Then
+                Reader.Dispose() : Reader = Nothing
+            End If
         End Try
     End Function
 
@@ -736,7 +744,7 @@ Public Class ColumnInfoDAL
                 If Me.ProviderType = DataProvider.OleDB Then
                     .Append("SELECT TOP 1 ColumnId FROM ColumnInfo WHERE ColumnId=? ")
                 Else
-                    .Append("SELECT TOP 1 ColumnId FROM ColumnInfo WHERE ColumnId=@ColumnId ")
+                    .Append("SELECT ColumnId FROM ColumnInfo WHERE ColumnId=@ColumnId ")
                 End If
                 Select Case Me.ProviderType
                     Case DataProvider.SqlClient
@@ -792,7 +800,7 @@ Public Class ColumnInfoDAL
                     ' array below; the Access branch depends on that order.
                     .Append("SELECT TOP 1 ColumnId FROM ColumnInfo WHERE ColumnName=? AND TableId=? ")
                 Else
-                    .Append("SELECT TOP 1 ColumnId FROM ColumnInfo WHERE ColumnName=@ColumnName AND TableId=@TableId ")
+                    .Append("SELECT ColumnId FROM ColumnInfo WHERE ColumnName=@ColumnName AND TableId=@TableId ")
                 End If
                 Select Case Me.ProviderType
                     Case DataProvider.SqlClient
@@ -858,7 +866,7 @@ Public Class ColumnInfoDAL
                     ' TableId, ColumnId to match these markers.
                     .Append("SELECT TOP 1 ColumnId FROM ColumnInfo WHERE ColumnName=? AND TableId=?  AND ColumnId<>? ")
                 Else
-                    .Append("SELECT TOP 1 ColumnId FROM ColumnInfo WHERE ColumnName=@ColumnName AND TableId=@TableId AND ColumnId<>@ColumnId ")
+                    .Append("SELECT ColumnId FROM ColumnInfo WHERE ColumnName=@ColumnName AND TableId=@TableId AND ColumnId<>@ColumnId ")
                 End If
                 Select Case Me.ProviderType
                     Case DataProvider.SqlClient
@@ -935,6 +943,7 @@ Public Class ColumnInfoDAL
                 .Append("a.DefaultValue, a.AllowNull, a.Note, b.TableName, b.TableDesc, b.TypeID, c.TypeName FROM ColumnInfo a ")
                 .Append("LEFT JOIN TableInfo b ON a.TableId=b.TableId ")
                 .Append("LEFT JOIN TableType c ON b.TypeId=c.TypeId ")
+                YtData.ClearBeforeFill = blnClearBuffer
                 YtData.FillDataset(Ds, strTableName, StrSql.ToString())
 
             End With
@@ -960,6 +969,7 @@ Public Class ColumnInfoDAL
                     .Append("WHERE ")
                     .Append(strWhere)
                 End If
+                YtData.ClearBeforeFill = blnClearBuffer
                 YtData.FillDataset(Ds, strTableName, StrSql.ToString())
 
             End With

@@ -353,6 +353,8 @@ Namespace DAL
                 End With
             Catch ex As Exception
                 Throw New Exception(ex.Message, ex)
+            Finally
+                If Not DataReaderObj Is Nothing Then DataReaderObj.Dispose()
             End Try
 
 
