@@ -152,7 +152,7 @@ Namespace DAL
         
 #Region "得到一个实体对象"
         
-        Public Function GetByKey(ByVal model As DataTypeList, ByVal intRecordId As Int32) As Boolean
+        Public Function GetByKey(ByRef model As DataTypeList, ByVal intRecordId As Int32) As Boolean
             Dim strSql As StringBuilder = New StringBuilder
             Dim reader As IDataReader = Nothing
             Dim blnResult As Boolean = False
