@@ -378,7 +378,7 @@ Namespace DAL
                             ' A column counts as a key when an index holding it has the same name
                             ' as a PK constraint object in that database.
                             .Append("IsKey=case when exists(SELECT 1 FROM " & SqlName(strDatabaseName) & ".dbo.sysobjects where xtype='PK' and name in ( ")
-                            .Append("SELECT name FROM " & SqlName(strDatabaseName) & ".dbo.sysindexes WHERE indid in( ")
+                            .Append("SELECT name FROM " & SqlName(strDatabaseName) & ".dbo.sysindexes WHERE id = a.id AND indid in( ")
                             .Append("SELECT indid FROM " & SqlName(strDatabaseName) & ".dbo.sysindexkeys WHERE id = a.id AND colid=a.colid ")
                             .Append("))) then '1' else '0' end, ")
                             .Append("DataType=b.name, ")
