@@ -490,7 +490,7 @@ Public Class ColumnInfoDAL
     ''' Fills the given ColumnInfo and its TableInfo from the row with this ColumnId, joined with
     ''' its table, table type and data type names. Returns True if a row was found.
     ''' </summary>
-    Public Function GetByKey(ByVal model As ColumnInfo, ByVal intColumnId As Integer) As Boolean
+    Public Function GetByKey(ByRef model As ColumnInfo, ByVal intColumnId As Integer) As Boolean
         Dim StrSql As New System.Text.StringBuilder
         Dim blnResult As Boolean = False
         Dim Reader As IDataReader = Nothing

@@ -207,7 +207,7 @@ Public Class DataTypeDAL
 '
 '  Function    : 将DataReader内容赋值到模型里
 '
-	Public Function GetByKey(ByVal model As DataType, ByVal intRecordId As Integer) As Boolean
+	Public Function GetByKey(ByRef model As DataType, ByVal intRecordId As Integer) As Boolean
 		Dim strSql As New StringBuilder()
 		Dim rdr As IDataReader = Nothing
 		Dim blnReturn As Boolean = False
@@ -222,9 +222,6 @@ Public Class DataTypeDAL
 					param(0).Value = intRecordId
 					rdr = YtData.ExecuteIDateReader(strSql.ToString(), CommandType.Text, param)
 					If rdr IsNot Nothing AndAlso rdr.Read() = True Then
-						' model is passed ByVal, so a DataType created here never reaches the
-						' caller. Pass an existing instance to receive the values, and use the
-						' Boolean to know whether a row was found.
 						If model Is Nothing Then
 							model = New DataType()
 						End If

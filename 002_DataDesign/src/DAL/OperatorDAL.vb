@@ -279,7 +279,7 @@ Public Class OperatorDAL
         Return IIf(intResult > 0, True, False)
     End Function
 
-    Public Function GetByKey(ByVal model As OperatorInfo, ByVal intOperatorID As Integer) As Boolean
+    Public Function GetByKey(ByRef model As OperatorInfo, ByVal intOperatorID As Integer) As Boolean
         Dim strSql As New StringBuilder
         Dim dt As IDataReader = Nothing
         Dim blnRes As Boolean = False

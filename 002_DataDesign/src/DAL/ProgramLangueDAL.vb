@@ -176,7 +176,7 @@ Public Class ProgramLangueDAL
     ''' <summary>
     ''' 返回一个实体对象数据
     ''' </summary>
-    Public Function GetByKey(ByVal model As ProgramLangue,ByVal intRecordId As Integer) As  Boolean
+    Public Function GetByKey(ByRef model As ProgramLangue,ByVal intRecordId As Integer) As  Boolean
 
         Dim strSql As New StringBuilder
         GetByKey = False

@@ -322,7 +322,7 @@ Namespace DAL
         End Function
 
 
-        Public Function GetByKey(ByVal model As ProjectInfo) As Boolean
+        Public Function GetByKey(ByRef model As ProjectInfo) As Boolean
 
             ' Reads the first row that ProjectInfo returns. There is no WHERE clause, so the
             ' ProjectId on model does not pick the row.

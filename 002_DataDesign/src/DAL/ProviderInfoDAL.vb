@@ -180,7 +180,7 @@ Public Class ProviderInfoDAL
     ''' </summary>
     ''' <param name="model">实体类ProviderInfo</param>
     ''' <returns>查询是否成功</returns>
-    Public Overloads Function GetByKey(ByVal model As ProviderInfo, _
+    Public Overloads Function GetByKey(ByRef model As ProviderInfo, _
     ByVal intRecordId As Integer) As Boolean
         Dim strSql As New StringBuilder
         Dim Reply As Boolean = False

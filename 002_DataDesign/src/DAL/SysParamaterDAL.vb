@@ -310,7 +310,7 @@ Namespace DAL
 		''' <summary>
 		''' 根据主键查找一个Model.SysParamater实体类
 		''' </summary>
-		Public Function GetByKey(ByVal intParamaterID As Integer, ByVal model As Model.SysParamater) As Boolean
+		Public Function GetByKey(ByVal intParamaterID As Integer, ByRef model As Model.SysParamater) As Boolean
 			Dim sbSql As New StringBuilder()
 			Dim blnResult As Boolean = False
 

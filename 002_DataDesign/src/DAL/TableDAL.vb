@@ -384,7 +384,7 @@ Public Class TableDAL
     ''' Copies the row's fields into the instance passed in, and the return value says whether a row
     ''' was found. When no row matches, the instance is left unchanged and the result is False.
     ''' </summary>
-    Public Function GetByKey(ByVal model As TableInfo, ByVal intTableID As Integer) As Boolean
+    Public Function GetByKey(ByRef model As TableInfo, ByVal intTableID As Integer) As Boolean
         Dim strSql As New System.Text.StringBuilder
         Dim blnResult As Boolean = False
         Dim IDR As IDataReader = Nothing

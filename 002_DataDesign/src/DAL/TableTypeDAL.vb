@@ -329,7 +329,7 @@ Public Class TableTypeDAL
     ''' <param name="intTypeID"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Function GetByKey(ByVal model As TableType, intTypeID As Integer) As Boolean
+    Public Function GetByKey(ByRef model As TableType, intTypeID As Integer) As Boolean
         Dim sb As New StringBuilder()
         Dim rowsAffected As Boolean = False
         Dim dr As IDataReader = Nothing

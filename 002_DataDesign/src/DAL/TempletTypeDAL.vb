@@ -174,7 +174,7 @@ Public Class TempletTypeDAL
 	''' <summary>
 	''' 填充一个对象实体
 	''' </summary>
-	Public Function GetByKey(ByVal model As TempletType, ByVal intTypeId As Integer) As Boolean
+	Public Function GetByKey(ByRef model As TempletType, ByVal intTypeId As Integer) As Boolean
 		Dim strSql As New StringBuilder
 		Dim blnExists As Boolean = False
 		Dim objReader As IDataReader = Nothing
