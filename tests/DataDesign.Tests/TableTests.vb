@@ -316,7 +316,9 @@ Public Class TableTests
     <Fact>
     Public Sub EditedColumnShowsInTheTableEditor()
         Dim types() As Integer = AddDataTypes()
-        Dim intTable As Integer = AddTable("Orders", AddType("Sales"))
+        Dim intSales As Integer = AddType("Sales")
+        Dim intTable As Integer = AddTable("Orders", intSales)
+        Dim intGoods As Integer = AddTable("Goods", intSales)
         AddColumn(intTable, "OrderId", types(0).ToString(), 0)
         AddColumn(intTable, "CustomerName", types(1).ToString(), 80)
         Dim frm As FrmTableEdit = OpenTableEditor(intTable)
@@ -327,6 +329,15 @@ Public Class TableTests
             Assert.Equal({"OrderId", "BuyerName"}, GridNames(frm.dgvColumnInfo, "gcColumnName"))
             Assert.Equal({"0", "80"}, GridNames(frm.dgvColumnInfo, "gcDataLen"))
             Assert.Equal({"OrderId", "BuyerName"}, ColumnNames(intTable))
+            ' A column moved to another table leaves this table's editor
+            SelectRow(frm.dgvColumnInfo, "gcColumnName", "BuyerName")
+            OnDialog(Of FrmColumnEdit)(AddressOf frm.btnEditColumn.PerformClick, Sub(d)
+                                                                                    d.cmbTable.SelectedValue = intGoods
+                                                                                    d.btnSave.PerformClick()
+                                                                                    If d.Visible Then d.Close()
+                                                                                End Sub)
+            Assert.Equal({"OrderId"}, GridNames(frm.dgvColumnInfo, "gcColumnName"))
+            Assert.Equal({"BuyerName"}, ColumnNames(intGoods))
         End Using
     End Sub
 

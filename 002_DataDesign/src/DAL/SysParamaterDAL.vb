@@ -464,7 +464,7 @@ Namespace DAL
 						' rows share the name.
 						.Append("SELECT TOP 1 ParamaterId FROM SysParamaters WHERE ParamaterName=? ")
 					Else
-						.Append("SELECT TOP 1 ParamaterId FROM SysParamaters WHERE ParamaterName=@ParamaterName ")
+						.Append("SELECT ParamaterId FROM SysParamaters WHERE ParamaterName=@ParamaterName ")
 					End If
 
                     Select Case ProviderType

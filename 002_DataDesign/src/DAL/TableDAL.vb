@@ -651,7 +651,7 @@ Public Class TableDAL
                     ' written by Insert and Update.
                     .Append("SELECT TOP 1 TableId FROM TableInfo WHERE TableName=? ")
                 Else
-                    .Append("SELECT TOP 1 TableId FROM TableInfo WHERE TableName=@TableName ")
+                    .Append("SELECT TableId FROM TableInfo WHERE TableName=@TableName ")
                 End If
 
                 Select Case Me.ProviderType
@@ -709,7 +709,7 @@ Public Class TableDAL
                 If Me.ProviderType = DataProvider.OLEDB Then
                     .Append("SELECT TOP 1 TableId FROM TableInfo WHERE TableName=? AND TableId<>? ")
                 Else
-                    .Append("SELECT TOP 1 TableId FROM TableInfo WHERE TableName=@TableName AND TableId<>@TableId ")
+                    .Append("SELECT TableId FROM TableInfo WHERE TableName=@TableName AND TableId<>@TableId ")
                 End If
 
                 Select Case Me.ProviderType
@@ -867,6 +867,7 @@ Public Class TableDAL
                     .Append("WHERE a.TableId=@TableId ")
                 End If
 
+                YtData.ClearBeforeFill = blnClearBuffer
                 Select Case Me.ProviderType
                     Case DataProvider.SqlClient
                         Dim parameters As SqlParameter() = New SqlParameter(0) {}

@@ -588,7 +588,7 @@ Public Class TableTypeDAL
                 If (Me.ProviderType = DataProvider.OleDb) Then
                     .Append("SELECT TOP 1 TypeId FROM TableType WHERE TypeID=? ")
                 Else
-                    .Append("SELECT TOP 1 TypeId FROM TableType WHERE TypeID=@TypeID ")
+                    .Append("SELECT TypeId FROM TableType WHERE TypeID=@TypeID ")
                 End If
 
                 Select Case Me.ProviderType
@@ -654,7 +654,7 @@ Public Class TableTypeDAL
                 If (Me.ProviderType = DataProvider.OleDb) Then
                     .Append("SELECT TOP 1 TypeId FROM TableType WHERE TypeName=? ")
                 Else
-                    .Append("SELECT TOP 1 TypeId FROM TableType WHERE TypeName=@TypeName ")
+                    .Append("SELECT TypeId FROM TableType WHERE TypeName=@TypeName ")
                 End If
 
                 Select Case Me.ProviderType
