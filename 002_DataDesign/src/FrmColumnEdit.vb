@@ -24,6 +24,7 @@ Public Class FrmColumnEdit
         If TableId < 1 Then
             MsgBox("您选定列所属的表Id: " & TableId.ToString & " 不正确！", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "出错了")
             Me.Close()
+            Exit Sub
         End If
         ' Only the designer columns are shown, bound through their DataPropertyName.
         Me.dgvFColumns.AutoGenerateColumns = False
@@ -85,12 +86,14 @@ Public Class FrmColumnEdit
         If intRecordId < 1 Then
             MsgBox("您要读取的记录ID有错误！ID: " & intRecordId.ToString, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "出错了")
             Me.Close()
+            Exit Sub
         End If
         Record = New ColumnInfo
         Try
             If m_Column.GetByKey(Record, intRecordId) = False Then
                 MsgBox("记录ID:" & intRecordId & " 数据读取错误!", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "出错了")
                 Me.Close()
+                Exit Sub
             End If
             '置与Load处理的标志
             IsLoad = True
@@ -180,7 +183,7 @@ Public Class FrmColumnEdit
             End If
             '载入检查存在唯一性
             If IsNew = True Then
-                If m_Column.ExistsColumnName(TableId, txtColumnName.Text) = True Then
+                If m_Column.ExistsColumnName(CInt(Me.cmbTable.SelectedValue), txtColumnName.Text) = True Then
                     MsgBox("列名:" & txtColumnName.Text & " 在当前表已经存在。", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "信息提示")
                     Me.txtColumnName.Focus()
                     Exit Function
@@ -188,7 +191,7 @@ Public Class FrmColumnEdit
             Else
                 ' The column's own Id is excluded, so saving an edit with an unchanged name does
                 ' not match itself.
-                If m_Column.ExistsColumnName(TableId, txtColumnName.Text, CInt(Me.lblId.Text)) = True Then
+                If m_Column.ExistsColumnName(CInt(Me.cmbTable.SelectedValue), txtColumnName.Text, CInt(Me.lblId.Text)) = True Then
                     MsgBox("列名:" & txtColumnName.Text & " 在当前表已经存在。", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "信息提示")
                     Me.txtColumnName.Focus()
                     Exit Function
@@ -326,8 +329,8 @@ Public Class FrmColumnEdit
             Me.chkIsIndex.Enabled = .AllowIndex
             Me.chkIsUnIQue.Enabled = .AllowUnIQue
             Me.chkIsFKey.Enabled = .AllowKey
-            Me.cmbFTableId.Enabled = .AllowKey
-            Me.cmbFColumnId.Enabled = .AllowKey
+            Me.cmbFTableId.Enabled = .AllowKey AndAlso Me.chkIsFKey.Checked
+            Me.cmbFColumnId.Enabled = .AllowKey AndAlso Me.chkIsFKey.Checked
             ' Seed and step return to 1 only when the user changes the type, not while a record is
             ' loading.
             If IsLoad = False Then

@@ -374,9 +374,12 @@ Public Class TableTests
     <Fact>
     Public Sub ColumnNamesEmptyOrTakenAreRefused()
         Dim types() As Integer = AddDataTypes()
-        Dim intTable As Integer = AddTable("Orders", AddType("Sales"))
+        Dim intSales As Integer = AddType("Sales")
+        Dim intTable As Integer = AddTable("Orders", intSales)
+        Dim intGoods As Integer = AddTable("Goods", intSales)
         AddColumn(intTable, "OrderId", types(0).ToString(), 0)
         AddColumn(intTable, "BuyerName", types(1).ToString(), 80)
+        AddColumn(intGoods, "GoodsName", types(1).ToString(), 80)
         Dim frm As FrmTableEdit = OpenTableEditor(intTable)
         Using boxes As New MessageBoxes
             SaveColumn(frm.btnNewColumn, "", types(0))
@@ -384,8 +387,17 @@ Public Class TableTests
             SelectRow(frm.dgvColumnInfo, "gcColumnName", "BuyerName")
             SaveColumn(frm.btnEditColumn, "OrderId")
             SaveColumn(frm.btnCopyColumn, "BuyerName")
-            Assert.Equal("请输入列的名称. | 列名:OrderId 在当前表已经存在。 | 列名:OrderId 在当前表已经存在。 | 列名:BuyerName 在当前表已经存在。", boxes.All)
+            ' A name is checked in the table chosen in the editor, not the one it was opened from
+            OnDialog(Of FrmColumnEdit)(AddressOf frm.btnNewColumn.PerformClick, Sub(d)
+                                                                                   d.txtColumnName.Text = "GoodsName"
+                                                                                   d.cmbDataType.SelectedValue = types(0)
+                                                                                   d.cmbTable.SelectedValue = intGoods
+                                                                                   d.btnSave.PerformClick()
+                                                                                   If d.Visible Then d.Close()
+                                                                               End Sub)
+            Assert.Equal("请输入列的名称. | 列名:OrderId 在当前表已经存在。 | 列名:OrderId 在当前表已经存在。 | 列名:BuyerName 在当前表已经存在。 | 列名:GoodsName 在当前表已经存在。", boxes.All)
             Assert.Equal({"OrderId", "BuyerName"}, ColumnNames(intTable))
+            Assert.Equal({"GoodsName"}, ColumnNames(intGoods))
         End Using
     End Sub
 
