@@ -43,7 +43,7 @@ Partial Public Class FrmDataDesign
 			' ReadTemplet must run before the build because BuildWithTemplet reads the template
 			' from txtTemplet.Text, which ReadTemplet fills. It also replaces CurrentTemplet with
 			' the template being built.
-			ReadTemplet(intTempletId)
+			If ReadTemplet(intTempletId) = "" Then Exit Sub
 			' byType 0 replaces the command text, 1 appends to it and 2 inserts at the caret. Any
 			' other value builds nothing.
 			Select Case byType

@@ -118,6 +118,11 @@ Public Class CodeTests
             frm.生成ToolStripMenuItem.PerformClick()
             Assert.Equal(Built, Lines(frm.txtCommandText))
             Assert.Equal("", boxes.All)
+            ' A template deleted since the list was loaded builds nothing over the text
+            Call New CodeTempletDAL(DataDesign.My.MyProject.Application.ServerDataInfo).Delete(templet.RecordId)
+            frm.txtCommandText.Text = "<>"
+            frm.btnBuildFromTemplet0.PerformClick()
+            Assert.Equal("<>", frm.txtCommandText.Text)
         End Using
         frm.Close()
     End Sub
