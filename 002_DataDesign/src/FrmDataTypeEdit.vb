@@ -39,6 +39,7 @@ Public Class FrmDataTypeEdit
         If intId < 1 Then
             MsgBox("您要编辑的记录ID有错误！ID: " & intId.ToString, MsgBoxStyle.Exclamation, "出错了")
             Me.Close()
+            Exit Sub
         End If
 
         Dim o As New DataType
@@ -46,6 +47,7 @@ Public Class FrmDataTypeEdit
             If Not m_DAL.GetByKey(o, intId) Then
                 MsgBox("记录ID:" & intId & " 数据读取错误!", MsgBoxStyle.Exclamation, "出错了")
                 Me.Close()
+                Exit Sub
             End If
 
             With o
