@@ -57,6 +57,7 @@ Public Class FrmGetTableList
                 objDataProvider = Nothing
             End If
         End With
+        dialog.Dispose()
         Return ReturnValue
     End Function
 
