@@ -54,6 +54,7 @@ Public Class FrmOperatorEdit
         If intId < 0 Then
             MsgBox("您要编辑的记录ID有错误！ID: " & intId.ToString, MsgBoxStyle.Exclamation, "出错了")
             Me.Close()
+            Return
         End If
         Dim m_model As New DataDesign.Model.OperatorInfo()
         Try
@@ -61,6 +62,7 @@ Public Class FrmOperatorEdit
             If Not m_DAL.GetByKey(m_model, intId) Then
                 MsgBox("记录ID:" & intId & " 数据读取错误!", MsgBoxStyle.Exclamation, "出错了")
                 Me.Close()
+                Return
             End If
 
             '装载数据到编辑界面
@@ -209,6 +211,7 @@ Public Class FrmOperatorEdit
             ' The password dialog shares this DAL and works on the same record ID.
             .OperatorId = Me.RecordId
             .ShowDialog()
+            .Dispose()
         End With
 
     End Sub
