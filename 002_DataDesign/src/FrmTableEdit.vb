@@ -108,12 +108,14 @@ Public Class FrmTableEdit
         If intRecordId < 1 Then
             MsgBox("您要编辑的记录ID有错误！ID: " & intRecordId.ToString, MsgBoxStyle.Exclamation, "出错了")
             Me.Close()
+            Exit Sub
         End If
         Dim t As New Model.TableInfo
         Try
             If m_Table.GetByKey(t, intRecordId) = False Then
                 MsgBox("记录ID:" & intRecordId & " 数据读取错误!", MsgBoxStyle.Exclamation, "出错了")
                 Me.Close()
+                Exit Sub
             End If
 
             ' 将数据显示到控件中
@@ -134,6 +136,7 @@ Public Class FrmTableEdit
             If LoadColumn(intRecordId) = False Then
                 MsgBox("读取表记录ID:" & intRecordId & " 的列数据错误!", MsgBoxStyle.Exclamation, "出错了")
                 Me.Close()
+                Exit Sub
             End If
 
             '绑定列详细信息到界面
@@ -303,6 +306,11 @@ Public Class FrmTableEdit
             End With
         Catch ex As Exception
             My.Application.ShowError(ex)
+        Finally
+            If (frmColumnEdit IsNot Nothing) Then
+                frmColumnEdit.Dispose()
+                frmColumnEdit = Nothing
+            End If
         End Try
     End Sub
 
@@ -331,6 +339,11 @@ Public Class FrmTableEdit
             End With
         Catch ex As Exception
             My.Application.ShowError(ex)
+        Finally
+            If (frmColumnEdit IsNot Nothing) Then
+                frmColumnEdit.Dispose()
+                frmColumnEdit = Nothing
+            End If
         End Try
     End Sub
 
@@ -487,6 +500,7 @@ Public Class FrmTableEdit
         ' The table list dialog takes the Id as a string.
         frmTableList.TableId = CType(CInt(lblId.Text), String)
         frmTableList.ShowDialog()
+        frmTableList.Dispose()
         ' Columns are reloaded whatever the dialog returned, since it gives no signal of whether
         ' anything was imported.
         If LoadColumn(CType(lblId.Text, Integer)) = False Then
