@@ -30,6 +30,7 @@ Public Class FrmTempletTypeEdit
         If intId < 1 Then
             MsgBox("您要编辑的记录ID有错误！ID: " & intId.ToString, MsgBoxStyle.Exclamation, "出错了")
             Me.Close()
+            Exit Sub
         End If
 
         Dim objType As New TempletType
@@ -38,6 +39,7 @@ Public Class FrmTempletTypeEdit
             If Not m_DAL.GetByKey(objType, intId) Then
                 MsgBox("记录ID:" & intId & " 数据读取错误!", MsgBoxStyle.Exclamation, "出错了")
                 Me.Close()
+                Exit Sub
             End If
 
             With objType
