@@ -61,12 +61,14 @@ Public Class frmLogin
         Dim strOK As String = Nothing
         frmDataMode = New frmDatabaseType
         frmDataMode.ShowDialog()
+        frmDataMode.Dispose()
         ' If the dialog was not saved, the current connection and project list stay as they were.
         If frmDataMode.IsSave = True Then
             strOK = CheckDataSetting()
             If Not strOK Is Nothing Then
                 MsgBox("数据库连接失败！", MsgBoxStyle.Exclamation, "出错了")
                 Application.Exit()
+                Exit Sub
             End If
             ''加载方案
             LoadProject()
@@ -110,6 +112,7 @@ Public Class frmLogin
             My.Application.ServerInfo = objSvrInfo
         Catch ex As Exception
             My.Application.ShowError(ex)
+            strresult = ex.Message
         Finally
             objSvrInfo = Nothing
         End Try
@@ -130,6 +133,7 @@ Public Class frmLogin
             ' nothing to select.
             If slDatabase.Count < 1 Then
                 cmbProject.Items.Clear()
+                cmbOperatorId.DataSource = Nothing
                 cmbOperatorId.Items.Clear()
                 If MsgBox("服务器不存在数据设计方案，是否新一个方案？", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "请选择") = MsgBoxResult.Yes Then
                     ''新方案
@@ -267,6 +271,7 @@ Public Class frmLogin
         frm = New FrmNewProject
         With frm
             .ShowDialog()
+            .Dispose()
             LoadProject()
         End With
     End Sub
