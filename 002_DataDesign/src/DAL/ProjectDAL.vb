@@ -322,7 +322,7 @@ Namespace DAL
         End Function
 
 
-        Public Function GetByKey(ByVal model As ProjectInfo) As Boolean
+        Public Function GetByKey(ByRef model As ProjectInfo) As Boolean
 
             ' Reads the first row that ProjectInfo returns. There is no WHERE clause, so the
             ' ProjectId on model does not pick the row.
@@ -353,6 +353,8 @@ Namespace DAL
                 End With
             Catch ex As Exception
                 Throw New Exception(ex.Message, ex)
+            Finally
+                If Not DataReaderObj Is Nothing Then DataReaderObj.Dispose()
             End Try
 
 

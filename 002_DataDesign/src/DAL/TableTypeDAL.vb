@@ -329,7 +329,7 @@ Public Class TableTypeDAL
     ''' <param name="intTypeID"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Function GetByKey(ByVal model As TableType, intTypeID As Integer) As Boolean
+    Public Function GetByKey(ByRef model As TableType, intTypeID As Integer) As Boolean
         Dim sb As New StringBuilder()
         Dim rowsAffected As Boolean = False
         Dim dr As IDataReader = Nothing
@@ -588,7 +588,7 @@ Public Class TableTypeDAL
                 If (Me.ProviderType = DataProvider.OleDb) Then
                     .Append("SELECT TOP 1 TypeId FROM TableType WHERE TypeID=? ")
                 Else
-                    .Append("SELECT TOP 1 TypeId FROM TableType WHERE TypeID=@TypeID ")
+                    .Append("SELECT TypeId FROM TableType WHERE TypeID=@TypeID ")
                 End If
 
                 Select Case Me.ProviderType
@@ -654,7 +654,7 @@ Public Class TableTypeDAL
                 If (Me.ProviderType = DataProvider.OleDb) Then
                     .Append("SELECT TOP 1 TypeId FROM TableType WHERE TypeName=? ")
                 Else
-                    .Append("SELECT TOP 1 TypeId FROM TableType WHERE TypeName=@TypeName ")
+                    .Append("SELECT TypeId FROM TableType WHERE TypeName=@TypeName ")
                 End If
 
                 Select Case Me.ProviderType
