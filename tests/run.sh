@@ -11,7 +11,7 @@ WORK=$(mktemp -d)
 # start a thumbnail thread that can crash or stall the run.
 export TMPDIR="$WORK/tmp"
 mkdir "$TMPDIR"
-mono stubs/SqlServer/bin/Debug/net48/SqlServer.exe "$SQL_PORT" "$WORK/data" sa "$SQL_PWD" 002_DataDesign/src/DataDesign.sql tests/*.sql > "$WORK/server.log" 2>&1 &
+mono stubs/SqlServer/bin/Debug/net48/SqlServer.exe "$SQL_PORT" "$WORK/data" sa "$SQL_PWD" DataDesign/src/DataDesign.sql tests/*.sql > "$WORK/server.log" 2>&1 &
 SERVER=$!
 Xvfb :${XVFB_DISPLAY:-97} -noreset -screen 0 1280x1024x24 > /dev/null 2>&1 &
 XVFB=$!
