@@ -409,9 +409,9 @@ Partial Public Class FrmDataDesign
         EditTable()
     End Sub
     Private Sub btnImports_F_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImports_F.Click
-        Using FrmGetTableList As New FrmGetTableList
-            FrmGetTableList.SelectMode = 0
-            FrmGetTableList.ShowDialog()
+        Using frmTableList As New FrmGetTableList
+            frmTableList.SelectMode = FrmGetTableList.SelectModeEunm.Tables
+            frmTableList.ShowDialog()
         End Using
         ' The table list is reloaded whatever the import dialog returns.
         My.Application.TableRefresh("TableInfo", MainDs, True)

@@ -19,7 +19,7 @@ Public Class FrmGetTableList
     ''' 0 imports whole tables from dgvTable. 1 shows tables as tree nodes and imports checked
     ''' columns into the table TableId.
     ''' </summary>
-    Friend SelectMode As Byte = 0
+    Friend SelectMode As Byte = SelectModeEunm.Tables
 
     ''' <summary>SelectMode 的取值</summary>
     Friend Enum SelectModeEunm As Byte
@@ -98,7 +98,7 @@ Public Class FrmGetTableList
                     For Each strTable As String In TableNameList
                         ' In mode 1 tables go into the tree so a table node can be selected to
                         ' load its columns; otherwise they fill the grid.
-                        If Me.SelectMode = 1 Then
+                        If Me.SelectMode = SelectModeEunm.FromDB Then
                             tvDatabase.Nodes("D_" & strDatabaseName).Nodes.Add("T_" & strTable, strTable, 1, 2)
                         Else
                             DtTable(0) = False
@@ -306,7 +306,7 @@ Public Class FrmGetTableList
     End Function
 
     Private Sub SelectOrClear(ByVal blnSelect As Boolean)
-        If SelectMode = 0 Then
+        If SelectMode = SelectModeEunm.Tables Then
             ' In mode 1 the grid rows are bound to ColumnList, so these writes reach each item's
             ' IsSelect.
             For Each dgRow As DataGridViewRow In Me.dgvTable.Rows
@@ -331,7 +331,7 @@ Public Class FrmGetTableList
 
     Private Sub FrmGetTableList_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Only the tab for the current mode is kept.
-        If SelectMode = 0 Then
+        If SelectMode = SelectModeEunm.Tables Then
             TabControl1.TabPages.Remove(TabPage2)
         Else
             TabControl1.TabPages.Remove(TabPage1)
@@ -350,7 +350,7 @@ Public Class FrmGetTableList
         If e.Node.Level = 0 AndAlso Not LoadData Then
             Me.DatabaseName = e.Node.Text
             LoadTable(e.Node.Text)
-            If Me.SelectMode = 1 Then e.Node.ExpandAll()
+            If Me.SelectMode = SelectModeEunm.FromDB Then e.Node.ExpandAll()
         ElseIf e.Node.Level = 1 AndAlso Not LoadData Then
             Me.DatabaseName = e.Node.Parent.Text
             LoadColumn(e.Node.Text, e.Node.Parent.Text)
@@ -366,7 +366,7 @@ Public Class FrmGetTableList
     End Sub
 
     Private Sub btnImport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImport.Click
-        If SelectMode = 0 Then
+        If SelectMode = SelectModeEunm.Tables Then
             If ImportTable(Me.DatabaseName) Then MsgBox("从外部数据库导入表成功！", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "信息提示")
         Else
             If ImportColumn(CInt(Me.TableId)) Then MsgBox("从外部数据库导入列成功！", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "信息提示")
