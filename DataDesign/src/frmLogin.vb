@@ -61,7 +61,6 @@ Public Class frmLogin
         Dim strOK As String = Nothing
         frmDataMode = New frmDatabaseType
         frmDataMode.ShowDialog()
-        frmDataMode.Dispose()
         ' If the dialog was not saved, the current connection and project list stay as they were.
         If frmDataMode.IsSave = True Then
             strOK = CheckDataSetting()
@@ -73,6 +72,7 @@ Public Class frmLogin
             ''加载方案
             LoadProject()
         End If
+        frmDataMode.Dispose()
     End Sub
 
     ''' <summary>
