@@ -54,7 +54,7 @@ Public Class FrmOperatorEdit
         If intId < 0 Then
             MsgBox("您要编辑的记录ID有错误！ID: " & intId.ToString, MsgBoxStyle.Exclamation, "出错了")
             Me.Close()
-            Return
+            Exit Sub
         End If
         Dim m_model As New DataDesign.Model.OperatorInfo()
         Try
@@ -62,7 +62,7 @@ Public Class FrmOperatorEdit
             If Not m_DAL.GetByKey(m_model, intId) Then
                 MsgBox("记录ID:" & intId & " 数据读取错误!", MsgBoxStyle.Exclamation, "出错了")
                 Me.Close()
-                Return
+                Exit Sub
             End If
 
             '装载数据到编辑界面
