@@ -513,7 +513,7 @@ Public Class BuildCommand
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Shared Function BuildWithTemplet(ByVal strTemplet As String, ByVal modelTable As TableInfo, ByVal lsColumns As List(Of ColumnInfo), _
-         ByVal lsEachColumns As List(Of ColumnInfo), ByVal slL_DataType As SortedList, ByVal slP_DataType As SortedList, ByRef intEachIndex As Integer) As String
+         ByVal lsEachColumns As List(Of ColumnInfo), ByVal slL_DataType As SortedList, ByVal slP_DataType As SortedList, ByVal intEachIndex As Integer) As String
 
         ' Reads the template in one pass, character by character. Text in square brackets is
         ' looked up with GetKeyWordType. Type 1 becomes a value, type 2 opens a block, type 3
@@ -582,7 +582,7 @@ Public Class BuildCommand
                                                     ' nested EachColumn runs once.
                                                     Case "EachColumn"
                                                         ' The counter restarts at 0 for each loop and is
-                                                        ' passed by reference into the body, so [EachIndex]
+                                                        ' passed by value into the body, so [EachIndex]
                                                         ' shows the 0-based position among the columns that
                                                         ' passed the filter. When the loop ends it holds the
                                                         ' number of expansions.

@@ -123,6 +123,11 @@ Public Class CodeTests
             frm.txtCommandText.Text = "<>"
             frm.btnBuildFromTemplet0.PerformClick()
             Assert.Equal("<>", frm.txtCommandText.Text)
+            ' A loop nested in another's body leaves the outer loop's index as it was
+            Dim nested As DataDesign.CodeTemplet = AddTemplet(frm, "Nested", "[EachColumn_NotKey][EachIndex]:[EachKeyColumn][ColumnName][/EachKeyColumn] [/EachColumn_NotKey]")
+            frm.cmbTemplet.ComboBox.SelectedValue = nested.RecordId
+            frm.btnBuildFromTemplet0.PerformClick()
+            Assert.Equal("0:ProductId 1:ProductId 2:ProductId " & vbCrLf, Lines(frm.txtCommandText))
         End Using
         frm.Close()
     End Sub
