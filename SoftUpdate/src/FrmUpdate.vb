@@ -132,7 +132,7 @@ Public Class FrmUpdate
             End If
 
             '判断新版本和旧版本的大小 
-            If String.Compare(strNewVerID, strOldVerID) > 0 Then
+            If New Version(strNewVerID) > New Version(strOldVerID) Then
                 If MsgBox("检测软件的新版本[版本号:" & strNewVerID & "],是否更新软件", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "请选择") <> MsgBoxResult.Yes Then
                     Exit Sub
                 Else

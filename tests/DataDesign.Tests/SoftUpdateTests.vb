@@ -76,6 +76,11 @@ Public Class SoftUpdateTests
             File.WriteAllText(Path.Combine(strRoot, "update.xml"), "<Update><VerID>1.0.0</VerID></Update>")
             Dim result = PressUpdate()
             Assert.Equal("软件已经是最新版本不需要更新。", result.Messages)
+            ' Versions compare part by part: 1.0.9 is older than 1.0.10
+            File.WriteAllText(Path.Combine(strRoot, "update.xml"), "<Update><VerID>1.0.9</VerID></Update>")
+            Dim strConfig As String = Path.Combine(AppDir, "UpdateConfig.xml")
+            File.WriteAllText(strConfig, File.ReadAllText(strConfig).Replace("<VerId>1.0.0<", "<VerId>1.0.10<"))
+            Assert.Equal("软件已经是最新版本不需要更新。", PressUpdate().Messages)
         Finally
             server.Kill()
             server.WaitForExit()
