@@ -241,11 +241,12 @@ Public Class frmDatabaseType
                             Exit Sub
                         End If
 
-                        If txtUserId_1.Text.Length < 1 Then
+                        If chkLoginMode_1.Checked = False AndAlso txtUserId_1.Text.Length < 1 Then
                             MsgBox("请输入用户ID.", MsgBoxStyle.Information, "操作提示")
                             txtUserId_1.Focus()
                             Exit Sub
                         End If
+                        .SecurityMode = chkLoginMode_1.Checked
                         .DataType = RenviRen.Common.DataTypeEnum.SQLServer2000
                         .ServerName = txtServerName_1.Text
                         .DatabaseName = "master"

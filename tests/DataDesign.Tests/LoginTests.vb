@@ -52,6 +52,11 @@ Public Class LoginTests
                     For Each dlg As DataDesign.frmDatabaseType In Application.OpenForms.OfType(Of DataDesign.frmDatabaseType)().Where(Function(f) f.Visible).ToList()
                         dlg.txtServerName_1.Text = "127.0.0.1"
                         dlg.txtPort_1.Text = StandIn.Port.ToString
+                        ' Windows login needs no user ID and is tried (the stand-in refuses it)
+                        dlg.chkLoginMode_1.Checked = True
+                        dlg.txtUserId_1.Text = ""
+                        dlg.btnTest.PerformClick()
+                        dlg.chkLoginMode_1.Checked = False
                         dlg.txtUserId_1.Text = "sa"
                         dlg.txtUserPWD_1.Text = "wrong"
                         dlg.btnTest.PerformClick()
@@ -64,6 +69,7 @@ Public Class LoginTests
             frm.Show()
             Application.DoEvents()
             Assert.Equal("数据库连接失败，是否重新设置服务器连接参数？ | 数据库连接失败！请检查服务器名称、文件路径、用户ID、用户密码及端口是否设置正确。 | " &
+                         "数据库连接失败！请检查服务器名称、文件路径、用户ID、用户密码及端口是否设置正确。 | " &
                          "数据库连接成功！请按[保存]将当前设置保存。 | 数据库设置保存成功。", boxes.All)
             Assert.Contains("DataDesign", frm.cmbProject.Items.Cast(Of String)())
         End Using
