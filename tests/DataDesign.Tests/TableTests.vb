@@ -157,6 +157,13 @@ Public Class TableTests
             SaveCategory(frm.btnNewTableType, "Stock")
             Assert.Equal({"Sales", "Stock"}, TreeNames(frm))
             Assert.Equal({"Sales", "Stock"}, TypeNames())
+            ' An instance made for another project's database takes its ids from that database
+            Dim strProject As String = DataDesign.My.MySettings.Default.DatabaseName
+            Dim other As New TableTypeDAL(StandIn.Server(StandIn.NewProject()).GetConnectString, RenviRen.Common.DataTypeEnum.SQLServer2000, RenviRen.Common.DataProvider.SqlClient)
+            StandIn.UseDatabase(strProject)
+            Dim ds As New DataSet
+            Call New TableTypeDAL(App.ServerDataInfo).Fill(ds, "t")
+            Assert.Equal(CInt(ds.Tables("t").Compute("MIN(TypeID)", "")), other.NewId())
         End Using
     End Sub
 

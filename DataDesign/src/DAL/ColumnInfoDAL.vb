@@ -16,6 +16,7 @@ Public Class ColumnInfoDAL
     ''' </summary>
     Private _ProviderType As RenviRen.Common.DataProvider = RenviRen.Common.DataProvider.SqlClient
     Private _DataType As RenviRen.Common.DataTypeEnum = RenviRen.Common.DataTypeEnum.SQLServer2000
+    Private _ConnectionString As String
     Private _YtData As PellaDor
 
     Public ReadOnly Property ProviderType() As RenviRen.Common.DataProvider
@@ -49,6 +50,7 @@ Public Class ColumnInfoDAL
         _ProviderType = emDataProvider
         ' YtData is created with the same type and provider stored above, which keeps the
         ' statement style and the connection in agreement.
+        _ConnectionString = strConnectionString
         YtData = New PellaDor(strConnectionString, emDataType, emDataProvider)
     End Sub
 
@@ -58,19 +60,18 @@ Public Class ColumnInfoDAL
         _ProviderType = struServerDataInfo.ProviderType
         ' As above, all three values come from the same ServerDataInfo, so ProviderType and YtData
         ' cannot disagree.
+        _ConnectionString = struServerDataInfo.ConnectString
         YtData = New PellaDor(struServerDataInfo.ConnectString, struServerDataInfo.DataType, struServerDataInfo.ProviderType)
     End Sub
 
 #Region " Public Methods "
 
     ''' <summary>
-    ''' Asks IDClass.GetMaxID for a "ColumnId" value. It uses the connection, type and provider in
-    ''' My.Settings, not the ones this instance was built with, so the value comes from the settings
-    ''' database even when YtData points elsewhere.
+    ''' Asks IDClass.GetMaxID for a "ColumnId" value from the database this instance was built with.
     ''' </summary>
     Public Function NewId() As Integer
         Dim intResult As Integer = -1
-        Dim IdCls As RenviRen.Common.IDClass = New RenviRen.Common.IDClass("ColumnId", 5, My.Settings.SqlConnectString, My.Settings.DataType, My.Settings.ProvidType)
+        Dim IdCls As RenviRen.Common.IDClass = New RenviRen.Common.IDClass("ColumnId", 5, _ConnectionString, Me.DataType, Me.ProviderType)
         Try
             intResult = IdCls.GetMaxID()
         Catch ex As System.Exception

@@ -15,6 +15,7 @@ Public Class DataTypeDAL
 			Return _DataType
 		End Get
 	End Property
+	Private _ConnectionString As String
 	Private _YtData As PellaDor
 	Public Property YtData() As PellaDor
 		Get
@@ -31,6 +32,7 @@ Public Class DataTypeDAL
 	Public Sub New(ByVal strConnectionString As String, ByVal emDataType As DataTypeEnum, ByVal emDataProvider As DataProvider)
 		_DataType = emDataType
 		_ProviderType = emDataProvider
+		_ConnectionString = strConnectionString
 		Me.YtData = New PellaDor(strConnectionString, emDataType, emDataProvider)
 	End Sub
 	''' <summary>
@@ -39,6 +41,7 @@ Public Class DataTypeDAL
 	Public Sub New(ByVal struServerDataInfo As RenviRen.Common.ServerDataInfo)
 		_DataType = struServerDataInfo.DataType
 		_ProviderType = struServerDataInfo.ProviderType
+		_ConnectionString = struServerDataInfo.ConnectString
 		Me.YtData = New PellaDor(struServerDataInfo.ConnectString, struServerDataInfo.DataType, struServerDataInfo.ProviderType)
 	End Sub
 '
@@ -46,9 +49,7 @@ Public Class DataTypeDAL
 '
 	Public Function NewId() As Integer
 		Dim intNewId As Integer = - 1
-		' The id generator takes its connection from application settings, not from the connection
-		' string given to the constructor.
-		Dim idGen As New IDClass("DataTypeId", 5, My.Settings.SqlConnectString, My.Settings.DataType, My.Settings.ProvidType)
+		Dim idGen As New IDClass("DataTypeId", 5, _ConnectionString, Me.DataType, Me.ProviderType)
 		Try
 			intNewId = idGen.GetMaxID()
 		Catch ex As Exception

@@ -14,6 +14,7 @@ Namespace DAL
         
         Private _DataType As DataTypeEnum = DataTypeEnum.SQLServer2000
         
+        Private _ConnectionString As String
         Private _YtData As PellaDor
 #End Region
         
@@ -51,6 +52,7 @@ Namespace DAL
             MyBase.New
             Me._DataType = emDataType
             Me._ProviderType = emDataProvider
+            _ConnectionString = strConnectionString
             Me.YtData = New PellaDor(strConnectionString, emDataType, emDataProvider)
         End Sub
         
@@ -58,6 +60,7 @@ Namespace DAL
             MyBase.New
             Me._DataType = struServerDataInfo.DataType
             Me._ProviderType = struServerDataInfo.ProviderType
+            _ConnectionString = struServerDataInfo.ConnectString
             Me.YtData = New PellaDor(struServerDataInfo.ConnectString, struServerDataInfo.DataType, struServerDataInfo.ProviderType)
         End Sub
 #End Region
@@ -68,7 +71,7 @@ Namespace DAL
         '生成新的Id
         Public Function NewId() As Int32
             Dim theNewId As Int32 = -1
-            Dim theId As IDClass = New IDClass("DataTypeListId", 5, My.Settings.SqlConnectString, My.Settings.DataType, My.Settings.ProvidType)
+            Dim theId As IDClass = New IDClass("DataTypeListId", 5, _ConnectionString, Me.DataType, Me.ProviderType)
             Try 
                 theNewId = theId.GetMaxID
             Catch ex As Exception

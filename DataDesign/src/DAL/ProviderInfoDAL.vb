@@ -18,6 +18,7 @@ Public Class ProviderInfoDAL
 #Region "Property"
 
 
+    Private _ConnectionString As String
     Private _YtData As PellaDor
 
 
@@ -59,6 +60,7 @@ Public Class ProviderInfoDAL
     ByVal emDataProvider As DataProvider)
         _DataType = emDataType
         _ProviderType = emDataProvider
+        _ConnectionString = strConnectionString
         YtData = New RenviRen.Common.PellaDor(strConnectionString, emDataType, emDataProvider)
     End Sub
 
@@ -69,6 +71,7 @@ Public Class ProviderInfoDAL
     Public Sub New(ByVal struServerDataInfo As RenviRen.Common.ServerDataInfo)
         _DataType = struServerDataInfo.DataType
         _ProviderType = struServerDataInfo.ProviderType
+        _ConnectionString = struServerDataInfo.ConnectString
         YtData = New RenviRen.Common.PellaDor(struServerDataInfo.ConnectString, struServerDataInfo.DataType, struServerDataInfo.ProviderType)
     End Sub
 #End Region
@@ -82,7 +85,7 @@ Public Class ProviderInfoDAL
     Public Function NewId() As Integer
         Dim lResult As Integer = -1
 
-        Dim IdObj As New RenviRen.Common.IDClass("ProviderInfoId", 5, My.Settings.SqlConnectString, My.Settings.DataType, My.Settings.ProvidType)
+        Dim IdObj As New RenviRen.Common.IDClass("ProviderInfoId", 5, _ConnectionString, Me.DataType, Me.ProviderType)
         Try
             lResult = IdObj.GetMaxID
         Catch ex As Exception

@@ -17,6 +17,7 @@ Namespace DAL
 Public Class TableDAL
     Private _ProviderType As DataProvider = Nothing
     Private _DataType As DataTypeEnum = DataTypeEnum.SQLServer2000
+    Private _ConnectionString As String
     Private _YtData As PellaDor = Nothing
 
     Public ReadOnly Property ProviderType() As DataProvider
@@ -50,6 +51,7 @@ Public Class TableDAL
                     ByVal emDataProvider As DataProvider)
         Me._DataType = emDataType
         Me._ProviderType = emDataProvider
+        _ConnectionString = strConnectionString
         ' YtData is built from the same data type and provider stored above, so ProviderType and
         ' the database object agree from the start.
         Me.YtData = New PellaDor(strConnectionString, emDataType, emDataProvider)
@@ -58,6 +60,7 @@ Public Class TableDAL
     Public Sub New(ByVal struServerDataInfo As ServerDataInfo)
         Me._DataType = struServerDataInfo.DataType
         Me._ProviderType = struServerDataInfo.ProviderType
+        _ConnectionString = struServerDataInfo.ConnectString
         Me.YtData = New PellaDor(struServerDataInfo.ConnectString, _
                                     struServerDataInfo.DataType, _
                                     struServerDataInfo.ProviderType)
@@ -67,10 +70,8 @@ Public Class TableDAL
         ' -1 is returned only if GetMaxID itself returns it. A failure is rethrown rather than
         ' turned into -1.
         Dim id As Integer = -1
-        ' The id comes through a connection built from the application settings. It does not use
-        ' the connection string or provider this instance was created with, so it reflects
-        ' whatever database the settings point at.
-        Dim objId As New IDClass("TableId", 5, My.Settings.SqlConnectString, My.Settings.DataType, My.Settings.ProvidType)
+        ' The id comes from the database this instance was created with.
+        Dim objId As New IDClass("TableId", 5, _ConnectionString, Me.DataType, Me.ProviderType)
         Try
             id = objId.GetMaxID()
         Catch ex As Exception

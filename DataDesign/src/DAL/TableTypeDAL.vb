@@ -28,6 +28,7 @@ Public Class TableTypeDAL
         End Get
     End Property
 
+    Private _ConnectionString As String
     Private _YtData As PellaDor
     Public Property YtData() As PellaDor
         Get
@@ -48,6 +49,7 @@ Public Class TableTypeDAL
     Public Sub New(ByVal strConnectionString As String, ByVal emDataType As DataTypeEnum, ByVal emDataProvider As DataProvider)
         Me._DataType = emDataType
         Me._ProviderType = emDataProvider
+        _ConnectionString = strConnectionString
         Me.YtData = New PellaDor(strConnectionString, emDataType, emDataProvider)
     End Sub
 
@@ -59,6 +61,7 @@ Public Class TableTypeDAL
     Public Sub New(ByVal struServerDataInfo As ServerDataInfo)
         Me._DataType = struServerDataInfo.DataType
         Me._ProviderType = struServerDataInfo.ProviderType
+        _ConnectionString = struServerDataInfo.ConnectString
         Me.YtData = New PellaDor(struServerDataInfo.ConnectString, struServerDataInfo.DataType, struServerDataInfo.ProviderType)
     End Sub
 
@@ -71,7 +74,7 @@ Public Class TableTypeDAL
         Dim intResult As Integer = -1
         Dim IDClass As RenviRen.Common.IDClass = Nothing
 
-        IDClass = New RenviRen.Common.IDClass("TableTypeId", 5, My.Settings.SqlConnectString, My.Settings.DataType, My.Settings.ProvidType)
+        IDClass = New RenviRen.Common.IDClass("TableTypeId", 5, _ConnectionString, Me.DataType, Me.ProviderType)
         Try
             intResult = IDClass.GetMaxID()
         Catch ex As Exception
