@@ -431,4 +431,51 @@ Public Class TableTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub DesignRecordsAreWrittenAndReadOverOdbc()
+        ' A SQLite file through unixODBC's SQLite3 driver, which takes positional ? markers only
+        Dim strConnect As String = "Driver=SQLite3;Database=" & IO.Path.GetTempFileName()
+        Dim emType As RenviRen.Common.DataTypeEnum = RenviRen.Common.DataTypeEnum.SQLite
+        Dim emOdbc As RenviRen.Common.DataProvider = RenviRen.Common.DataProvider.ODBC
+        Assert.True(New RenviRen.Common.PellaDor(strConnect, emType, emOdbc).ExecuteSqlTran(New List(Of String) From {
+            "CREATE TABLE TableType (TypeID int, TypeName varchar(30), Note varchar(60))",
+            "CREATE TABLE TableInfo (TableID int, TableName varchar(60), TableDesc varchar(100), TypeID int, Note varchar(200))",
+            "CREATE TABLE ProjectInfo (ProjectID int, ProjectName varchar(60), ProjectTime datetime)",
+            "CREATE TABLE OperatorInfo (OperatorID int, OperatorName varchar(20), OperatorPWD varchar(100), OperatorRight varchar(200))",
+            "CREATE TABLE SysParamaters (ParamaterID int, ParamaterName varchar(30), ParamaterValue varchar(200), ParamaterDesc varchar(100))",
+            "INSERT INTO OperatorInfo VALUES (1, 'admin', 'x', '|R0')",
+            "INSERT INTO SysParamaters VALUES (1, 'Lang', '1', 'language')"}))
+
+        Dim types As New TableTypeDAL(strConnect, emType, emOdbc)
+        Assert.True(types.Insert(New TableType With {.TypeID = 1, .TypeName = "Sales", .Note = ""}))
+        Assert.True(types.Update(New TableType With {.TypeID = 1, .TypeName = "Stock", .Note = "n"}))
+        Dim objType As New TableType
+        Assert.True(types.GetByKey(objType, 1))
+        Assert.Equal("Stock n", objType.TypeName & " " & objType.Note)
+        Assert.True(types.Delete(1))
+
+        Dim tables As New TableDAL(strConnect, emType, emOdbc)
+        Assert.True(tables.Insert(New TableInfo With {.TableID = 1, .TableName = "Orders", .TableDesc = "", .TypeID = 1, .Note = ""}))
+        Assert.True(tables.Update(New TableInfo With {.TableID = 1, .TableName = "Sales", .TableDesc = "d", .TypeID = 1, .Note = ""}))
+        Assert.Equal("Sales", tables.GetByKey(1).TableName)
+        Assert.True(tables.Delete(1))
+
+        Dim projects As New ProjectDAL(strConnect, emType, emOdbc)
+        Assert.True(projects.Insert(New ProjectInfo With {.ProjectId = 1, .ProjectName = "P", .ProjectTime = Now}))
+        Assert.True(projects.Update(New ProjectInfo With {.ProjectId = 1, .ProjectName = "Q"}))
+        Assert.True(projects.Delete(1))
+
+        Dim operators As New OperatorDAL(strConnect, emType, emOdbc)
+        Dim objOperator As New OperatorInfo
+        Assert.True(operators.GetByKey(objOperator, 1))
+        Assert.Equal("admin x", objOperator.OperatorName & " " & operators.GetOperatorPWD(1))
+        Assert.True(operators.Delete(1))
+
+        Dim parameters As New SysParamaterDAL(strConnect, emType, emOdbc)
+        Dim objParameter As New SysParamater
+        Assert.True(parameters.GetByKey(1, objParameter))
+        Assert.Equal("Lang", objParameter.ParamaterName)
+        Assert.True(parameters.Delete(1))
+    End Sub
+
 End Class

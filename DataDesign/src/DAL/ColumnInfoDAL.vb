@@ -4,8 +4,8 @@ Imports RenviRen.Common
 Namespace DAL
 ''' <summary>
 ''' Data access for the ColumnInfo table of the design repository. Every statement is built
-''' according to ProviderType: Access gets positional "?" markers and the other back ends get named
-''' "@" parameters, each with its matching ADO.NET parameter class. Failures are rethrown as
+''' according to ProviderType: Access and ODBC get positional "?" markers and the other back ends get
+''' named "@" parameters, each with its matching ADO.NET parameter class. Failures are rethrown as
 ''' System.Exception wrapping the original.
 ''' </summary>
 Public Class ColumnInfoDAL
@@ -441,7 +441,7 @@ Public Class ColumnInfoDAL
         Dim intAffectedRows As Integer = 0
         Try
             With StrSql
-                If Me.ProviderType = DataProvider.OleDB Then
+                If Me.ProviderType = DataProvider.OleDB OrElse Me.ProviderType = DataProvider.ODBC Then
                     .Append("DELETE FROM ColumnInfo WHERE ColumnId=? ")
                 Else
                     .Append("DELETE FROM ColumnInfo WHERE ColumnId=@ColumnId ")
@@ -498,7 +498,7 @@ Public Class ColumnInfoDAL
 
         Try
             With StrSql
-                If Me.ProviderType = DataProvider.OleDB Then
+                If Me.ProviderType = DataProvider.OleDB OrElse Me.ProviderType = DataProvider.ODBC Then
                     ' d.TypeName is renamed DataTypeName and b.Note is renamed TableNote because
                     ' c.TypeName and a.Note are also selected. The lookups by name below rely on
                     ' each name appearing only once in the result.
@@ -627,7 +627,7 @@ Public Class ColumnInfoDAL
 
         Try
             With StrSql
-                If Me.ProviderType = DataProvider.OleDB Then
+                If Me.ProviderType = DataProvider.OleDB OrElse Me.ProviderType = DataProvider.ODBC Then
                     .Append("SELECT a.ColumnId, a.ColumnName, a.ColumnDesc, a.DataType, d.TypeName AS DataTypeName, a.DataLen, a.DataPLen, a.DataDecLen, ")
                     .Append("a.IsIdentity, a.IdStart, a.StepLen, a.IsKey, a.IsFKey, a.ForeignColumn, a.ForeignTable, a.TableId, a.IsIndex, a.IsUnIQue,")
                     .Append("a.DefaultValue, a.AllowNull, a.Note, b.TableName, b.TableDesc, b.TypeID, b.Note As TableNote, c.TypeName FROM ColumnInfo a ")
@@ -742,7 +742,7 @@ Public Class ColumnInfoDAL
 
         Try
             With StrSql
-                If Me.ProviderType = DataProvider.OleDB Then
+                If Me.ProviderType = DataProvider.OleDB OrElse Me.ProviderType = DataProvider.ODBC Then
                     .Append("SELECT TOP 1 ColumnId FROM ColumnInfo WHERE ColumnId=? ")
                 Else
                     .Append("SELECT ColumnId FROM ColumnInfo WHERE ColumnId=@ColumnId ")
@@ -796,7 +796,7 @@ Public Class ColumnInfoDAL
 
         Try
             With StrSql
-                If Me.ProviderType = DataProvider.OleDB Then
+                If Me.ProviderType = DataProvider.OleDB OrElse Me.ProviderType = DataProvider.ODBC Then
                     ' ColumnName comes before TableId both in the statement and in each parameter
                     ' array below; the Access branch depends on that order.
                     .Append("SELECT TOP 1 ColumnId FROM ColumnInfo WHERE ColumnName=? AND TableId=? ")
@@ -862,7 +862,7 @@ Public Class ColumnInfoDAL
 
         Try
             With StrSql
-                If Me.ProviderType = DataProvider.OleDB Then
+                If Me.ProviderType = DataProvider.OleDB OrElse Me.ProviderType = DataProvider.ODBC Then
                     ' For Access the three parameters below must stay in the order ColumnName,
                     ' TableId, ColumnId to match these markers.
                     .Append("SELECT TOP 1 ColumnId FROM ColumnInfo WHERE ColumnName=? AND TableId=?  AND ColumnId<>? ")
@@ -996,7 +996,7 @@ Public Class ColumnInfoDAL
                 .Append("LEFT JOIN TableInfo b ON a.TableId=b.TableId ")
                 .Append("LEFT JOIN TableType c ON b.TypeId=c.TypeId ")
 
-                If Me.ProviderType = DataProvider.OleDB Then
+                If Me.ProviderType = DataProvider.OleDB OrElse Me.ProviderType = DataProvider.ODBC Then
                     .Append("WHERE a.TableId=? ")
                 Else
                     .Append("WHERE a.TableId=@TableId ")

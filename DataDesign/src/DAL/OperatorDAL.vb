@@ -235,7 +235,7 @@ Public Class OperatorDAL
 
         Try
             With strSql
-                If ProviderType = DataProvider.OLEDB Then
+                If ProviderType = DataProvider.OLEDB OrElse ProviderType = DataProvider.ODBC Then
                     .Append("DELETE FROM OperatorInfo WHERE OperatorID=? ")
                 Else
                     .Append("DELETE FROM OperatorInfo WHERE OperatorID=@OperatorID ")
@@ -286,7 +286,7 @@ Public Class OperatorDAL
 
         Try
             With strSql
-                If ProviderType = DataProvider.OLEDB Then
+                If ProviderType = DataProvider.OLEDB OrElse ProviderType = DataProvider.ODBC Then
                     .Append("SELECT OperatorID, OperatorName, OperatorPWD, OperatorRight FROM OperatorInfo WHERE OperatorID=? ")
                 Else
                     .Append("SELECT OperatorID, OperatorName, OperatorPWD, OperatorRight FROM OperatorInfo WHERE OperatorID=@OperatorID ")
@@ -409,7 +409,7 @@ Public Class OperatorDAL
 
         Try
             With strSql
-                If ProviderType = DataProvider.OLEDB Then
+                If ProviderType = DataProvider.OLEDB OrElse ProviderType = DataProvider.ODBC Then
                     .Append("SELECT OperatorPWD FROM OperatorInfo WHERE OperatorID=? ")
                 Else
                     .Append("SELECT OperatorPWD FROM OperatorInfo WHERE OperatorID=@OperatorID ")

@@ -59,9 +59,9 @@ Namespace DAL
 
             Try
                 With strSql
-                    ' OLE DB uses positional ? markers, while the other providers get named @
-                    ' markers. Both texts must list the columns in the same order.
-                    If Me.ProviderType = DataProvider.OleDB Then
+                    ' OLE DB and ODBC use positional ? markers, while the other providers get
+                    ' named @ markers. Both texts must list the columns in the same order.
+                    If Me.ProviderType = DataProvider.OleDB OrElse Me.ProviderType = DataProvider.ODBC Then
                         .Append("INSERT INTO ProjectInfo (ProjectID, ProjectName, ProjectTime) ")
                         .Append("VALUES (?, ?, ?)")
                     Else
@@ -167,7 +167,7 @@ Namespace DAL
 
             Try
                 With strSql
-                    If Me.ProviderType = DataProvider.OleDB Then
+                    If Me.ProviderType = DataProvider.OleDB OrElse Me.ProviderType = DataProvider.ODBC Then
                         ' Only ProjectName is changed. ProjectTime keeps its stored value.
                         .Append("UPDATE ProjectInfo SET ProjectName=? " & " WHERE ProjectID=? ")
 
@@ -193,9 +193,9 @@ Namespace DAL
                         Case DataProvider.OleDB
 
                             ' This array lists ProjectName before ProjectID to match the order of
-                            ' the ? markers in SET and WHERE, while the named branches list them
-                            ' the other way round. Swapping the two here would put the id into the
-                            ' name and the name into the key.
+                            ' the ? markers in SET and WHERE, as the ODBC array does, while the named
+                            ' branches list them the other way round. Swapping the two here would
+                            ' put the id into the name and the name into the key.
                             Dim params() As OleDb.OleDbParameter = { _
                                     New OleDb.OleDbParameter("@ProjectName", OleDb.OleDbType.VarChar, 60), _
                                     New OleDb.OleDbParameter("@ProjectID", OleDb.OleDbType.Integer, 4)}
@@ -232,12 +232,12 @@ Namespace DAL
                         Case DataProvider.ODBC
 
                             Dim params() As Odbc.OdbcParameter = { _
-                                    New Odbc.OdbcParameter("@ProjectID", Odbc.OdbcType.Int, 4), _
-                                    New Odbc.OdbcParameter("@ProjectName", Odbc.OdbcType.VarChar, 60)}
+                                    New Odbc.OdbcParameter("@ProjectName", Odbc.OdbcType.VarChar, 60), _
+                                    New Odbc.OdbcParameter("@ProjectID", Odbc.OdbcType.Int, 4)}
 
 
-                            params(0).Value = model.ProjectId
-                            params(1).Value = model.ProjectName
+                            params(0).Value = model.ProjectName
+                            params(1).Value = model.ProjectId
 
 
                             intRowCount = Me.YtData.ExecuteNonQuery(strSql.ToString(), CommandType.Text, Nothing, params)
@@ -261,7 +261,7 @@ Namespace DAL
 
             Try
                 With strSql
-                    If Me.ProviderType = DataProvider.OleDB Then
+                    If Me.ProviderType = DataProvider.OleDB OrElse Me.ProviderType = DataProvider.ODBC Then
                         .Append("DELETE FROM ProjectInfo" & " WHERE ProjectID=? ")
                     Else
                         .Append("DELETE FROM ProjectInfo" & " WHERE ProjectID=@ProjectID ")

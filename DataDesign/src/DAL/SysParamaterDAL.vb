@@ -264,7 +264,7 @@ Namespace DAL
 
 				With sbSql
 
-					If ProviderType = DataProvider.OleDb Then
+					If ProviderType = DataProvider.OleDb OrElse ProviderType = DataProvider.ODBC Then
 						.Append("DELETE FROM SysParamaters WHERE ParamaterID=? ")
 					Else
 						.Append("DELETE FROM SysParamaters WHERE ParamaterID=@ParamaterID ")
@@ -319,7 +319,7 @@ Namespace DAL
 
 				With sbSql
 
-					If ProviderType = DataProvider.OleDb Then
+					If ProviderType = DataProvider.OleDb OrElse ProviderType = DataProvider.ODBC Then
 						.Append("SELECT ParamaterID, ParamaterName, ParamaterValue, ParamaterDesc FROM SysParamaters WHERE ParamaterID=? ")
 					Else
 						.Append("SELECT ParamaterID, ParamaterName, ParamaterValue, ParamaterDesc FROM SysParamaters WHERE ParamaterID=@ParamaterID ")
@@ -459,7 +459,7 @@ Namespace DAL
 			Dim Result As Boolean = False
 			Try
 				With sbSql
-					If ProviderType = DataProvider.OleDb Then
+					If ProviderType = DataProvider.OleDb OrElse ProviderType = DataProvider.ODBC Then
 						' TOP 1 is enough because only whether a row exists matters, not how many
 						' rows share the name.
 						.Append("SELECT TOP 1 ParamaterId FROM SysParamaters WHERE ParamaterName=? ")

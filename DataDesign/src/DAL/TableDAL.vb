@@ -96,7 +96,7 @@ Public Class TableDAL
             With strSql
                 ' OLE DB gets ? placeholders because it binds by position. The OLE DB array below
                 ' lists the five values in the column order of this statement.
-                If Me.ProviderType = DataProvider.OLEDB Then
+                If Me.ProviderType = DataProvider.OLEDB OrElse Me.ProviderType = DataProvider.ODBC Then
                     .Append("INSERT INTO TableInfo (TableID, " & _
                               "TableName, TableDesc, TypeID, Note) ")
                     .Append("VALUES (?, ?, ?, ?, ?)")
@@ -211,7 +211,7 @@ Public Class TableDAL
                 ' The OLE DB text uses ? placeholders and the other text uses @ names. Keep both
                 ' forms listing the same columns in the same order, because only the OLE DB branch
                 ' depends on that order to bind values.
-                If Me.ProviderType = DataProvider.OLEDB Then
+                If Me.ProviderType = DataProvider.OLEDB OrElse Me.ProviderType = DataProvider.ODBC Then
                     .Append("UPDATE TableInfo SET " & _
                               "TableName=?, " & _
                               "TableDesc=?, " & _
@@ -246,10 +246,11 @@ Public Class TableDAL
                     Case DataProvider.OLEDB
                         ' OLE DB binds parameters by position, not by name. This array therefore
                         ' follows the order of the ? marks in the statement: the four SET values
-                        ' first, then TableID last for the WHERE clause. The other providers bind
-                        ' by their @ names, which is why their arrays can list TableID first. If
-                        ' the column order in the OLE DB statement changes, reorder this array to
-                        ' match, or values land in the wrong columns with no error.
+                        ' first, then TableID last for the WHERE clause. ODBC binds by position too
+                        ' and lists them the same way; the other providers bind by their @ names,
+                        ' which is why their arrays can list TableID first. If the column order in
+                        ' the ? statement changes, reorder both arrays to match, or values land in
+                        ' the wrong columns with no error.
                         Dim parameters As OleDbParameter() = New OleDbParameter(4) {}
                         parameters(0) = New OleDbParameter("@TableName", OleDbType.VarChar, 60)
                         parameters(1) = New OleDbParameter("@TableDesc", OleDbType.VarChar, 100)
@@ -296,17 +297,17 @@ Public Class TableDAL
                         irows = YtData.ExecuteNonQuery(strSql.ToString, CommandType.Text, CType(Nothing, OracleTransaction), parameters)
                     Case DataProvider.ODBC
                         Dim parameters As OdbcParameter() = New OdbcParameter(4) {}
-                        parameters(0) = New OdbcParameter("@TableID", OdbcType.Int, 4)
-                        parameters(1) = New OdbcParameter("@TableName", OdbcType.VarChar, 60)
-                        parameters(2) = New OdbcParameter("@TableDesc", OdbcType.VarChar, 100)
-                        parameters(3) = New OdbcParameter("@TypeID", OdbcType.Int, 4)
-                        parameters(4) = New OdbcParameter("@Note", OdbcType.VarChar, 200)
+                        parameters(0) = New OdbcParameter("@TableName", OdbcType.VarChar, 60)
+                        parameters(1) = New OdbcParameter("@TableDesc", OdbcType.VarChar, 100)
+                        parameters(2) = New OdbcParameter("@TypeID", OdbcType.Int, 4)
+                        parameters(3) = New OdbcParameter("@Note", OdbcType.VarChar, 200)
+                        parameters(4) = New OdbcParameter("@TableID", OdbcType.Int, 4)
 
-                        parameters(0).Value = model.TableID
-                        parameters(1).Value = model.TableName
-                        parameters(2).Value = model.TableDesc
-                        parameters(3).Value = model.TypeID
-                        parameters(4).Value = model.Note
+                        parameters(0).Value = model.TableName
+                        parameters(1).Value = model.TableDesc
+                        parameters(2).Value = model.TypeID
+                        parameters(3).Value = model.Note
+                        parameters(4).Value = model.TableID
 
                         irows = YtData.ExecuteNonQuery(strSql.ToString, CommandType.Text, CType(Nothing, OdbcTransaction), parameters)
                     ' For an unrecognised provider nothing runs and Update returns False.
@@ -328,7 +329,7 @@ Public Class TableDAL
         Dim irows As Integer = 0
         Try
             With strSql
-                If Me.ProviderType = DataProvider.OLEDB Then
+                If Me.ProviderType = DataProvider.OLEDB OrElse Me.ProviderType = DataProvider.ODBC Then
                     .Append("DELETE FROM TableInfo WHERE TableID=? ")
                 Else
                     .Append("DELETE FROM TableInfo WHERE TableID=@TableID ")
@@ -391,7 +392,7 @@ Public Class TableDAL
         Dim IDR As IDataReader = Nothing
         Try
             With strSql
-                If Me.ProviderType = DataProvider.OLEDB Then
+                If Me.ProviderType = DataProvider.OLEDB OrElse Me.ProviderType = DataProvider.ODBC Then
                     .Append("SELECT " & _
                                 "TableInfo.TableID, TableInfo.TableName, TableInfo.TableDesc, " & _
                                 "TableInfo.TypeID, TableInfo.Note, TableType.TypeName " & _
@@ -497,7 +498,7 @@ Public Class TableDAL
         Dim IDR As IDataReader = Nothing
         Try
             With strSql
-                If Me.ProviderType = DataProvider.OLEDB Then
+                If Me.ProviderType = DataProvider.OLEDB OrElse Me.ProviderType = DataProvider.ODBC Then
                     .Append("SELECT " & _
                                 "TableInfo.TableID, TableInfo.TableName, TableInfo.TableDesc, " & _
                                 "TableInfo.TypeID, TableInfo.Note, TableType.TypeName " & _
@@ -591,7 +592,7 @@ Public Class TableDAL
         Dim blnResult As Boolean = False
         Try
             With strSql
-                If Me.ProviderType = DataProvider.OLEDB Then
+                If Me.ProviderType = DataProvider.OLEDB OrElse Me.ProviderType = DataProvider.ODBC Then
                     .Append("SELECT COUNT(1) FROM TableInfo WHERE TableID=? ")
                 Else
                     .Append("SELECT COUNT(1) FROM TableInfo WHERE TableID=@TableID ")
@@ -647,7 +648,7 @@ Public Class TableDAL
         Dim blnResult As Boolean = False
         Try
             With strSql
-                If Me.ProviderType = DataProvider.OLEDB Then
+                If Me.ProviderType = DataProvider.OLEDB OrElse Me.ProviderType = DataProvider.ODBC Then
                     ' The parameter is declared with size 60, the same size used when the name is
                     ' written by Insert and Update.
                     .Append("SELECT TOP 1 TableId FROM TableInfo WHERE TableName=? ")
@@ -707,7 +708,7 @@ Public Class TableDAL
         Dim blnResult As Boolean = False
         Try
             With strSql
-                If Me.ProviderType = DataProvider.OLEDB Then
+                If Me.ProviderType = DataProvider.OLEDB OrElse Me.ProviderType = DataProvider.ODBC Then
                     .Append("SELECT TOP 1 TableId FROM TableInfo WHERE TableName=? AND TableId<>? ")
                 Else
                     .Append("SELECT TableId FROM TableInfo WHERE TableName=@TableName AND TableId<>@TableId ")
@@ -860,9 +861,9 @@ Public Class TableDAL
                 .Append("LEFT JOIN TableInfo b ON a.TableId=b.TableId ")
                 .Append("LEFT JOIN TableType c ON b.TypeId=c.TypeId ")
                 .Append("LEFT JOIN DataType d ON a.DataType=d.RecordId ")
-                ' The placeholder is ? for OLE DB and a named @TableId for the other providers,
+                ' The placeholder is ? for OLE DB and ODBC and a named @TableId for the others,
                 ' matching the single parameter built below.
-                If Me.ProviderType = DataProvider.OLEDB Then
+                If Me.ProviderType = DataProvider.OLEDB OrElse Me.ProviderType = DataProvider.ODBC Then
                     .Append("WHERE a.TableId=? ")
                 Else
                     .Append("WHERE a.TableId=@TableId ")
@@ -935,7 +936,7 @@ Public Class TableDAL
                 .Append("LEFT JOIN TableInfo b ON a.TableId=b.TableId ")
                 .Append("LEFT JOIN TableType c ON b.TypeId=c.TypeId ")
                 .Append("LEFT JOIN DataType d ON a.DataType=d.RecordId ")
-                If Me.ProviderType = DataProvider.OLEDB Then
+                If Me.ProviderType = DataProvider.OLEDB OrElse Me.ProviderType = DataProvider.ODBC Then
                     .Append("WHERE a.TableId=? ")
                 Else
                     .Append("WHERE a.TableId=@TableId ")

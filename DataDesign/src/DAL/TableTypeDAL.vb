@@ -97,7 +97,7 @@ Public Class TableTypeDAL
 
         Try
             With sb
-                If (Me.ProviderType = DataProvider.OleDb) Then
+                If (Me.ProviderType = DataProvider.OleDb OrElse Me.ProviderType = DataProvider.ODBC) Then
                     .Append("INSERT INTO TableType (TypeID, TypeName, Note) ")
                     .Append("VALUES (?, ?, ?)")
                 Else
@@ -185,7 +185,7 @@ Public Class TableTypeDAL
 
         Try
             With sb
-                If (Me.ProviderType = DataProvider.OleDb) Then
+                If (Me.ProviderType = DataProvider.OleDb OrElse Me.ProviderType = DataProvider.ODBC) Then
                     .Append("UPDATE TableType SET TypeName=?, Note=? WHERE TypeID=? ")
                 Else
                     .Append("UPDATE TableType SET TypeName=@TypeName, Note=@Note WHERE TypeID=@TypeID ")
@@ -240,13 +240,13 @@ Public Class TableTypeDAL
                     Case DataProvider.Odbc
 
                         Dim parameters As OdbcParameter() = New OdbcParameter(2) {}
-                        parameters(0) = New OdbcParameter("@TypeID", OdbcType.Int, 4)
-                        parameters(1) = New OdbcParameter("@TypeName", OdbcType.VarChar, 30)
-                        parameters(2) = New OdbcParameter("@Note", OdbcType.VarChar, 60)
+                        parameters(0) = New OdbcParameter("@TypeName", OdbcType.VarChar, 30)
+                        parameters(1) = New OdbcParameter("@Note", OdbcType.VarChar, 60)
+                        parameters(2) = New OdbcParameter("@TypeID", OdbcType.Int, 4)
 
-                        parameters(0).Value = model.TypeID
-                        parameters(1).Value = model.TypeName
-                        parameters(2).Value = model.Note
+                        parameters(0).Value = model.TypeName
+                        parameters(1).Value = model.Note
+                        parameters(2).Value = model.TypeID
                         intRowsAffected = YtData.ExecuteNonQuery(sb.ToString(), CommandType.Text, Nothing, parameters)
 
                 End Select
@@ -271,7 +271,7 @@ Public Class TableTypeDAL
 
         Try
             With sb
-                If (Me.ProviderType = DataProvider.OleDb) Then
+                If (Me.ProviderType = DataProvider.OleDb OrElse Me.ProviderType = DataProvider.ODBC) Then
                     .Append("DELETE FROM TableType WHERE TypeID=? ")
                 Else
                     .Append("DELETE FROM TableType WHERE TypeID=@TypeID ")
@@ -339,7 +339,7 @@ Public Class TableTypeDAL
 
         Try
             With sb
-                If (Me.ProviderType = DataProvider.OleDb) Then
+                If (Me.ProviderType = DataProvider.OleDb OrElse Me.ProviderType = DataProvider.ODBC) Then
                     .Append("SELECT TypeID, TypeName, Note FROM TableType ")
                     .Append("WHERE TableType.TypeID=? ")
                 Else
@@ -422,7 +422,7 @@ Public Class TableTypeDAL
 
         Try
             With sb
-                If (Me.ProviderType = DataProvider.OleDb) Then
+                If (Me.ProviderType = DataProvider.OleDb OrElse Me.ProviderType = DataProvider.ODBC) Then
                     .Append("SELECT TypeID, TypeName, Note FROM TableType ")
                     .Append("WHERE TableType.TypeID=? ")
                 Else
@@ -506,7 +506,7 @@ Public Class TableTypeDAL
 
         Try
             With sb
-                If (Me.ProviderType = DataProvider.OleDb) Then
+                If (Me.ProviderType = DataProvider.OleDb OrElse Me.ProviderType = DataProvider.ODBC) Then
                     .Append("SELECT TypeID, TypeName, Note FROM TableType ")
                     .Append("WHERE TableType.TypeID=? ")
                 Else
@@ -588,7 +588,7 @@ Public Class TableTypeDAL
 
         Try
             With sb
-                If (Me.ProviderType = DataProvider.OleDb) Then
+                If (Me.ProviderType = DataProvider.OleDb OrElse Me.ProviderType = DataProvider.ODBC) Then
                     .Append("SELECT TOP 1 TypeId FROM TableType WHERE TypeID=? ")
                 Else
                     .Append("SELECT TypeId FROM TableType WHERE TypeID=@TypeID ")
@@ -654,7 +654,7 @@ Public Class TableTypeDAL
 
         Try
             With sb
-                If (Me.ProviderType = DataProvider.OleDb) Then
+                If (Me.ProviderType = DataProvider.OleDb OrElse Me.ProviderType = DataProvider.ODBC) Then
                     .Append("SELECT TOP 1 TypeId FROM TableType WHERE TypeName=? ")
                 Else
                     .Append("SELECT TypeId FROM TableType WHERE TypeName=@TypeName ")
@@ -721,7 +721,7 @@ Public Class TableTypeDAL
 
         Try
             With sb
-                If (Me.ProviderType = DataProvider.OleDb) Then
+                If (Me.ProviderType = DataProvider.OleDb OrElse Me.ProviderType = DataProvider.ODBC) Then
                     .Append("SELECT COUNT(1) FROM TableType WHERE TypeName=? AND TypeID<>? ")
                 Else
                     .Append("SELECT COUNT(1) FROM TableType WHERE TypeName=@TypeName AND TypeID<>@TypeID ")
