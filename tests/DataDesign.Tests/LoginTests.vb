@@ -101,6 +101,12 @@ Public Class LoginTests
         Assert.Equal("Shop " & strDatabase, New DatabaseDAL(DataDesign.My.MyProject.Application.ServerDataInfo).GetProjectDatabaseList()(strDatabase))
         StandIn.UseDatabase(strDatabase)
         Assert.True(New OperatorDAL(DataDesign.My.MyProject.Application.ServerDataInfo).CheckPWD("pw1", 1))
+        ' The project record is read by its key when the table holds another
+        Dim projects As New ProjectDAL(DataDesign.My.MyProject.Application.ServerDataInfo)
+        Assert.True(projects.Insert(New DataDesign.Model.ProjectInfo With {.ProjectId = 2, .ProjectName = "Other", .ProjectTime = Now}))
+        Dim project As New DataDesign.Model.ProjectInfo With {.ProjectId = 2}
+        Assert.True(projects.GetByKey(project))
+        Assert.Equal("Other", project.ProjectName)
     End Sub
 
     <Fact>

@@ -324,8 +324,7 @@ Namespace DAL
 
         Public Function GetByKey(ByRef model As ProjectInfo) As Boolean
 
-            ' Reads the first row that ProjectInfo returns. There is no WHERE clause, so the
-            ' ProjectId on model does not pick the row.
+            ' Reads the row whose ProjectID is the ProjectId on model.
             Dim strSql As New System.Text.StringBuilder
             Dim DataReaderObj As IDataReader
             GetByKey = False
@@ -333,8 +332,35 @@ Namespace DAL
             Try
                 With strSql
                     .Append("SELECT TOP 1 ProjectID, ProjectName, ProjectTime FROM ProjectInfo ")
-                    DataReaderObj = Me.YtData.ExecuteIDateReader(strSql.ToString(), System.Data.CommandType.Text)
-                       
+                    If Me.ProviderType = DataProvider.OleDB OrElse Me.ProviderType = DataProvider.ODBC Then
+                        .Append("WHERE ProjectID=? ")
+                    Else
+                        .Append("WHERE ProjectID=@ProjectID ")
+                    End If
+
+                    Select Case Me.ProviderType
+                        Case DataProvider.SqlClient
+                            Dim params() As SqlClient.SqlParameter = {New SqlClient.SqlParameter("@ProjectID", SqlDbType.Int, 4)}
+                            params(0).Value = model.ProjectId
+                            DataReaderObj = Me.YtData.ExecuteIDateReader(strSql.ToString(), System.Data.CommandType.Text, params)
+                        Case DataProvider.OleDB
+                            Dim params() As OleDb.OleDbParameter = {New OleDb.OleDbParameter("@ProjectID", OleDb.OleDbType.Integer, 4)}
+                            params(0).Value = model.ProjectId
+                            DataReaderObj = Me.YtData.ExecuteIDateReader(strSql.ToString(), System.Data.CommandType.Text, params)
+                        Case DataProvider.SQLite
+                            Dim params() As SQLite.SQLiteParameter = {New SQLite.SQLiteParameter("@ProjectID", DbType.Int32, 4)}
+                            params(0).Value = model.ProjectId
+                            DataReaderObj = Me.YtData.ExecuteIDateReader(strSql.ToString(), System.Data.CommandType.Text, params)
+                        Case DataProvider.Oracle
+                            Dim params() As OracleClient.OracleParameter = {New OracleClient.OracleParameter("@ProjectID", OracleClient.OracleType.Int32, 4)}
+                            params(0).Value = model.ProjectId
+                            DataReaderObj = Me.YtData.ExecuteIDateReader(strSql.ToString(), System.Data.CommandType.Text, params)
+                        Case DataProvider.ODBC
+                            Dim params() As Odbc.OdbcParameter = {New Odbc.OdbcParameter("@ProjectID", Odbc.OdbcType.Int, 4)}
+                            params(0).Value = model.ProjectId
+                            DataReaderObj = Me.YtData.ExecuteIDateReader(strSql.ToString(), System.Data.CommandType.Text, params)
+                    End Select
+
                     If Not DataReaderObj Is Nothing AndAlso DataReaderObj.Read Then
                         ' Fills the object passed in. The result reports only whether a row was
                         ' found.
@@ -365,7 +391,7 @@ Namespace DAL
             Dim strSql As New System.Text.StringBuilder
             Try
                With strSql
-                    ' The same single-row query as GetByKey, so the filled table holds at most one
+                    ' GetByKey's query without its key filter, so the filled table holds at most one
                     ' project.
                     .Append("SELECT TOP 1 ProjectID, ProjectName, ProjectTime FROM ProjectInfo ")
                     Me.YtData.FillDataset(Ds, strTableName, strSql.ToString())
